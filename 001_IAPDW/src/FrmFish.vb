@@ -99,6 +99,8 @@ Partial Friend Class FrmFish
 	Friend WithEvents SwitchDipTOPlungeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents ExportToTEXTFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+	End Sub
 #End Region
 	''' <summary>
 	''' These five fields are declared As Object, so any arithmetic on them is late bound and

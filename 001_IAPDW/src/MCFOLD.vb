@@ -56,4 +56,7 @@ skipalfa:
         Z = Sin(ic * PIE)
     End Sub
 
+    Public Sub initial_stat()
+    End Sub
+
 End Module
