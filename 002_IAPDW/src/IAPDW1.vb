@@ -1734,6 +1734,8 @@ no_save1:
         ' Magnetic colatitude p from tan(inc) = 2 cot(p). Example: inc 60 gives atan(2/1.732) =
         ' 49.1 degrees.
         temp1 = Math.Atan(2 / Math.Tan(long_Renamed))
+        ' atan gives -90..90, but p lies in 0..180: a negative inclination has p above 90.
+        If temp1 < 0 Then temp1 = temp1 + pi
         ' dm = alfa sin p / cos inc. Example: alfa 5 and inc 60 give 5*0.756/0.5 = 7.56.
         dm = (alfa * Math.Sin(temp1)) / Math.Cos(long_Renamed)
         ' Sine of the pole latitude, from the spherical triangle formed by site, pole and north.
@@ -1759,8 +1761,7 @@ no_save1:
         If L < 0 Then
             L = 360 + L
         End If
-        ' A negative inclination gives a negative p and so a negative dm. The half-axes are
-        ' returned as sizes.
+        ' The half-axes are returned as sizes.
         dp = Math.Abs(dp)
         dm = Math.Abs(dm)
 
