@@ -17,10 +17,100 @@ Partial Class frmPal
     End Sub
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Text1 As System.Windows.Forms.TextBox
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Text2 As System.Windows.Forms.TextBox
+    Public WithEvents Command1 As System.Windows.Forms.Button
+    Public WithEvents Command2 As System.Windows.Forms.Button
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Text3 As System.Windows.Forms.TextBox
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Text4 As System.Windows.Forms.TextBox
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Text5 As System.Windows.Forms.TextBox
+    Public WithEvents lblMsg As System.Windows.Forms.Label
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.ClientSize = New System.Drawing.Size(320, 240)
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label1.Location = New System.Drawing.Point(12, 15)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(105, 20)
+        Me.Label1.Text = "Inclination"
+        Me.Controls.Add(Me.Label1)
+        Me.Text1 = New System.Windows.Forms.TextBox
+        Me.Text1.Location = New System.Drawing.Point(120, 12)
+        Me.Text1.Name = "Text1"
+        Me.Text1.Size = New System.Drawing.Size(100, 20)
+        Me.Controls.Add(Me.Text1)
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label2.Location = New System.Drawing.Point(12, 43)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(105, 20)
+        Me.Label2.Text = "Alfa95"
+        Me.Controls.Add(Me.Label2)
+        Me.Text2 = New System.Windows.Forms.TextBox
+        Me.Text2.Location = New System.Drawing.Point(120, 40)
+        Me.Text2.Name = "Text2"
+        Me.Text2.Size = New System.Drawing.Size(100, 20)
+        Me.Controls.Add(Me.Text2)
+        Me.Command1 = New System.Windows.Forms.Button
+        Me.Command1.Location = New System.Drawing.Point(12, 72)
+        Me.Command1.Name = "Command1"
+        Me.Command1.Size = New System.Drawing.Size(90, 26)
+        Me.Command1.Text = "Calculate"
+        Me.Controls.Add(Me.Command1)
+        Me.Command2 = New System.Windows.Forms.Button
+        Me.Command2.Location = New System.Drawing.Point(112, 72)
+        Me.Command2.Name = "Command2"
+        Me.Command2.Size = New System.Drawing.Size(90, 26)
+        Me.Command2.Text = "Close"
+        Me.Controls.Add(Me.Command2)
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label3.Location = New System.Drawing.Point(12, 111)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(105, 20)
+        Me.Label3.Text = "Palaeolatitude"
+        Me.Controls.Add(Me.Label3)
+        Me.Text3 = New System.Windows.Forms.TextBox
+        Me.Text3.Location = New System.Drawing.Point(120, 108)
+        Me.Text3.Name = "Text3"
+        Me.Text3.Size = New System.Drawing.Size(100, 20)
+        Me.Text3.ReadOnly = True
+        Me.Controls.Add(Me.Text3)
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label4.Location = New System.Drawing.Point(12, 139)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(105, 20)
+        Me.Label4.Text = "Lowest"
+        Me.Controls.Add(Me.Label4)
+        Me.Text4 = New System.Windows.Forms.TextBox
+        Me.Text4.Location = New System.Drawing.Point(120, 136)
+        Me.Text4.Name = "Text4"
+        Me.Text4.Size = New System.Drawing.Size(100, 20)
+        Me.Text4.ReadOnly = True
+        Me.Controls.Add(Me.Text4)
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label5.Location = New System.Drawing.Point(12, 167)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(105, 20)
+        Me.Label5.Text = "Highest"
+        Me.Controls.Add(Me.Label5)
+        Me.Text5 = New System.Windows.Forms.TextBox
+        Me.Text5.Location = New System.Drawing.Point(120, 164)
+        Me.Text5.Name = "Text5"
+        Me.Text5.Size = New System.Drawing.Size(100, 20)
+        Me.Text5.ReadOnly = True
+        Me.Controls.Add(Me.Text5)
+        Me.lblMsg = New System.Windows.Forms.Label
+        Me.lblMsg.Location = New System.Drawing.Point(12, 194)
+        Me.lblMsg.Name = "lblMsg"
+        Me.lblMsg.Size = New System.Drawing.Size(300, 20)
+        Me.lblMsg.Text = ""
+        Me.lblMsg.ForeColor = System.Drawing.Color.Red
+        Me.Controls.Add(Me.lblMsg)
+        Me.ClientSize = New System.Drawing.Size(240, 224)
         Me.Name = "frmPal"
-        Me.Text = "frmPal"
+        Me.Text = "Calculate Palaeolatitude"
     End Sub
 #End Region
 End Class
