@@ -93,11 +93,11 @@ Partial Class FRMAGES
         Me.lblMsg = New System.Windows.Forms.Label
         Me.lblMsg.Location = New System.Drawing.Point(12, 312)
         Me.lblMsg.Name = "lblMsg"
-        Me.lblMsg.Size = New System.Drawing.Size(216, 20)
+        Me.lblMsg.Size = New System.Drawing.Size(216, 32)
         Me.lblMsg.Text = ""
         Me.lblMsg.ForeColor = System.Drawing.Color.Red
         Me.Controls.Add(Me.lblMsg)
-        Me.ClientSize = New System.Drawing.Size(240, 342)
+        Me.ClientSize = New System.Drawing.Size(240, 352)
         Me.Name = "FRMAGES"
         Me.Text = "Age Statistics"
     End Sub

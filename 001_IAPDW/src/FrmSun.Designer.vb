@@ -167,19 +167,19 @@ Partial Class FrmSun
         Me.Text10.ReadOnly = True
         Me.Controls.Add(Me.Text10)
         Me.lblMsg = New System.Windows.Forms.Label
-        Me.lblMsg.Location = New System.Drawing.Point(12, 330)
+        Me.lblMsg.Location = New System.Drawing.Point(12, 366)
         Me.lblMsg.Name = "lblMsg"
-        Me.lblMsg.Size = New System.Drawing.Size(230, 20)
+        Me.lblMsg.Size = New System.Drawing.Size(226, 32)
         Me.lblMsg.Text = ""
         Me.lblMsg.ForeColor = System.Drawing.Color.Red
         Me.Controls.Add(Me.lblMsg)
         Me.Label11 = New System.Windows.Forms.Label
-        Me.Label11.Location = New System.Drawing.Point(12, 354)
+        Me.Label11.Location = New System.Drawing.Point(12, 330)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(230, 32)
+        Me.Label11.Size = New System.Drawing.Size(226, 32)
         Me.Label11.Text = "Longitude east positive; angle clockwise from the shadow"
         Me.Controls.Add(Me.Label11)
-        Me.ClientSize = New System.Drawing.Size(250, 392)
+        Me.ClientSize = New System.Drawing.Size(250, 404)
         Me.Name = "FrmSun"
         Me.Text = "Sun Compass"
     End Sub

@@ -115,19 +115,19 @@ Partial Class frmBed
         Me.Text6.ReadOnly = True
         Me.Controls.Add(Me.Text6)
         Me.lblMsg = New System.Windows.Forms.Label
-        Me.lblMsg.Location = New System.Drawing.Point(12, 222)
+        Me.lblMsg.Location = New System.Drawing.Point(12, 246)
         Me.lblMsg.Name = "lblMsg"
-        Me.lblMsg.Size = New System.Drawing.Size(300, 20)
+        Me.lblMsg.Size = New System.Drawing.Size(216, 32)
         Me.lblMsg.Text = ""
         Me.lblMsg.ForeColor = System.Drawing.Color.Red
         Me.Controls.Add(Me.lblMsg)
         Me.Label7 = New System.Windows.Forms.Label
-        Me.Label7.Location = New System.Drawing.Point(12, 246)
+        Me.Label7.Location = New System.Drawing.Point(12, 222)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(216, 20)
         Me.Label7.Text = "Dip to the right of the strike"
         Me.Controls.Add(Me.Label7)
-        Me.ClientSize = New System.Drawing.Size(240, 276)
+        Me.ClientSize = New System.Drawing.Size(240, 286)
         Me.Name = "frmBed"
         Me.Text = "Bedding Correction"
     End Sub

@@ -104,11 +104,11 @@ Partial Class frmPal
         Me.lblMsg = New System.Windows.Forms.Label
         Me.lblMsg.Location = New System.Drawing.Point(12, 194)
         Me.lblMsg.Name = "lblMsg"
-        Me.lblMsg.Size = New System.Drawing.Size(300, 20)
+        Me.lblMsg.Size = New System.Drawing.Size(216, 32)
         Me.lblMsg.Text = ""
         Me.lblMsg.ForeColor = System.Drawing.Color.Red
         Me.Controls.Add(Me.lblMsg)
-        Me.ClientSize = New System.Drawing.Size(240, 224)
+        Me.ClientSize = New System.Drawing.Size(240, 234)
         Me.Name = "frmPal"
         Me.Text = "Calculate Palaeolatitude"
     End Sub

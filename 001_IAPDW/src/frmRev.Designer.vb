@@ -179,14 +179,14 @@ Partial Class frmRev
         Me.Text13.ReadOnly = True
         Me.Controls.Add(Me.Text13)
         Me.lblMsg = New System.Windows.Forms.Label
-        Me.lblMsg.Location = New System.Drawing.Point(12, 212)
+        Me.lblMsg.Location = New System.Drawing.Point(12, 236)
         Me.lblMsg.Name = "lblMsg"
         Me.lblMsg.Size = New System.Drawing.Size(356, 20)
         Me.lblMsg.Text = ""
         Me.lblMsg.ForeColor = System.Drawing.Color.Red
         Me.Controls.Add(Me.lblMsg)
         Me.Label10 = New System.Windows.Forms.Label
-        Me.Label10.Location = New System.Drawing.Point(12, 236)
+        Me.Label10.Location = New System.Drawing.Point(12, 212)
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(356, 20)
         Me.Label10.Text = "Group 2 is inverted before it is compared"

@@ -157,11 +157,11 @@ Partial Class frmVGP
         Me.lblMsg = New System.Windows.Forms.Label
         Me.lblMsg.Location = New System.Drawing.Point(12, 306)
         Me.lblMsg.Name = "lblMsg"
-        Me.lblMsg.Size = New System.Drawing.Size(300, 20)
+        Me.lblMsg.Size = New System.Drawing.Size(216, 32)
         Me.lblMsg.Text = ""
         Me.lblMsg.ForeColor = System.Drawing.Color.Red
         Me.Controls.Add(Me.lblMsg)
-        Me.ClientSize = New System.Drawing.Size(240, 336)
+        Me.ClientSize = New System.Drawing.Size(240, 346)
         Me.Name = "frmVGP"
         Me.Text = "Calculate VGP"
     End Sub
