@@ -1438,9 +1438,9 @@ line_50:
 save_zzz:
         FileOpen(1, nf, OpenMode.Output)
         Dim temp As String
-        ' Only 8 characters of the sample name are kept. open_file pads the title so its first
-        ' blank lands at column 9.
-        temp = Left(SAMPLE, 8)
+        ' Only 8 characters of the sample name are kept, right-aligned in columns 1..8, since
+        ' open_file pads the title so its first blank lands at column 9.
+        temp = Right(Space(8) & Left(SAMPLE, 8), 8)
         Print(1, temp)
         Print(1, TAB(11), VB6.Format(rike, "0.0"))
         Print(1, TAB(17), VB6.Format(dip, "0.0"))
@@ -1561,8 +1561,8 @@ no_save1:
 
     End Sub
     ''' <summary>
-    ''' Keeps the text after the last backslash and drops its last four characters. Example:
-    ''' "C:\data\ab12.dat" becomes "ab12". A name without a backslash comes back as Nothing.
+    ''' Keeps the text after the last backslash or slash and drops its last four characters. Example:
+    ''' "C:\data\ab12.dat" becomes "ab12". A name without either comes back as Nothing.
     ''' </summary>
     Sub strip(ByRef Filename As Object)
         Dim period As Object
@@ -1572,7 +1572,7 @@ no_save1:
         temp = UCase(Right(Filename, 3))
         w1 = Len(Filename)
         For w = 1 To w1
-            If Mid(Filename, w, 1) = "\" Then
+            If Mid(Filename, w, 1) = "\" Or Mid(Filename, w, 1) = "/" Then
                 period = w
                 short_name = Mid(Filename, w + 1, w1 - 4 - w)
 
