@@ -13,6 +13,8 @@ Partial Friend Class frmTable
 	Private Sub frmTable_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		' Data already loaded (by another form or by free_import) is shown; otherwise a file is asked for.
 		If datlen > 0 Then
+			Text1.Text = brike
+			Text2.Text = bdip
 			Call show_data()
 		Else
 			Call mnuOpen_Click(mnuOpen, New System.EventArgs())
