@@ -542,28 +542,28 @@ err_fisher:
         Dim bline As String
         Dim w As Object
         Try
-            With CObj(frmMain.Controls("CMDialog1"))
-                .Filter = "Datafiles (*.*)|*.*|"
+            With frmMain.CMDialog1Open
+                .Filter = "Datafiles (*.*)|*.*"
             End With
-            With CObj(frmMain.Controls("CMDialog1"))
-                .Filter = "Datafiles (*.*)|*.*|"
+            With frmMain.CMDialog1Open
+                .Filter = "Datafiles (*.*)|*.*"
             End With
-            With CObj(frmMain.Controls("CMDialog1"))
+            With frmMain.CMDialog1Open
                 .FilterIndex = 1
             End With
-            With CObj(frmMain.Controls("CMDialog1"))
+            With frmMain.CMDialog1Open
                 .FilterIndex = 1
             End With
-            With CObj(frmMain.Controls("CMDialog1"))
+            With frmMain.CMDialog1Open
                 .FileName = "*.*"
             End With
-            With CObj(frmMain.Controls("CMDialog1"))
+            With frmMain.CMDialog1Open
                 .FileName = "*.*"
             End With
-            With CObj(frmMain.Controls("CMDialog1"))
+            With frmMain.CMDialog1Open
                 .ShowDialog()
             End With
-            nf = CObj(frmMain.Controls("CMDialog1")).FileName
+            nf = frmMain.CMDialog1Open.FileName
             co_system = 1
             FileOpen(1, nf, OpenMode.Input)
             For w = 1 To header_lines ' reads the title
@@ -860,7 +860,7 @@ exit_Mcfad:
             bline = Dir(Iapd_Start_Path + "\iapdw.set")
             If bline <> "" Then
 
-                FileOpen(3, bline, OpenMode.Input)
+                FileOpen(3, Iapd_Start_Path + "\iapdw.set", OpenMode.Input)
 
                 Input(3, IP1)
                 Input(3, IP2)
@@ -918,6 +918,7 @@ exit_Mcfad:
         If Form = "2G" Then GoTo open_2G
         If Form = "a" Then GoTo Open_arhus
         If Form = "cal" Then GoTo open_cal ' Caltech FSU Key West South Florida Archives
+        If Form = "f" Then GoTo get_out ' free_import in open_type has read the file
         If Form = "g" Then
             read2g() ' 2G binary files
             GoTo get_out
@@ -1109,7 +1110,7 @@ open_2G:         ' data format for screen -2G Computer
         ' fields and each step takes 9.
         Do
             tabpos = InStr(TITLE, vbTab)
-            tabvalue(ntab) = Trim(Left(TITLE, tabpos))
+            tabvalue(ntab) = Trim(Replace(Left(TITLE, tabpos), vbTab, ""))
             TITLE = Trim(TITLE)
             TITLE = Trim(Right(TITLE, Len(TITLE) - tabpos))
             ntab = ntab + 1
@@ -1130,7 +1131,7 @@ open_2G:         ' data format for screen -2G Computer
             ntab = 1
             Do
                 tabpos = InStr(TITLE, vbTab)
-                tabvalue(ntab) = Trim(Left(TITLE, tabpos))
+                tabvalue(ntab) = Trim(Replace(Left(TITLE, tabpos), vbTab, ""))
                 TITLE = Trim(TITLE)
                 TITLE = Trim(Right(TITLE, Len(TITLE) - tabpos))
                 ntab = ntab + 1
@@ -1438,9 +1439,9 @@ line_50:
 save_zzz:
         FileOpen(1, nf, OpenMode.Output)
         Dim temp As String
-        ' Only 8 characters of the sample name are kept. open_file pads the title so its first
-        ' blank lands at column 9.
-        temp = Left(SAMPLE, 8)
+        ' Only 8 characters of the sample name are kept, right-aligned so that the blank after it
+        ' is column 9, where open_file puts it.
+        temp = Right(Space(8) & Left(SAMPLE, 8), 8)
         Print(1, temp)
         Print(1, TAB(11), VB6.Format(rike, "0.0"))
         Print(1, TAB(17), VB6.Format(dip, "0.0"))
@@ -1562,7 +1563,7 @@ no_save1:
     End Sub
     ''' <summary>
     ''' Keeps the text after the last backslash and drops its last four characters. Example:
-    ''' "C:\data\ab12.dat" becomes "ab12". A name without a backslash comes back as Nothing.
+    ''' "C:\data\ab12.dat" becomes "ab12" ("/" counts as "\"). A name without either is Nothing.
     ''' </summary>
     Sub strip(ByRef Filename As Object)
         Dim period As Object
@@ -1572,7 +1573,7 @@ no_save1:
         temp = UCase(Right(Filename, 3))
         w1 = Len(Filename)
         For w = 1 To w1
-            If Mid(Filename, w, 1) = "\" Then
+            If Mid(Filename, w, 1) = "\" Or Mid(Filename, w, 1) = "/" Then
                 period = w
                 short_name = Mid(Filename, w + 1, w1 - 4 - w)
 
@@ -1789,7 +1790,7 @@ no_save1:
         Dim bline1(100) As String
         Dim w99, skip As Object
         co_system = 1
-        ' Record length 1 together with the one-character RECCON makes each FileGet read a single
+        ' Record length 1 together with a Byte makes each FileGet read a single
         ' byte. icount is Short, so a file longer than 32767 bytes overflows the loop counter.
         FileOpen(1, nf, OpenMode.Random, , , 1)
         Dim last_count As Object
@@ -1798,9 +1799,10 @@ no_save1:
         Dim icount As Short
         For icount = 1 To last_count
             Dim line_in As String
-            FileGet(1, RECCON, icount)
+            Dim byte_in As Byte
+            FileGet(1, byte_in, icount)
 
-            line_in = RECCON.g2
+            line_in = Chr(byte_in)
             bline1(w99) = bline1(w99) + line_in
             ' Any byte below 13 other than 0 ends a line. A carriage return (13) therefore stays
             ' inside the line, while a line feed (10) splits it. bline1 holds lines only up to
