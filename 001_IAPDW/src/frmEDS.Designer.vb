@@ -23,6 +23,14 @@ Partial Class frmEDS
     Public WithEvents Text4 As System.Windows.Forms.TextBox
     Public WithEvents Text5 As System.Windows.Forms.TextBox
     Public WithEvents Text6 As System.Windows.Forms.TextBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents cmdOK As System.Windows.Forms.Button
+    Public WithEvents cmdCancel As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Text1 = New System.Windows.Forms.TextBox
         Me.Text1.Location = New System.Drawing.Point(120, 12)
@@ -54,9 +62,61 @@ Partial Class frmEDS
         Me.Text6.Name = "Text6"
         Me.Text6.Size = New System.Drawing.Size(100, 20)
         Me.Controls.Add(Me.Text6)
-        Me.ClientSize = New System.Drawing.Size(320, 240)
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label1.Location = New System.Drawing.Point(12, 15)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(100, 20)
+        Me.Label1.Text = "Declination"
+        Me.Controls.Add(Me.Label1)
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label2.Location = New System.Drawing.Point(12, 43)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(100, 20)
+        Me.Label2.Text = "Inclination"
+        Me.Controls.Add(Me.Label2)
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label3.Location = New System.Drawing.Point(12, 71)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(100, 20)
+        Me.Label3.Text = "Bedding strike"
+        Me.Controls.Add(Me.Label3)
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label4.Location = New System.Drawing.Point(12, 99)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(100, 20)
+        Me.Label4.Text = "Bedding dip"
+        Me.Controls.Add(Me.Label4)
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label5.Location = New System.Drawing.Point(12, 127)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(100, 20)
+        Me.Label5.Text = "Alfa95"
+        Me.Controls.Add(Me.Label5)
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label6.Location = New System.Drawing.Point(12, 155)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(100, 20)
+        Me.Label6.Text = "Site / limb"
+        Me.Controls.Add(Me.Label6)
+        Me.cmdOK = New System.Windows.Forms.Button
+        Me.cmdOK.Location = New System.Drawing.Point(40, 190)
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOK.Size = New System.Drawing.Size(80, 26)
+        Me.cmdOK.Text = "OK"
+        Me.Controls.Add(Me.cmdOK)
+        Me.cmdCancel = New System.Windows.Forms.Button
+        Me.cmdCancel.Location = New System.Drawing.Point(140, 190)
+        Me.cmdCancel.Name = "cmdCancel"
+        Me.cmdCancel.Size = New System.Drawing.Size(80, 26)
+        Me.cmdCancel.Text = "Cancel"
+        Me.Controls.Add(Me.cmdCancel)
+        Me.AcceptButton = Me.cmdOK
+        Me.ControlBox = False
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.ClientSize = New System.Drawing.Size(250, 230)
         Me.Name = "frmEDS"
-        Me.Text = "frmEDS"
+        Me.Text = "Site Data"
     End Sub
 #End Region
 End Class

@@ -521,8 +521,19 @@ Friend Class FrmStep
 
     End Sub
 
+    ''' <summary>
+    ''' Strike test: fits the sites' declinations against their bedding strikes with
+    ''' linear_Regresssion and shows the slope, intercept and correlation in result.
+    ''' </summary>
     Private Sub strike_dec()
-        'dummy
+        Dim xs(tlen), ys(tlen), R, B, A As Double
+        For i As Integer = 1 To tlen
+            xs(i) = tcstrike(i)
+            ys(i) = tcdec(i)
+        Next
+        linear_Regresssion(tlen, xs, ys, R, B, A)
+        result = "Strike Test: declination = " & VB6.Format(B, "0.000") & " x strike + " & VB6.Format(A, "0.0") & ", r = " & VB6.Format(R, "0.000") & " (N = " & tlen & ")"
+        VB.MsgBox(result, MsgBoxStyle.Information, "Strike Test")
     End Sub
 
     Private Sub Text1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text1.TextChanged
