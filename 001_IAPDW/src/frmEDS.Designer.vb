@@ -99,13 +99,13 @@ Partial Class frmEDS
         Me.Label6.Text = "Site / limb"
         Me.Controls.Add(Me.Label6)
         Me.cmdOK = New System.Windows.Forms.Button
-        Me.cmdOK.Location = New System.Drawing.Point(40, 190)
+        Me.cmdOK.Location = New System.Drawing.Point(40, 180)
         Me.cmdOK.Name = "cmdOK"
         Me.cmdOK.Size = New System.Drawing.Size(80, 26)
         Me.cmdOK.Text = "OK"
         Me.Controls.Add(Me.cmdOK)
         Me.cmdCancel = New System.Windows.Forms.Button
-        Me.cmdCancel.Location = New System.Drawing.Point(140, 190)
+        Me.cmdCancel.Location = New System.Drawing.Point(140, 180)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 26)
         Me.cmdCancel.Text = "Cancel"
@@ -114,7 +114,7 @@ Partial Class frmEDS
         Me.ControlBox = False
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.ClientSize = New System.Drawing.Size(250, 230)
+        Me.ClientSize = New System.Drawing.Size(250, 220)
         Me.Name = "frmEDS"
         Me.Text = "Site Data"
     End Sub

@@ -1057,6 +1057,11 @@ Friend Class FrmStep
         gridy = 1
     End Sub
 
+    ' Mono raises no RowHeaderMouseClick, so a click that lands on a row header is passed on here.
+    Private Sub Grid1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid1.MouseClick
+        If Grid1.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.RowHeader Then Grid1_RowHeaderMouseClick(sender, Nothing)
+    End Sub
+
     Private Sub Frame31_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Frame31.Enter
 
     End Sub

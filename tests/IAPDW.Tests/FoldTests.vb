@@ -1,0 +1,208 @@
+Imports System.Windows.Forms
+
+' Group Statistics > Fold-tests (FrmStep, MCFOLD, frmEDS): the sites of a fold with three limbs
+' (strike, dip, dec, inc, alfa95, site, as a .sbc holds them), magnetized before folding at about
+' 10/50 and tilted with their beds.
+Public Class FoldTests
+
+    Private Shared ReadOnly Sites() As String = {
+        "0,40,321.6,43.9,5.8,S1A", "0,40,328.7,36.8,4.3,S2A", "0,40,329.9,45.7,5.3,S3A",
+        "0,40,311.2,47.8,6.4,S4A", "180,35,38.3,30.3,7.2,S5B", "180,35,45.7,36.2,8.3,S6B",
+        "180,35,35.5,36.6,7.4,S7B", "180,35,45.6,33.6,7,S8B", "90,20,7.1,31.2,8.3,S9C",
+        "90,20,2.7,31.1,8.4,S10C", "90,20,6.4,21.4,6,S11C"}
+
+    ' Sets the arrays as Organize > Open fills them and opens FrmStep, which shows them in its grid.
+    Private Shared Function OpenStep(ByVal rows() As String) As FrmStep
+        IAPDW1.default_Renamed()
+        IAPDW1.student_test()
+        For i As Integer = 1 To rows.Length
+            Dim v() As String = rows(i - 1).Split(","c)
+            tcstrike(i) = CSng(Val(v(0))) : tcdip(i) = CSng(Val(v(1))) : tcdec(i) = CSng(Val(v(2)))
+            tcinc(i) = CSng(Val(v(3))) : tcalfa(i) = CSng(Val(v(4))) : tcsamp(i) = v(5)
+        Next
+        tlen = rows.Length
+        Dim f As New FrmStep
+        f.Show()
+        Return f
+    End Function
+
+    ' Runs a step that opens a modal dialog, and hands each dialog that opens to answer (which
+    ' closes it by default).
+    Private Shared Sub WithDialogs(ByVal run As Action, Optional ByVal answer As Action(Of Form) = Nothing)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If d.Modal AndAlso d.Visible Then If answer Is Nothing Then d.Close() Else answer(d)
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            run()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClassicMcElhinnyUnfoldsInTenStepsAndIsSignificant()
+        Dim f As FrmStep = OpenStep(Sites)
+        f.Command1.PerformClick()
+        Dim table As DataTable = CType(f.DataGridView1.DataSource, DataView).Table
+        Assert.Equal(15, table.Rows.Count) ' 11 sites, MEAN, alfa95, k, R
+        Assert.Equal("321.6/43.9", table.Rows(0)("0%"))
+        Assert.Equal("k", table.Rows(13)("Site_Limb"))
+        Assert.InRange(CDbl(tck(1)), 8.2, 8.6)
+        Assert.InRange(CDbl(tck(11)), 155, 165)
+        Assert.StartsWith("McElhinny Test - SIGNIFICANT", result)
+        Assert.Equal(result, f.Chart1.Title)
+        Assert.Equal(CSng(tck(11)), CSng(f.Chart1.SeriesCollection(0).Elements(10).YValue))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub McFaddenAndJonesFindsThreeLimbsAndTheirStatistic()
+        Dim f As FrmStep = OpenStep(Sites)
+        f.Command2.PerformClick()
+        Assert.Equal(3S, limb)
+        ' kappa and f of all 11 sites at 0 and 100 % unfolding, and F(4, 16) at 95 %.
+        Assert.InRange(CDbl(kappaval(0)), 8.2, 8.6)
+        Assert.InRange(CDbl(kappaval(10)), 155, 165)
+        Assert.InRange(CDbl(fval(0)), 89, 92.5)
+        Assert.InRange(CDbl(fval(10)), 0.8, 1.1)
+        Assert.Equal(3.007, CDbl(fs), 2)
+        Assert.StartsWith("McFadden and Jones Test - SIGNIFICANT", result)
+        Assert.Equal(result, f.Chart1.Title)
+        Assert.True(fold_test)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CriticalFOfTheMcFaddenTestMatchesTables()
+        Assert.Equal(19.0, MCFOLD.f_crit(1, 1), 2)
+        Assert.Equal(9 * (20 ^ (1 / 9) - 1), MCFOLD.f_crit(1, 9), 3) ' F(2, 18), closed form
+        Assert.Equal(3.007, MCFOLD.f_crit(2, 8), 2)
+        Assert.Equal(2.447, MCFOLD.f_crit(4, 10), 2) ' F(8, 20)
+    End Sub
+
+    ' One bedding attitude is one limb: nothing to compare, so Command2 draws nothing. A limb
+    ' per site leaves no degrees of freedom and says so.
+    <Fact>
+    Public Sub McFaddenNeedsTwoLimbsAndMoreSitesThanLimbs()
+        Dim f As FrmStep = OpenStep({"0,40,321.6,43.9,5.8,A", "0,40,328.7,36.8,4.3,B"})
+        f.Command2.PerformClick()
+        Assert.Equal(1S, limb)
+        Assert.Equal(0, f.Chart1.SeriesCollection.Count)
+        f.Close()
+        f = OpenStep({"0,40,321.6,43.9,5.8,A", "180,35,38.3,30.3,7.2,B"})
+        f.Command2.PerformClick()
+        Assert.Equal(2S, limb)
+        Assert.Equal("McFadden and Jones Test - needs more sites than limbs", result)
+        f.Close()
+    End Sub
+
+    ' Plunge 90/10 typed in the boxes turns every site before unfolding: 0 % no longer shows the
+    ' input direction but its plunge-corrected one.
+    <Fact>
+    Public Sub PlungeCorrectsTheSitesBeforeTheTest()
+        Dim f As FrmStep = OpenStep(Sites)
+        f.Text1.Text = "90"
+        f.Text2.Text = "10"
+        f.Command1.PerformClick()
+        Dim d As Object = Nothing, i As Object = Nothing
+        IAPDW1.TECTONIC(tcdec(9), tcinc(9), 90, 10, d, i)
+        Assert.Equal(CDbl(d), XDEC(9, 1), 2)
+        Assert.Equal(CDbl(i), YDEC(9, 1), 2)
+        Assert.InRange(YDEC(9, 1) - tcinc(9), 9.5, 10.5)
+        f.Text2.Text = ""
+        f.Close()
+    End Sub
+
+    ' Edit > Add a data row: frmEDS gets dec, inc, strike, dip, alfa95 and site; OK puts them in
+    ' row tlen + 1 and the grid shows it. Cancel adds nothing.
+    <Fact>
+    Public Sub AddDataRowThroughFrmEDS()
+        Dim f As FrmStep = OpenStep(Sites)
+        WithDialogs(Sub() f.mnuAdd_Click(Nothing, Nothing), Sub(d)
+                                                                Dim e As frmEDS = CType(d, frmEDS)
+                                                                e.Text1.Text = "12.5" : e.Text2.Text = "48" : e.Text3.Text = "90"
+                                                                e.Text4.Text = "20" : e.Text5.Text = "5.5" : e.Text6.Text = "S12C"
+                                                                e.cmdOK.PerformClick()
+                                                            End Sub)
+        Assert.Equal(0S, tcancel)
+        Assert.Equal(12, tlen)
+        Dim grid As DataView = CType(f.Grid1.DataSource, DataView)
+        Assert.Equal(12, grid.Table.Rows.Count)
+        Assert.Equal(12.5F, grid(11)("Dec"))
+        Assert.Equal(90.0F, tcstrike(12))
+        Assert.Equal("S12C", grid(11)("Site/Limb"))
+        WithDialogs(Sub() f.mnuAdd_Click(Nothing, Nothing), Sub(d) CType(d, frmEDS).cmdCancel.PerformClick())
+        Assert.Equal(1S, tcancel)
+        Assert.Equal(12, tlen)
+        f.Close()
+    End Sub
+
+    ' Edit > Invert data row turns the selected row to the other polarity; a grid edit reaches the
+    ' arrays.
+    <Fact>
+    Public Sub InvertRowAndGridEditsReachTheArrays()
+        Dim f As FrmStep = OpenStep(Sites)
+        gridx = 11 : erow = 11 : gridy = 1
+        f.mnuInv_Click(Nothing, Nothing)
+        Assert.Equal(186.4F, tcdec(11), 3)
+        Assert.Equal(-21.4F, tcinc(11), 3)
+        f.Grid1.Rows(0).Cells("Dec").Value = 330.5F
+        Assert.Equal(330.5F, tcdec(1))
+        f.Close()
+    End Sub
+
+    ' Strike Test: declination against strike with linear_Regresssion. Here dec = 0.5 strike + 10.
+    <Fact>
+    Public Sub StrikeTestFitsDeclinationAgainstStrike()
+        Dim f As FrmStep = OpenStep({"0,40,10,40,5,A", "60,40,40,40,5,B", "120,40,70,40,5,C", "180,30,100,40,5,D"})
+        WithDialogs(Sub() f.mnuStrike_Click(Nothing, Nothing))
+        Assert.Equal("Strike Test: declination = 0.500 x strike + 10.0, r = 1.000 (N = 4)", result)
+        f.Close()
+    End Sub
+
+    ' Bedding Poles hands the poles of the beds to Great Circles; its fit (calc_great) finds the
+    ' fold axis, here horizontal N-S, as the pole of their girdle.
+    <Fact>
+    Public Sub BeddingPolesGiveTheFoldAxis()
+        Dim f As FrmStep = OpenStep({"0,20,1,1,5,A", "0,50,1,1,5,B", "180,30,1,1,5,C", "180,70,1,1,5,D"})
+        WithDialogs(Sub() f.mnuPole_Click(Nothing, Nothing))
+        Assert.Equal(4, datlen)
+        Assert.Equal(270.0F, geodec(1))
+        Assert.Equal(70.0F, geoinc(1))
+        Assert.Equal(90.0F, geodec(3))
+        Dim dc As Object = Nothing, ic As Object = Nothing, madp As Object = Nothing
+        PCA.calc_great(1, 4, dc, ic, madp)
+        Assert.InRange(CDbl(ic), 0, 1)
+        Assert.InRange(Math.Abs(Math.Cos(CDbl(dc) * Math.PI / 180)), 0.999, 1)
+        f.Close()
+    End Sub
+
+    ' Stereoplot > 50 % loads the sites unfolded by half into the arrays that Fisher Plus reads.
+    ' It runs on a thread of its own, as FrmFish is not yet built (its own issue): a form that
+    ' fails to load leaves Mono's dialogs on that thread broken.
+    <Fact>
+    Public Sub StereoplotLoadsTheUnfoldedSitesForFisher()
+        Dim th As New Threading.Thread(Sub()
+                                           Dim f As FrmStep = OpenStep(Sites)
+                                           f.Command1.PerformClick()
+                                           Try
+                                               WithDialogs(Sub() f.stereo_unfolding(6))
+                                           Catch ex As ObjectDisposedException
+                                           End Try
+                                           f.Close()
+                                       End Sub)
+        th.SetApartmentState(Threading.ApartmentState.STA)
+        th.Start()
+        th.Join()
+        Assert.Equal(XDEC(5, 6), fDEC(5))
+        Assert.Equal(YDEC(5, 6), fINC(5))
+        Assert.Equal(180.0F, line_strike(5))
+        Assert.Equal("S5B", line_loc(5))
+        Assert.Equal(0.0F, fDEC(12))
+    End Sub
+
+End Class
