@@ -1655,7 +1655,7 @@ no_save1:
         rateperseries = 0
         For w = 81 To 99
             rateperseries = rateperseries + rateofchange
-            ftest(w) = 1.39 + rateperseries
+            ftest(w) = 1.45 + rateperseries
         Next
 
         ' Set after the loops. The 61..79 steps from 1.53 reach 1.454 at entry 79, next to this

@@ -59,6 +59,15 @@ Public Class FoldTests
         f.Close()
     End Sub
 
+    ' The McElhinny test's critical F (equal degrees of freedom, by 2N - 2) falls steadily to 1.39.
+    <Fact>
+    Public Sub McElhinnyFTableFallsSteadily()
+        IAPDW1.student_test()
+        For w As Integer = 2 To 100
+            Assert.True(ftest(w) < ftest(w - 1), "ftest(" & w & ")")
+        Next
+    End Sub
+
     <Fact>
     Public Sub McFaddenAndJonesFindsThreeLimbsAndTheirStatistic()
         Dim f As FrmStep = OpenStep(Sites)
