@@ -114,7 +114,7 @@ Partial Class frmEDS
         Me.ControlBox = False
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.ClientSize = New System.Drawing.Size(250, 220)
+        Me.ClientSize = New System.Drawing.Size(250, 240)
         Me.Name = "frmEDS"
         Me.Text = "Site Data"
     End Sub
