@@ -189,7 +189,7 @@ Y_PLOT(III) = THETA_NP
 Next III
 
 ' The first line holds the count, then one declination-inclination pair follows per line.
-FileOpen(1, "c:\iapd2014\fdata.dat", OpenMode.Output)
+FileOpen(1, Iapd_Start_Path & "\fdata.dat", OpenMode.Output)
 PrintLine(1, INTER_1)
 For i = 1 To INTER_1
 PrintLine(1, fDEC(i), fINC(i))
@@ -198,9 +198,9 @@ FileClose(1)
 
 Dim JOBB As Long
     ' Shell waits for QQ.exe to exit, so QQ.dat is read only after it has been written.
-    JOBB = Shell("c:\iapd2014\QQ.exe", AppWinStyle.MinimizedFocus, True)
+    JOBB = Shell(Iapd_Start_Path & "\QQ.exe", AppWinStyle.MinimizedFocus, True)
 
-FileOpen(1, "c:\iapd2014\QQ.dat", OpenMode.Input)
+FileOpen(1, Iapd_Start_Path & "\QQ.dat", OpenMode.Input)
  text_temp = LineInput(1)
 temp_qq = LineInput(1)
 

@@ -333,7 +333,7 @@ Partial Friend Class FrmFish
     End Sub
 
     Private Sub WriteTwovariablePlotToPDFvectorFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteTwovariablePlotToPDFvectorFileToolStripMenuItem.Click
-        SaveDotNetcharting(Chart1, "CoVPlot")
+        SaveDotNetcharting(Chart3, "CoVPlot")
     End Sub
 
     Private Sub SwitchDipTOPlungeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SwitchDipTOPlungeToolStripMenuItem.Click
