@@ -62,7 +62,7 @@ Partial Friend Class FrmFish
 			nam_def.Title = "Save Fisher Mean"
 			
 			nam_def.Filter = "Supported Formats|*.gsl|Datafile (*.gsl)|*.gsl"
-			nam_def.CheckFileExists = True
+			nam_def.CheckFileExists = False
 			nam_def.FilterIndex = 1
 			
 			fishname = Text15.Text

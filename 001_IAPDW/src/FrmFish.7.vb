@@ -257,6 +257,11 @@ Partial Friend Class FrmFish
 
     End Sub
 
+    Private Sub grid1_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grid1.SelectionChanged
+        ' Mono raises no RowHeaderMouseClick, so rows selected by their headers set gridx here too.
+        If grid1.SelectedRows.Count > 0 Then grid1_RowHeaderMouseClick(sender, Nothing)
+    End Sub
+
     Private Sub mnuadd_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 

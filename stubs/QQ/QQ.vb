@@ -12,7 +12,9 @@ Option Explicit On
 
 Module QQ
     Sub Main()
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        ' The folder of this program; the caller names it with "\" (as on Windows), also under Mono.
+        Dim self As String = Reflection.Assembly.GetExecutingAssembly().Location
+        Dim folder As String = IO.Path.GetDirectoryName(self.Replace("\"c, IO.Path.DirectorySeparatorChar))
         Dim lines() As String = IO.File.ReadAllLines(IO.Path.Combine(folder, "fdata.dat"))
         Dim n As Integer = CInt(Val(lines(0)))
         Dim dec(n - 1), inc(n - 1) As Double
