@@ -273,6 +273,10 @@ Partial Friend Class FrmFish
     End Sub
     Private Sub grid1_RowsRemoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles grid1.RowsRemoved
 
+        ' Mono also removes rows itself when it rebinds: all rows while reload_grid (grid hidden)
+        ' sets the new view, the new-row line when the form is shown again. Those are no user's
+        ' deletions, and the old view would overwrite the arrays just loaded.
+        If Not grid1.Visible OrElse e.RowIndex >= grid1.Rows.Count Then Exit Sub
         UpdateArray(DV)
         calc_draw()
 
