@@ -304,7 +304,7 @@ Partial Friend Class FrmFish
 		Me.CheckBox1.Location = New System.Drawing.Point(6, 74)
 		Me.CheckBox1.Size = New System.Drawing.Size(215, 22)
 		Me.CheckBox1.Name = "CheckBox1"
-		Me.CheckBox1.Text = "Fisher distribution test, cone alfa95"
+		Me.CheckBox1.Text = "Fisher test, cone alfa95"
 		Me.TextBox3.Location = New System.Drawing.Point(222, 74)
 		Me.TextBox3.Size = New System.Drawing.Size(40, 20)
 		Me.TextBox3.Name = "TextBox3"
