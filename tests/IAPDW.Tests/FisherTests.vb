@@ -76,7 +76,7 @@ Public Class FisherTests
 
     ' Invert turns the rows picked by their headers (gridx..erow) to the antipode; 180 goes to 360.
     <Fact>
-    Public Sub InvertTurnsTheSelectedRowsAndRedraws()
+    Public Sub InvertTurnsTheSelectedRowsAndSortOrdersThem()
         SetRows(New Object(,) {{"A", "C", 10, 40, 2, ""}, {"A", "C", 180, 30, 2, ""}, {"A", "C", 200, -45, 2, ""}})
         Dim f As FrmFish = ShownForm()
         Try
@@ -86,6 +86,11 @@ Public Class FisherTests
             Assert.Equal(360.0F, IAPDW1.fDEC(2)) : Assert.Equal(-30.0F, IAPDW1.fINC(2))
             Assert.Equal(20.0F, IAPDW1.fDEC(3)) : Assert.Equal(45.0F, IAPDW1.fINC(3))
             Assert.Equal("3", f.Text3.Text)
+            ' Sort orders the rows by sample name, the directions going with them.
+            IAPDW1.samp(1) = "C" : IAPDW1.samp(3) = "A"
+            f.mnuSort.PerformClick()
+            Assert.Equal({"A", "C", "S2"}, {IAPDW1.samp(1), IAPDW1.samp(2), IAPDW1.samp(3)})
+            Assert.Equal(20.0F, IAPDW1.fDEC(1))
         Finally
             f.Dispose()
         End Try
