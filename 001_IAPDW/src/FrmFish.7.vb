@@ -257,6 +257,11 @@ Partial Friend Class FrmFish
 
     End Sub
 
+    Private Sub grid1_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grid1.SelectionChanged
+        ' Mono raises no RowHeaderMouseClick, so rows selected by their headers set gridx here too.
+        If grid1.SelectedRows.Count > 0 Then grid1_RowHeaderMouseClick(sender, Nothing)
+    End Sub
+
     Private Sub mnuadd_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 
@@ -268,6 +273,10 @@ Partial Friend Class FrmFish
     End Sub
     Private Sub grid1_RowsRemoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles grid1.RowsRemoved
 
+        ' Mono also removes rows itself when it rebinds: all rows while reload_grid (grid hidden)
+        ' sets the new view, the new-row line when the form is shown again. Those are no user's
+        ' deletions, and the old view would overwrite the arrays just loaded.
+        If Not grid1.Visible OrElse e.RowIndex >= grid1.Rows.Count Then Exit Sub
         UpdateArray(DV)
         calc_draw()
 
@@ -333,7 +342,7 @@ Partial Friend Class FrmFish
     End Sub
 
     Private Sub WriteTwovariablePlotToPDFvectorFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteTwovariablePlotToPDFvectorFileToolStripMenuItem.Click
-        SaveDotNetcharting(Chart1, "CoVPlot")
+        SaveDotNetcharting(Chart3, "CoVPlot")
     End Sub
 
     Private Sub SwitchDipTOPlungeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SwitchDipTOPlungeToolStripMenuItem.Click
