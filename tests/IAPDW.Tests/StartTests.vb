@@ -1,0 +1,46 @@
+Imports System.Windows.Forms
+
+' The start: frmMain, the program's main form, opens with its menus, and every menu item opens
+' its window without an exception.
+Public Class StartTests
+
+    <Fact>
+    Public Sub MainWindowOpensEveryMenuWindow()
+        Dim main As frmMain = Global.IAPDW.My.MyProject.Forms.frmMain
+        main.Show()
+        Assert.StartsWith("IAPD - Interactive Analysis of Paleomagnetic Data (2014)", main.Text)
+        Dim names As New List(Of String)
+        For Each top As ToolStripMenuItem In main.MainMenu1.Items
+            names.Add(top.Text.Replace("&", ""))
+        Next
+        Assert.Equal({"Organize", "Rapid Display", "Demagnetization Data", "Group Statistics", "Utilities"}, names.ToArray())
+
+        ' Each window that opens (and any file dialog or message it shows) is closed again.
+        Dim opened As New List(Of String)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If d.Modal AndAlso d.Visible Then opened.Add(d.Name) : d.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            For Each top As ToolStripMenuItem In main.MainMenu1.Items
+                Dim items = top.DropDownItems.OfType(Of ToolStripMenuItem)().ToList()
+                If items.Count = 0 Then items.Add(top)
+                For Each item As ToolStripMenuItem In items
+                    If item Is main._mnuFileitem_8 Then Continue For ' Exit ends the program
+                    item.PerformClick()
+                Next
+            Next
+        Finally
+            t.Stop()
+        End Try
+        For Each name As String In {"FrmForm", "Form1", "FrmSpool", "frmTable", "frmZij", "frmGreat", "FrmFish", "FrmStep",
+                                    "frmVGP", "frmPal", "frmBed", "frmRev", "FRMAGES", "FrmSun"}
+            Assert.Contains(name, opened)
+        Next
+        main.Close()
+    End Sub
+
+End Class
