@@ -555,6 +555,25 @@ Friend Class frmZij
         grid1.DataSource = dtv
 
         grid1.Visible = True
+        ' The planes table is built the same way from ctell (the pole of each plane).
+        Dim dt2 As New System.Data.DataTable()
+        dt2.Columns.Add("From", GetType(String))
+        dt2.Columns.Add("To", GetType(String))
+        dt2.Columns.Add("DECL", GetType(String))
+        dt2.Columns.Add("INCL", GetType(String))
+        dt2.Columns.Add("MAD", GetType(String))
+        dt2.Columns.Add("N", GetType(Integer))
+        For t = 1 To cplanes - 1
+            dr = dt2.NewRow()
+            dr.Item("From") = Trim(Str(ctell(1, t))) & "/" & Str(ctell(10, t))
+            dr.Item("To") = Trim(Str(ctell(2, t))) & "/" & Str(ctell(11, t))
+            dr.Item("DECL") = Trim(Str(CDbl(VB6.Format(ctell(3, t), ".0"))))
+            dr.Item("INCL") = Trim(Str(CDbl(VB6.Format(ctell(4, t), ".0"))))
+            dr.Item("MAD") = Trim(Str(CDbl(VB6.Format(ctell(6, t), ".0"))))
+            dr.Item("N") = ctell(11, t) - ctell(10, t) + 1
+            dt2.Rows.Add(dr)
+        Next t
+        grid2.DataSource = New DataView(dt2)
         '     //////////////////////////////////////////////////////////////
     End Sub
 
@@ -689,7 +708,7 @@ Friend Class frmZij
     Private Sub WriteToLnf(ByRef LABEL As Object)
         '        /////////////////////////////////////////////////////////////
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        FileOpen(1, "line.inn", OpenMode.Output)
+        FileOpen(1, Iapd_Start_Path & "\line.inn", OpenMode.Output)
         PrintLine(1, LABEL)
         PrintLine(1, lnfrho)
         PrintLine(1, lnfRADTOL)
@@ -720,10 +739,10 @@ Friend Class frmZij
         FileClose(1)
         Dim File As String
         Dim Dummy As Long
-        File = Dir("lnf.txt")
+        File = Dir(Iapd_Start_Path & "\lnf.txt")
         ' The old lnf.txt is deleted first so that a stale result cannot be read after a failed
         ' run.
-        If File <> "" Then Kill("lnf.txt")
+        If File <> "" Then Kill(Iapd_Start_Path & "\lnf.txt")
         ' Shell with Wait True blocks this window until iapdlnf32.exe exits.
         Dummy = Shell(Iapd_Start_Path & "\iapdlnf32.exe", AppWinStyle.MinimizedFocus, True)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
