@@ -264,14 +264,12 @@
         Me.grid2.AllowUserToAddRows = False
         Me.grid2.AllowUserToDeleteRows = False
         Me.grid2.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.grid2.Enabled = False
         Me.grid2.Location = New System.Drawing.Point(14, 401)
         Me.grid2.Name = "grid2"
         Me.grid2.ReadOnly = True
         Me.grid2.RowTemplate.Height = 24
         Me.grid2.Size = New System.Drawing.Size(305, 75)
         Me.grid2.TabIndex = 46
-        Me.grid2.Visible = False
         '
         'grid1
         '
@@ -312,7 +310,6 @@
         Me.Command12.TabIndex = 43
         Me.Command12.Text = "Save Planes"
         Me.Command12.UseVisualStyleBackColor = False
-        Me.Command12.Visible = False
         '
         'Command11
         '
@@ -410,7 +407,6 @@
         Me.Command8.TabIndex = 31
         Me.Command8.Text = "Delete"
         Me.Command8.UseVisualStyleBackColor = False
-        Me.Command8.Visible = False
         '
         'Frame6
         '
@@ -433,7 +429,6 @@
         Me.Frame6.TabIndex = 20
         Me.Frame6.TabStop = False
         Me.Frame6.Text = "LINEFIND Auto"
-        Me.Frame6.Visible = False
         '
         'Command1
         '
@@ -712,7 +707,6 @@
         Me.Label1.Size = New System.Drawing.Size(57, 17)
         Me.Label1.TabIndex = 32
         Me.Label1.Text = "Planes"
-        Me.Label1.Visible = False
         '
         'Frame1
         '

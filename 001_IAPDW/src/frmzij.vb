@@ -888,6 +888,12 @@ Friend Class frmZij
         gridy = 1
     End Sub
 
+    ' Mono raises no RowHeaderMouseClick; a click on a row header comes there only as MouseClick.
+    Private Sub grid_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grid1.MouseClick, grid2.MouseClick
+        If sender.HitTest(e.X, e.Y).Type <> DataGridViewHitTestType.RowHeader Then Exit Sub
+        If sender Is grid1 Then grid1_RowHeaderMouseClick(sender, Nothing) Else grid2_RowHeaderMouseClick(sender, Nothing)
+    End Sub
+
     Private Sub Frame1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Frame1.Enter
 
     End Sub

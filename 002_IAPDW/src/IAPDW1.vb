@@ -1572,7 +1572,7 @@ no_save1:
         temp = UCase(Right(Filename, 3))
         w1 = Len(Filename)
         For w = 1 To w1
-            If Mid(Filename, w, 1) = "\" Then
+            If Mid(Filename, w, 1) = "\" Or Mid(Filename, w, 1) = "/" Then
                 period = w
                 short_name = Mid(Filename, w + 1, w1 - 4 - w)
 

@@ -33,7 +33,8 @@ Module LineFind
 
     Function Main() As Integer
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        ' frmZij names this program with a backslash before its name, which Mono keeps in the path.
+        Dim folder As String = Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location.Replace("\"c, Path.DirectorySeparatorChar))
         Dim v As New List(Of Double)
         For Each s As String In File.ReadAllLines(Path.Combine(folder, "line.inn"))
             For Each w As String In s.Split(New Char() {" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
