@@ -26,6 +26,8 @@ Partial Module Module1
         radius_min = 9000
         d = 8500
 
+        ' The net is drawn anew, so the sample opened before does not stay under it.
+        mdraw.Clear()
         'Define canvas size
         mdraw.PicWidth = 10000
         mdraw.PicHeight = 10000

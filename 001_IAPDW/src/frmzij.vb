@@ -387,6 +387,10 @@ Friend Class frmZij
                         Atell(4, lim) = Atell(4, lim + 1)
                         Atell(5, lim) = Atell(5, lim + 1)
                         Atell(6, lim) = Atell(6, lim + 1)
+                        ' LINEFIND's fitted ends, which lnf_fit draws, move with their line.
+                        xtell(1, lim) = xtell(1, lim + 1) : xtell(2, lim) = xtell(2, lim + 1)
+                        ytell(1, lim) = ytell(1, lim + 1) : ytell(2, lim) = ytell(2, lim + 1)
+                        ztell(1, lim) = ztell(1, lim + 1) : ztell(2, lim) = ztell(2, lim + 1)
                     End If
                 Next lim
                 TELL = TELL - 1
