@@ -6,18 +6,18 @@
 ' then one row per step (step, intensity, dec, inc, asd), ended by step 99999.
 '
 ' The demagnetization path is cut into segments, each starting at the step where the one before
-' ended. A segment is taken as far as its steps fit one line by principal components: the
-' squared distances from the line, each over the step's error (intensity x sin of its angular
-' error; inasd: 1 asd, 2 sqrt(asd), 3 sqrt(asd / nt), 4 one degree), must average no more than
-' rho^2 (iwt: 0 the segment's mean error, 1 each step's error, 2 also weights the fit by it),
-' and, with four steps or more, the lines through its two halves may not differ by more than
-' critl x twice the mean angular error (curvature). klin = 1 asks the first step to be the
-' strongest. The line that ends at the last point goes through the origin when ianch = 1, and
-' incl0 = 1 adds the origin as a last point (labelled last step + 9000, as frmZij's PCA does).
-' An end step more than spcon errors off its line is left to the next segment (backtracking).
-' The steps are also fitted to a great circle (a plane through the origin), taken as far as
-' their directions spread and their angles off it keep the same rho test and critp curvature
-' test; the segment is a plane when that reaches two steps or more further than the line.
+' ended. A segment is taken as far as its steps fit one line by principal components: each
+' step's distance from the line may be no more than rho times its error (intensity x sin of its
+' angular error; inasd: 1 asd, 2 sqrt(asd), 3 sqrt(asd / nt), 4 one degree; iwt: 0 the
+' segment's mean error, 1 each step's error, 2 also weights the fit by it), and, with four steps
+' or more, the lines through its two halves may not differ by more than critl x twice the mean
+' angular error (curvature). klin = 1 asks the first step to be the strongest. The line that
+' ends at the last point goes through the origin when ianch = 1, and incl0 = 1 adds the origin
+' as a last point (labelled last step + 9000, as frmZij's PCA does). An end step more than spcon
+' errors off its line is left to the next segment (backtracking). The steps are also fitted to a
+' great circle (a plane through the origin), taken as far as their directions spread and keep
+' within rho angular errors of it, with the critp curvature test; the segment is a plane when
+' that reaches two steps or more further than the line.
 ' Lines with an a95 over radtol are left out. When no plane and no line of three steps or more is
 ' found, rho grows by the factor rinc, up to ntry times.
 Option Strict Off
@@ -117,7 +117,7 @@ Module LineFind
 
     Function IsLine(ByVal a As Integer, ByVal b As Integer) As Boolean
         Dim u(2), ctr(2), u2(2), a95 As Double
-        If LineFit(a, b, ianch = 1 And b = n, u, ctr, a95) > rho * rho Then Return False
+        If LineFit(a, b, ianch = 1 And b = n, u, ctr, a95) > rho Then Return False
         If klin = 1 Then
             For i As Integer = a + 1 To b
                 If Norm(i) > Norm(a) Then Return False
@@ -132,7 +132,7 @@ Module LineFind
 
     Function IsPlane(ByVal a As Integer, ByVal b As Integer) As Boolean
         Dim pole(2), pole2(2), mad As Double
-        If PlaneFit(a, b, pole, mad) > rho * rho Then Return False
+        If PlaneFit(a, b, pole, mad) > rho Then Return False
         If b - a < 3 Then Return True
         Dim m As Integer = (a + b) \ 2
         PlaneFit(a, m, pole, mad)
@@ -166,8 +166,8 @@ Module LineFind
     End Function
 
     ' Fits a line to the points a..b: direction u (from the first point towards the last one's
-    ' opposite, as the demagnetization removes it), centre ctr and a95; returns the mean squared
-    ' normalised distance.
+    ' opposite, as the demagnetization removes it), centre ctr and a95; returns the largest
+    ' distance of a point from it over the point's error.
     Function LineFit(ByVal a As Integer, ByVal b As Integer, ByVal anchored As Boolean, ByRef u() As Double, ByRef ctr() As Double, ByRef a95 As Double) As Double
         Dim w, sw As Double, M(2, 2), lam(2), vec(2, 2) As Double
         ReDim ctr(2)
@@ -193,13 +193,14 @@ Module LineFind
         a95 = If(lam(0) > 0, Math.Atan(2.45 * Math.Sqrt(Math.Max(lam(1) + lam(2), 0) / (2 * dof * lam(0)))) / RAD, 0)
         Dim T As Double = 0, mean As Double = MeanSig(a, b)
         For i As Integer = a To b
-            T += (Dist(i, u, ctr) / If(iwt = 0, mean, sig(i))) ^ 2
+            T = Math.Max(T, Dist(i, u, ctr) / If(iwt = 0, mean, sig(i)))
         Next
-        Return T / dof
+        Return T
     End Function
 
     ' Fits a great circle to the directions of the points a..b (the origin left out): pole with a
-    ' positive inclination, mad; returns the mean squared normalised angle off the circle.
+    ' positive inclination, mad; returns the largest angle of a point off the circle over the
+    ' point's angular error.
     Function PlaneFit(ByVal a As Integer, ByVal b As Integer, ByRef pole() As Double, ByRef mad As Double) As Double
         Dim M(2, 2), lam(2), vec(2, 2), w As Double, cnt As Integer
         For i As Integer = a To b
@@ -221,9 +222,9 @@ Module LineFind
             If Norm(i) = 0 Then Continue For
             Dim dot As Double = 0
             For j As Integer = 0 To 2 : dot += P(i, j) * pole(j) / Norm(i) : Next
-            T += (Math.Asin(Math.Min(1, Math.Abs(dot))) / RAD / If(iwt = 0, mean, sd(i))) ^ 2
+            T = Math.Max(T, Math.Asin(Math.Min(1, Math.Abs(dot))) / RAD / If(iwt = 0, mean, sd(i)))
         Next
-        Return T / Math.Max(cnt - 2, 1)
+        Return T
     End Function
 
     Function Weight(ByVal i As Integer) As Double
