@@ -387,6 +387,10 @@ Friend Class frmZij
                         Atell(4, lim) = Atell(4, lim + 1)
                         Atell(5, lim) = Atell(5, lim + 1)
                         Atell(6, lim) = Atell(6, lim + 1)
+                        ' LINEFIND's fitted ends, which lnf_fit draws, move with their line.
+                        xtell(1, lim) = xtell(1, lim + 1) : xtell(2, lim) = xtell(2, lim + 1)
+                        ytell(1, lim) = ytell(1, lim + 1) : ytell(2, lim) = ytell(2, lim + 1)
+                        ztell(1, lim) = ztell(1, lim + 1) : ztell(2, lim) = ztell(2, lim + 1)
                     End If
                 Next lim
                 TELL = TELL - 1
@@ -555,6 +559,25 @@ Friend Class frmZij
         grid1.DataSource = dtv
 
         grid1.Visible = True
+        ' The planes table is built the same way from ctell (the pole of each plane).
+        Dim dt2 As New System.Data.DataTable()
+        dt2.Columns.Add("From", GetType(String))
+        dt2.Columns.Add("To", GetType(String))
+        dt2.Columns.Add("DECL", GetType(String))
+        dt2.Columns.Add("INCL", GetType(String))
+        dt2.Columns.Add("MAD", GetType(String))
+        dt2.Columns.Add("N", GetType(Integer))
+        For t = 1 To cplanes - 1
+            dr = dt2.NewRow()
+            dr.Item("From") = Trim(Str(ctell(1, t))) & "/" & Str(ctell(10, t))
+            dr.Item("To") = Trim(Str(ctell(2, t))) & "/" & Str(ctell(11, t))
+            dr.Item("DECL") = Trim(Str(CDbl(VB6.Format(ctell(3, t), ".0"))))
+            dr.Item("INCL") = Trim(Str(CDbl(VB6.Format(ctell(4, t), ".0"))))
+            dr.Item("MAD") = Trim(Str(CDbl(VB6.Format(ctell(6, t), ".0"))))
+            dr.Item("N") = ctell(11, t) - ctell(10, t) + 1
+            dt2.Rows.Add(dr)
+        Next t
+        grid2.DataSource = New DataView(dt2)
         '     //////////////////////////////////////////////////////////////
     End Sub
 
@@ -689,7 +712,7 @@ Friend Class frmZij
     Private Sub WriteToLnf(ByRef LABEL As Object)
         '        /////////////////////////////////////////////////////////////
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        FileOpen(1, "line.inn", OpenMode.Output)
+        FileOpen(1, Iapd_Start_Path & "\line.inn", OpenMode.Output)
         PrintLine(1, LABEL)
         PrintLine(1, lnfrho)
         PrintLine(1, lnfRADTOL)
@@ -720,10 +743,10 @@ Friend Class frmZij
         FileClose(1)
         Dim File As String
         Dim Dummy As Long
-        File = Dir("lnf.txt")
+        File = Dir(Iapd_Start_Path & "\lnf.txt")
         ' The old lnf.txt is deleted first so that a stale result cannot be read after a failed
         ' run.
-        If File <> "" Then Kill("lnf.txt")
+        If File <> "" Then Kill(Iapd_Start_Path & "\lnf.txt")
         ' Shell with Wait True blocks this window until iapdlnf32.exe exits.
         Dummy = Shell(Iapd_Start_Path & "\iapdlnf32.exe", AppWinStyle.MinimizedFocus, True)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -867,6 +890,12 @@ Friend Class frmZij
         erow = RowSelected
         If (RowNumbers = 1) Then : gridx = RowSelected : Else : gridx = RowSelected - RowNumbers + 1 : End If
         gridy = 1
+    End Sub
+
+    ' Mono raises no RowHeaderMouseClick; a click on a row header comes there only as MouseClick.
+    Private Sub grid_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grid1.MouseClick, grid2.MouseClick
+        If sender.HitTest(e.X, e.Y).Type <> DataGridViewHitTestType.RowHeader Then Exit Sub
+        If sender Is grid1 Then grid1_RowHeaderMouseClick(sender, Nothing) Else grid2_RowHeaderMouseClick(sender, Nothing)
     End Sub
 
     Private Sub Frame1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Frame1.Enter
