@@ -6,6 +6,8 @@ Public Class StartTests
 
     <Fact>
     Public Sub MainWindowOpensEveryMenuWindow()
+        IAPDW1.tlen = 0 ' no fold-test sites and no sample loaded, as at a start
+        IAPDW1.datlen = 0
         Dim main As frmMain = Global.IAPDW.My.MyProject.Forms.frmMain
         main.Show()
         Assert.StartsWith("IAPD - Interactive Analysis of Paleomagnetic Data (2014)", main.Text)
@@ -16,7 +18,9 @@ Public Class StartTests
         Assert.Equal({"Organize", "Rapid Display", "Demagnetization Data", "Group Statistics", "Utilities"}, names.ToArray())
 
         ' Each window that opens (and any file dialog or message it shows) is closed again.
-        Dim opened As New List(Of String)
+        Dim opened As New List(Of String), errors As New List(Of String)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception.ToString())
+        AddHandler Application.ThreadException, onError
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
@@ -35,7 +39,9 @@ Public Class StartTests
             Next
         Finally
             t.Stop()
+            RemoveHandler Application.ThreadException, onError
         End Try
+        Assert.True(errors.Count = 0, String.Join(vbLf, errors))
         For Each name As String In {"FrmForm", "Form1", "FrmSpool", "frmTable", "frmZij", "frmGreat", "FrmFish", "FrmStep",
                                     "frmVGP", "frmPal", "frmBed", "frmRev", "FRMAGES", "FrmSun"}
             Assert.Contains(name, opened)
