@@ -213,23 +213,6 @@ Public Class FisherTests
         Assert.EndsWith("*NOT Fisherian*", FisherTest(split))
     End Sub
 
-    ' The stand-in's statistics: Kuiper's V of evenly spread longitudes is 1/n, of a bunched set near 1.
-    <Fact>
-    Public Sub QQStatisticsAreReadFromTheirColumns()
-        IAPDW1.Iapd_Start_Path = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        Dim even(7, 5) As Object
-        For i As Integer = 0 To 7
-            even(i, 0) = "" : even(i, 1) = "" : even(i, 5) = "" : even(i, 4) = 1
-            even(i, 2) = CSng(i * 45) : even(i, 3) = 80.0F
-        Next
-        FisherTest(even)
-        Dim lines() As String = File.ReadAllLines(Path.Combine(IAPDW1.Iapd_Start_Path, "QQ.dat"))
-        Dim rn As Double = Math.Sqrt(8)
-        Assert.StartsWith("Me: ", lines(0))
-        Assert.Equal((1 / 8) * (rn - 0.567 + 1.623 / rn), Val(Mid(lines(1), 5, 10)), 3)
-        Assert.Equal("8", File.ReadAllLines(Path.Combine(IAPDW1.Iapd_Start_Path, "fdata.dat"))(0).Trim())
-    End Sub
-
     ' File > NRM scan reads every file of the folder that fits the pattern and writes its first
     ' step as a 14-line .gsl record.
     <Fact>

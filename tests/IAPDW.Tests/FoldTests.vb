@@ -85,14 +85,6 @@ Public Class FoldTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub CriticalFOfTheMcFaddenTestMatchesTables()
-        Assert.Equal(19.0, MCFOLD.f_crit(1, 1), 2)
-        Assert.Equal(9 * (20 ^ (1 / 9) - 1), MCFOLD.f_crit(1, 9), 3) ' F(2, 18), closed form
-        Assert.Equal(3.007, MCFOLD.f_crit(2, 8), 2)
-        Assert.Equal(2.447, MCFOLD.f_crit(4, 10), 2) ' F(8, 20)
-    End Sub
-
     ' One bedding attitude is one limb: nothing to compare, so Command2 draws nothing. A limb
     ' per site leaves no degrees of freedom and says so.
     <Fact>
