@@ -21,24 +21,19 @@ Public Class StartTests
         Dim opened As New List(Of String), errors As New List(Of String)
         Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception.ToString())
         AddHandler Application.ThreadException, onError
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If d.Modal AndAlso d.Visible Then opened.Add(d.Name) : d.Close()
-                               Next
-                           End Sub
-        t.Start()
         Try
             For Each top As ToolStripMenuItem In main.MainMenu1.Items
                 Dim items = top.DropDownItems.OfType(Of ToolStripMenuItem)().ToList()
                 If items.Count = 0 Then items.Add(top)
                 For Each item As ToolStripMenuItem In items
                     If item Is main._mnuFileitem_8 Then Continue For ' Exit ends the program
-                    item.PerformClick()
+                    WithDialogs(AddressOf item.PerformClick, Sub(d)
+                                                                 opened.Add(d.Name)
+                                                                 d.Close()
+                                                             End Sub)
                 Next
             Next
         Finally
-            t.Stop()
             RemoveHandler Application.ThreadException, onError
         End Try
         Assert.True(errors.Count = 0, String.Join(vbLf, errors))
