@@ -66,8 +66,8 @@ Partial Friend Class FrmFish
             Dim lFlen = Len(Trim$(filename_iap))
             For k = lFlen To 1 Step -1
                 ' InStr searches from k onward, and k counts down from the end. So the first
-                ' non-zero hit comes when k equals the position of the last backslash.
-                Dim p = InStr(k, filename_iap, "\")
+                ' non-zero hit comes when k equals the position of the last backslash or slash.
+                Dim p = InStr(k, Replace(filename_iap, "/", "\"), "\")
                 If p <> 0 Then
                     ' Mid starts after the last backslash and drops the last four characters,
                     ' which removes ".gsl". For example, "C:\d\ab.gsl" has length 11 and its last

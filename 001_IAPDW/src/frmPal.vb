@@ -17,8 +17,8 @@ Partial Friend Class frmPal
 		Text3.Text = Format(pl, "0.0")
 		If Trim(Text2.Text) = "" Then Exit Sub
 		a95 = Val(Text2.Text)
-		pallat(ic - a95, low)
-		pallat(ic + a95, high)
+		pallat(Math.Max(ic - a95, -90), low)
+		pallat(Math.Min(ic + a95, 90), high)
 		Text4.Text = Format(low, "0.0")
 		Text5.Text = Format(high, "0.0")
 	End Sub

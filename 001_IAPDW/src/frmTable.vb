@@ -31,6 +31,7 @@ Partial Friend Class frmTable
 				Text2.Text = bdip
 			End If
 		Catch
+			FileClose()
 		End Try
 		Call show_data()
 	End Sub

@@ -528,8 +528,8 @@ Friend Class FrmStep
     Private Sub strike_dec()
         Dim xs(tlen), ys(tlen), R, B, A As Double
         For i As Integer = 1 To tlen
-            xs(i) = tcstrike(i)
-            ys(i) = tcdec(i)
+            xs(i) = tcstrike(i) - 360 * Math.Round((tcstrike(i) - tcstrike(1)) / 360)
+            ys(i) = tcdec(i) - 360 * Math.Round((tcdec(i) - tcdec(1)) / 360)
         Next
         linear_Regresssion(tlen, xs, ys, R, B, A)
         result = "Strike Test: declination = " & VB6.Format(B, "0.000") & " x strike + " & VB6.Format(A, "0.0") & ", r = " & VB6.Format(R, "0.000") & " (N = " & tlen & ")"
@@ -617,7 +617,6 @@ Friend Class FrmStep
 
         DataGridView1.DataSource = table
         DV = New DataView(table)
-        DataGridView1.DataSource = DV
 
         ' Converts percentages to fractions. Callers pass literals, so dividing these ByRef
         ' arguments changes no caller variable.
@@ -846,6 +845,7 @@ Friend Class FrmStep
             .Rows.Add(drNewRow)
         Next ant
         End With
+        DataGridView1.DataSource = DV
         ' Degrees of freedom for the F table is 2N - 2, so 5 sites give 8. It is capped at 100 so
         ' it never indexes ftest past 100.
         datlen = tlen * 2 - 2

@@ -188,7 +188,7 @@ Friend Class frmZij
             If linefind = 0 Then comm = "LINE(PCA)"
 
             comp = "?"
-			Dim a As Object = Text4.Text
+			IAPDW1.location = Text4.Text
 			' Bedding is read from the text boxes at save time, so edits made since loading are
 			' included.
 			bed_strike = Val(Text5.Text)
@@ -206,7 +206,7 @@ Friend Class frmZij
 		If cplanes > 1 Then
             comm = "PLANE"
             comp = "?"
-            Dim a As Object = Text4.Text
+            IAPDW1.location = Text4.Text
             bed_strike = Val(Text5.Text)
             bed_dip = Val(Text6.Text)
             save_planes()

@@ -1761,6 +1761,8 @@ no_save1:
 
         If L < 0 Then
             L = 360 + L
+        ElseIf L >= 360 Then
+            L = L - 360
         End If
         ' The half-axes are returned as sizes.
         dp = Math.Abs(dp)

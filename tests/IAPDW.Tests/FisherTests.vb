@@ -86,11 +86,14 @@ Public Class FisherTests
             Assert.Equal(360.0F, IAPDW1.fDEC(2)) : Assert.Equal(-30.0F, IAPDW1.fINC(2))
             Assert.Equal(20.0F, IAPDW1.fDEC(3)) : Assert.Equal(45.0F, IAPDW1.fINC(3))
             Assert.Equal("3", f.Text3.Text)
-            ' Sort orders the rows by sample name, the directions going with them.
+            ' Sort orders the rows by sample name, every field of a row going with it.
             IAPDW1.samp(1) = "C" : IAPDW1.samp(3) = "A"
+            IAPDW1.line_loc(3) = "B" : IAPDW1.line_strike(3) = 45 : IAPDW1.line_comm(3) = "80" : IAPDW1.stat_n(3) = 6
             f.mnuSort.PerformClick()
             Assert.Equal({"A", "C", "S2"}, {IAPDW1.samp(1), IAPDW1.samp(2), IAPDW1.samp(3)})
             Assert.Equal(20.0F, IAPDW1.fDEC(1))
+            Assert.Equal({"B", "A"}, {IAPDW1.line_loc(1), IAPDW1.line_loc(2)})
+            Assert.Equal(45.0F, IAPDW1.line_strike(1)) : Assert.Equal("80", IAPDW1.line_comm(1)) : Assert.Equal(6S, IAPDW1.stat_n(1))
         Finally
             f.Dispose()
         End Try
