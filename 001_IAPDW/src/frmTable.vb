@@ -85,7 +85,6 @@ Partial Friend Class frmTable
 	End Sub
 
 	Private Sub draw_plots()
-		MDraw.Clear()
 		Call Stereo_MD3(MDraw, 0, 0, 0, 0)
 		If datlen > 0 Then Call Draw_Decay(Chart1, SAMPLE, 1)
 	End Sub

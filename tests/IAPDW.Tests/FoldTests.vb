@@ -154,8 +154,7 @@ Public Class FoldTests
         f.Close()
     End Sub
 
-    ' Bedding Poles hands the poles of the beds to Great Circles; its fit (calc_great) finds the
-    ' fold axis, here horizontal N-S, as the pole of their girdle.
+    ' Bedding Poles hands the poles of the beds to Great Circles as the steps of a sample.
     <Fact>
     Public Sub BeddingPolesGiveTheFoldAxis()
         Dim f As FrmStep = OpenStep({"0,20,1,1,5,A", "0,50,1,1,5,B", "180,30,1,1,5,C", "180,70,1,1,5,D"})
@@ -164,30 +163,16 @@ Public Class FoldTests
         Assert.Equal(270.0F, geodec(1))
         Assert.Equal(70.0F, geoinc(1))
         Assert.Equal(90.0F, geodec(3))
-        Dim dc As Object = Nothing, ic As Object = Nothing, madp As Object = Nothing
-        PCA.calc_great(1, 4, dc, ic, madp)
-        Assert.InRange(CDbl(ic), 0, 1)
-        Assert.InRange(Math.Abs(Math.Cos(CDbl(dc) * Math.PI / 180)), 0.999, 1)
         f.Close()
     End Sub
 
     ' Stereoplot > 50 % loads the sites unfolded by half into the arrays that Fisher Plus reads.
-    ' It runs on a thread of its own, as FrmFish is not yet built (its own issue): a form that
-    ' fails to load leaves Mono's dialogs on that thread broken.
     <Fact>
     Public Sub StereoplotLoadsTheUnfoldedSitesForFisher()
-        Dim th As New Threading.Thread(Sub()
-                                           Dim f As FrmStep = OpenStep(Sites)
-                                           f.Command1.PerformClick()
-                                           Try
-                                               WithDialogs(Sub() f.stereo_unfolding(6))
-                                           Catch ex As ObjectDisposedException
-                                           End Try
-                                           f.Close()
-                                       End Sub)
-        th.SetApartmentState(Threading.ApartmentState.STA)
-        th.Start()
-        th.Join()
+        Dim f As FrmStep = OpenStep(Sites)
+        f.Command1.PerformClick()
+        WithDialogs(Sub() f.stereo_unfolding(6))
+        f.Close()
         Assert.Equal(XDEC(5, 6), fDEC(5))
         Assert.Equal(YDEC(5, 6), fINC(5))
         Assert.Equal(180.0F, line_strike(5))

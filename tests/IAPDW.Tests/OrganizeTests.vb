@@ -50,46 +50,6 @@ Public Class OrganizeTests
         Assert.Equal(intensity, len, 2)
     End Sub
 
-    ' Answers the modal dialogs that open during act, one step for each dialog in turn. A file
-    ' dialog step is a path (typed and opened/saved); any other step is an Action(Of Form).
-    ' A dialog left over is closed, and the test fails.
-    Private Shared Sub WithDialogs(act As Action, ParamArray steps() As Object)
-        Dim seen As New List(Of Form), k As Integer = 0, extra As String = Nothing
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick,
-            Sub()
-                Dim top As Form = Nothing
-                For Each f As Form In Application.OpenForms
-                    If f.Modal AndAlso f.Visible AndAlso Not seen.Contains(f) Then top = f
-                Next
-                If top Is Nothing Then Return
-                seen.Add(top)
-                If k >= steps.Length Then
-                    extra = top.Text : top.Close() : Return
-                End If
-                Dim s As Object = steps(k) : k += 1
-                If TypeOf s Is String Then
-                    For Each c As Control In top.Controls
-                        If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = CStr(s) : Exit For
-                    Next
-                    For Each c As Control In top.Controls
-                        If TypeOf c Is Button AndAlso (c.Text = "Open" OrElse c.Text = "Save") Then CType(c, Button).PerformClick()
-                    Next
-                Else
-                    CType(s, [Delegate]).DynamicInvoke(top)
-                End If
-            End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-        Assert.Null(extra)
-        Assert.Equal(steps.Length, k)
-    End Sub
-
     Private Shared ReadOnly CloseIt As Action(Of Form) = Sub(f) f.Close()
 
     <Fact>

@@ -66,18 +66,6 @@ Public Class ZijderveldTests
         f.GetType().GetMethod(handler, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
     End Sub
 
-    ' Answers the modal dialog that the next handler opens: once it shows, fill it and press OK.
-    Private Shared Sub Answer(dlg As Form, fill As Action)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               If Not dlg.Visible Then Exit Sub
-                               t.Stop()
-                               fill()
-                               Fire(dlg, "Command1_Click")
-                           End Sub
-        t.Start()
-    End Sub
-
     Private Shared ReadOnly Property Zij As frmZij
         Get
             Return Global.IAPDW.My.MyProject.Forms.frmZij
@@ -179,12 +167,11 @@ Public Class ZijderveldTests
     Public Sub ManualRunFitsTheStepsChosenInFrmMan()
         TwoComponents()
         IAPDW1.anch = 1 : IAPDW1.origo = False : IAPDW1.vect = 0
-        Dim m As frmMan = Global.IAPDW.My.MyProject.Forms.frmMan
-        Answer(m, Sub()
-                      m.Combo1.SelectedIndex = 0
-                      m.Combo2.SelectedIndex = 4
-                  End Sub)
-        Fire(Zij, "Command7_Click")
+        WithDialogs(Sub() Fire(Zij, "Command7_Click"), Sub(d As frmMan)
+                                                            d.Combo1.SelectedIndex = 0
+                                                            d.Combo2.SelectedIndex = 4
+                                                            Fire(d, "Command1_Click")
+                                                        End Sub)
         Assert.Equal(1, CInt(IAPDW1.sa)) : Assert.Equal(5, CInt(IAPDW1.sb))
         Assert.Equal(5, CInt(IAPDW1.Atell(11, 1)))
         Near(200, IAPDW1.Atell(3, 1)) : Near(-30, IAPDW1.Atell(4, 1))
@@ -196,12 +183,11 @@ Public Class ZijderveldTests
     Public Sub GreatCircleFitsTheChosenSteps()
         AlongAGreatCircle()
         Dim g As New frmGreat
-        Dim m As frmMan = Global.IAPDW.My.MyProject.Forms.frmMan
-        Answer(m, Sub()
-                      m.Combo1.SelectedIndex = 0
-                      m.Combo2.SelectedIndex = 7
-                  End Sub)
-        g.mnuCalc_Click(Nothing, Nothing)
+        WithDialogs(Sub() g.mnuCalc_Click(Nothing, Nothing), Sub(d As frmMan)
+                                                                  d.Combo1.SelectedIndex = 0
+                                                                  d.Combo2.SelectedIndex = 7
+                                                                  Fire(d, "Command1_Click")
+                                                              End Sub)
         Near(120, Val(g.Text1.Text)) : Near(30, Val(g.Text2.Text))
         Near(210, Val(g.Text4.Text)) : Near(60, Val(g.Text5.Text))
         Assert.True(g.mnuSave.Enabled)
@@ -211,12 +197,11 @@ Public Class ZijderveldTests
     <Fact>
     Public Sub KeyboardPlaneSetsGreatdecAndGreatinc()
         Dim g As New frmGreat
-        Dim p As frmPlane = Global.IAPDW.My.MyProject.Forms.frmPlane
-        Answer(p, Sub()
-                      p.Text1.Text = "30"
-                      p.Text2.Text = "40"
-                  End Sub)
-        g.mnudraw_Click(Nothing, Nothing)
+        WithDialogs(Sub() g.mnudraw_Click(Nothing, Nothing), Sub(d As frmPlane)
+                                                                  d.Text1.Text = "30"
+                                                                  d.Text2.Text = "40"
+                                                                  Fire(d, "Command1_Click")
+                                                              End Sub)
         Assert.Equal(30.0F, IAPDW1.greatdec) : Assert.Equal(40.0F, IAPDW1.greatinc)
     End Sub
 
