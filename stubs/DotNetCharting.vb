@@ -1,13 +1,12 @@
 ' Stand-in for the commercial chart control dotnetCHARTING.WinForms (not to be had here), written
 ' from the program's callers only (frmstep.designer.vb, frmstep.vb, FrmFish, Module1.4.vb). It has
 ' just the types and members those files use. Chart is a Windows Forms control that keeps its
-' SeriesCollection and paints the series with plain GDI+: lines (or curves) with point markers,
-' scaled to the data range, over simple axes with the title, axis labels and legend it was given.
-' GetChartStream renders the same picture to a bitmap and FileManager.SaveImage writes it to the
-' file that FileName names. The data written is always PNG, whatever the extension or the
-' ImageFormat asked for (Module1.4 asks for PDF and names a .pdf file: it gets PNG content).
-' The licence string (Application) is only stored. Most box, shadow, time and 3D settings that
-' the designer sets are kept and not used.
+' SeriesCollection and paints, with plain GDI+, the title, the axes with their ticks and labels,
+' and each series as lines through its points. GetChartStream renders the same picture to a bitmap
+' and FileManager.SaveImage writes it to the file that FileName names. The data written is always
+' PNG, whatever the extension or the ImageFormat asked for (Module1.4 asks for PDF and names a .pdf
+' file: it gets PNG content). The licence string (Application) and the box, legend, shadow, time
+' and 3D settings that the designer sets are only stored.
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.IO
@@ -19,28 +18,25 @@ Namespace dotnetCHARTING.WinForms
         Scatter = 1
     End Enum
 
-    ''' <summary>How a series is drawn between its points (Line: straight; Spline: a curve).</summary>
+    ''' <summary>Stored only: every series is drawn as straight lines.</summary>
     Public Enum SeriesType
         Line = 0
         Spline = 1
     End Enum
 
-    ''' <summary>Where the chart's title goes: Default puts it above the plot.</summary>
+    ''' <summary>Stored only: the title is drawn above the plot.</summary>
     Public Enum TitleBoxPosition
-        [Default] = 0
         BottomRight = 1
     End Enum
 
-    ''' <summary>Kept only; the stand-in always writes PNG data.</summary>
+    ''' <summary>Stored only; the stand-in always writes PNG data.</summary>
     Public Enum ImageFormat
-        Png = 0
         PDF = 1
     End Enum
 
     ' The designer sets these by number only (CType(n, ...)); they are stored and not used.
     Public Enum BoxCorner
         Square = 0
-        Cut = 1
     End Enum
 
     Public Enum ShadingEffectMode
@@ -55,28 +51,25 @@ Namespace dotnetCHARTING.WinForms
         [Default] = 0
     End Enum
 
-    ''' <summary>A fill colour (and a shading mode, kept only).</summary>
     Public Class ChartBackground
-        Public Property Color As Color = Color.Empty
+        Public Property Color As Color
         Public Property ShadingEffectMode As ShadingEffectMode
     End Class
 
-    ''' <summary>A line's colour; Length is a tick mark's length in pixels.</summary>
     Public Class ChartLine
-        Public Property Color As Color = Color.Empty
-        Public Property Length As Integer = 3
+        Public Property Color As Color
+        Public Property Length As Integer
     End Class
 
-    ''' <summary>A text with its font, colour and alignment (Nothing/Empty: the chart's own).</summary>
     Public Class ChartLabel
         Public Property Text As String = ""
         Public Property Font As Font
-        Public Property Color As Color = Color.Empty
-        Public Property Alignment As StringAlignment = StringAlignment.Near
+        Public Property Color As Color
+        Public Property Alignment As StringAlignment
     End Class
 
     Public Class ChartShadow
-        Public Property Color As Color = Color.Empty
+        Public Property Color As Color
         Public Property Depth As Integer
         Public Property ExpandBy As Single
     End Class
@@ -88,7 +81,6 @@ Namespace dotnetCHARTING.WinForms
         Public Property Shadow As New ChartShadow
     End Class
 
-    ''' <summary>The chart's outer box (Chart.Box); kept only.</summary>
     Public Class Annotation
         Public Property Background As New ChartBackground
         Public Property DynamicSize As Boolean
@@ -96,10 +88,9 @@ Namespace dotnetCHARTING.WinForms
         Public Property InteriorLine As New ChartLine
         Public Property Line As New ChartLine
         Public Property Padding As Integer
-        Public Property Visible As Boolean = True
+        Public Property Visible As Boolean
     End Class
 
-    ''' <summary>3D settings (Chart.View3D); kept only.</summary>
     Public Class View3D
     End Class
 
@@ -107,56 +98,31 @@ Namespace dotnetCHARTING.WinForms
         Public Property DividerLine As New ChartLine
         Public Property LabelStyle As New ChartLabel
         Public Property Name As String = ""
-        Public Property Value As String = ""
+        Public Property Value As String
         Public Property SortOrder As Integer
-        Public Property Visible As Boolean = True
+        Public Property Visible As Boolean
     End Class
 
     Public Class SubValue
         Public Property Line As New ChartLine
-        Public Property Visible As Boolean = True
+        Public Property Visible As Boolean
     End Class
 
-    ''' <summary>One point of a series. Name labels the point on a category axis.</summary>
+    ''' <summary>One point of a series: on a Scatter chart at XValue, else at its index in the
+    ''' series with its Name as the x axis label.</summary>
     Public Class Element
-        Private m_x As Double
-        Private m_hasX As Boolean
-
         Public Property Name As String = ""
+        Public Property XValue As Double
         Public Property YValue As Double
         Public Property DefaultSubValue As New SubValue
         Public Property LegendEntry As New LegendEntry
-
-        ''' <summary>The point's x. While it was never set, the point sits at its index in the series
-        ''' and the x axis shows the element names.</summary>
-        Public Property XValue As Double
-            Get
-                Return m_x
-            End Get
-            Set(ByVal value As Double)
-                m_x = value
-                m_hasX = True
-            End Set
-        End Property
-
-        Friend ReadOnly Property HasXValue As Boolean
-            Get
-                Return m_hasX
-            End Get
-        End Property
     End Class
 
     Public Class ElementCollection
-        Implements IEnumerable(Of Element)
-
         Private ReadOnly m_items As New List(Of Element)
 
         Public Sub Add(ByVal element As Element)
             If element IsNot Nothing Then m_items.Add(element)
-        End Sub
-
-        Public Sub Clear()
-            m_items.Clear()
         End Sub
 
         Public ReadOnly Property Count As Integer
@@ -170,39 +136,12 @@ Namespace dotnetCHARTING.WinForms
                 Return m_items(index)
             End Get
         End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of Element) Implements IEnumerable(Of Element).GetEnumerator
-            Return m_items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-            Return m_items.GetEnumerator()
-        End Function
     End Class
 
     Public Class Series
-        Private m_type As SeriesType
-        Private m_hasType As Boolean
-
         Public Property Name As String = ""
         Public ReadOnly Property Elements As New ElementCollection
-
-        ''' <summary>While it was never set, a series is drawn as the chart's DefaultSeries.Type.</summary>
         Public Property [Type] As SeriesType
-            Get
-                Return m_type
-            End Get
-            Set(ByVal value As SeriesType)
-                m_type = value
-                m_hasType = True
-            End Set
-        End Property
-
-        Friend ReadOnly Property HasType As Boolean
-            Get
-                Return m_hasType
-            End Get
-        End Property
     End Class
 
     ''' <summary>
@@ -211,8 +150,6 @@ Namespace dotnetCHARTING.WinForms
     ''' leaves each series in the chart once. Adding another SeriesCollection adds its series.
     ''' </summary>
     Public Class SeriesCollection
-        Implements IEnumerable(Of Series)
-
         Private ReadOnly m_items As New List(Of Series)
         Friend Owner As Chart
 
@@ -246,14 +183,6 @@ Namespace dotnetCHARTING.WinForms
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator(Of Series) Implements IEnumerable(Of Series).GetEnumerator
-            Return m_items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-            Return m_items.GetEnumerator()
-        End Function
-
         Private Sub Changed()
             If Owner IsNot Nothing Then Owner.Invalidate()
         End Sub
@@ -270,22 +199,17 @@ Namespace dotnetCHARTING.WinForms
         Public Property Line As New ChartLine
     End Class
 
-    ''' <summary>An axis: its label, and fixed limits (NaN, the start value, means from the data).
-    ''' The limits apply where the points have x values; on a category axis (names only) they
-    ''' are not used.</summary>
+    ''' <summary>An axis: its label text is drawn; the range comes from the data (Minimum and
+    ''' Maximum are stored only).</summary>
     Public Class ChartAxis
         Public Property Label As New ChartLabel
-        Public Property Minimum As Double = Double.NaN
-        Public Property Maximum As Double = Double.NaN
+        Public Property Minimum As Double
+        Public Property Maximum As Double
         Public Property DefaultTick As New AxisTick
         Public Property ZeroTick As New AxisTick
         Public Property TimeInterval As TimeInterval
         Public Property TimeIntervalAdvanced As New TimeIntervalAdvanced
         Public Property MinorTimeIntervalAdvanced As New TimeIntervalAdvanced
-
-        Public Sub New()
-            DefaultTick.GridLine.Color = Color.LightGray
-        End Sub
     End Class
 
     Public Class LegendBox
@@ -296,9 +220,9 @@ Namespace dotnetCHARTING.WinForms
         Public Property HeaderEntry As New LegendEntry
         Public Property InteriorLine As New ChartLine
         Public Property Line As New ChartLine
-        Public Property Padding As Integer = 4
+        Public Property Padding As Integer
         Public Property Position As LegendBoxPosition
-        Public Property Visible As Boolean = True
+        Public Property Visible As Boolean
     End Class
 
     Public Class ChartTitleBox
@@ -308,10 +232,9 @@ Namespace dotnetCHARTING.WinForms
         Public Property Label As New ChartLabel
         Public Property Line As New ChartLine
         Public Property Position As TitleBoxPosition
-        Public Property Visible As Boolean = True
+        Public Property Visible As Boolean
     End Class
 
-    ''' <summary>The plot area with its axes, legend and title box.</summary>
     Public Class ChartArea
         Public Property Background As New ChartBackground
         Public Property CornerTopLeft As BoxCorner
@@ -335,21 +258,13 @@ Namespace dotnetCHARTING.WinForms
             m_chart = chart
         End Sub
 
-        ''' <summary>Writes the stream (a picture from GetChartStream; Nothing: the chart as it is
-        ''' now) to the chart's FileName, taken in TempDirectory when it is not a full path, and
-        ''' returns the path written. The data is PNG whatever the extension.</summary>
+        ''' <summary>Writes the stream (a picture from GetChartStream) to the chart's FileName,
+        ''' taken in TempDirectory when it is not a full path, and returns the path written.</summary>
         Public Function SaveImage(ByVal stream As Stream) As String
-            Dim target As String = m_chart.SavePath()
-            Dim own As Boolean = stream Is Nothing
-            If own Then stream = m_chart.GetChartStream()
-            Try
-                If stream.CanSeek Then stream.Position = 0
-                Using fs As New FileStream(target, FileMode.Create, FileAccess.Write)
-                    stream.CopyTo(fs)
-                End Using
-            Finally
-                If own Then stream.Dispose()
-            End Try
+            Dim target As String = Path.Combine(m_chart.TempDirectory, m_chart.FileName)
+            Using fs As New FileStream(target, FileMode.Create, FileAccess.Write)
+                stream.CopyTo(fs)
+            End Using
             Return target
         End Function
     End Class
@@ -360,26 +275,20 @@ Namespace dotnetCHARTING.WinForms
         Implements ISupportInitialize
 
         Private Shared ReadOnly Palette As Color() = {
-            Color.FromArgb(0, 90, 200), Color.FromArgb(200, 30, 30), Color.FromArgb(0, 140, 60),
-            Color.FromArgb(230, 130, 0), Color.FromArgb(120, 50, 160), Color.FromArgb(0, 140, 140),
-            Color.FromArgb(140, 80, 30), Color.FromArgb(90, 90, 90)}
+            Color.FromArgb(0, 90, 200), Color.FromArgb(200, 30, 30), Color.FromArgb(0, 140, 60), Color.FromArgb(230, 130, 0)}
 
         Private ReadOnly m_series As New SeriesCollection
         Private ReadOnly m_fileManager As FileManager
         Private m_title As String = ""
-        Private m_boldFont As Font
-        Private m_initialising As Boolean
 
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or
                      ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
             m_series.Owner = Me
             m_fileManager = New FileManager(Me)
-            Background.Color = Color.White
-            NoDataLabel.Text = "No Data"
         End Sub
 
-        ' ---- settings (stored; those the picture uses are named in Render) ----
+        ' ---- settings: Type, Title and the axis label texts are drawn; the rest is stored ----
 
         ''' <summary>The licence string; stored only.</summary>
         Public Property Application As String = ""
@@ -395,7 +304,7 @@ Namespace dotnetCHARTING.WinForms
         Public Property StartDateOfYear As Date
         Public Property View3D As New View3D
         Public Property [Type] As ChartType
-        Public Property ImageFormat As ImageFormat = ImageFormat.Png
+        Public Property ImageFormat As ImageFormat
         Public Property TempDirectory As String = ""
         Public Property FileName As String = ""
 
@@ -416,21 +325,18 @@ Namespace dotnetCHARTING.WinForms
             End Get
         End Property
 
-        ''' <summary>The chart area's title box.</summary>
         Public ReadOnly Property TitleBox As ChartTitleBox
             Get
                 Return ChartArea.TitleBox
             End Get
         End Property
 
-        ''' <summary>The chart area's x axis.</summary>
         Public ReadOnly Property XAxis As ChartAxis
             Get
                 Return ChartArea.XAxis
             End Get
         End Property
 
-        ''' <summary>The chart area's y axis.</summary>
         Public ReadOnly Property YAxis As ChartAxis
             Get
                 Return ChartArea.YAxis
@@ -443,19 +349,16 @@ Namespace dotnetCHARTING.WinForms
             End Get
         End Property
 
-        ''' <summary>Repaints the chart from its series and settings.</summary>
         Public Sub RefreshChart()
             Invalidate()
         End Sub
 
         ''' <summary>The picture as painted on screen (control size), as PNG data.</summary>
         Public Function GetChartStream() As MemoryStream
-            Dim w As Integer = Math.Max(Width, 1)
-            Dim h As Integer = Math.Max(Height, 1)
             Dim ms As New MemoryStream
-            Using bmp As New Bitmap(w, h)
+            Using bmp As New Bitmap(Math.Max(Width, 1), Math.Max(Height, 1))
                 Using g As Graphics = Graphics.FromImage(bmp)
-                    Render(g, New Rectangle(0, 0, w, h))
+                    Render(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
                 End Using
                 bmp.Save(ms, Global.System.Drawing.Imaging.ImageFormat.Png)
             End Using
@@ -463,421 +366,107 @@ Namespace dotnetCHARTING.WinForms
             Return ms
         End Function
 
-        Friend Function SavePath() As String
-            Dim folder As String = TempDirectory
-            If String.IsNullOrEmpty(folder) OrElse Not Directory.Exists(folder) Then folder = Path.GetTempPath()
-            Dim target As String = FileName
-            If String.IsNullOrEmpty(target) Then target = If(String.IsNullOrEmpty(Name), "chart", Name)
-            If Not Path.IsPathRooted(target) Then target = Path.Combine(folder, target)
-            If Path.GetExtension(target) = "" Then target &= "." & ImageFormat.ToString().ToLowerInvariant()
-            Return target
-        End Function
-
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-            m_initialising = True
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
-            m_initialising = False
-            Invalidate()
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
-            If m_initialising Then Exit Sub
             Render(e.Graphics, ClientRectangle)
         End Sub
 
-        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-            If disposing AndAlso m_boldFont IsNot Nothing Then
-                m_boldFont.Dispose()
-                m_boldFont = Nothing
-            End If
-            MyBase.Dispose(disposing)
-        End Sub
-
         ' ---- drawing ----
-
-        Private Shared Function Pick(ByVal c As Color, ByVal fallback As Color) As Color
-            If c.IsEmpty Then Return fallback
-            Return c
-        End Function
-
-        Private Function BoldFont() As Font
-            If m_boldFont Is Nothing Then m_boldFont = New Font(Font, FontStyle.Bold)
-            Return m_boldFont
-        End Function
 
         Private Shared Function IsFinite(ByVal v As Double) As Boolean
             Return Not (Double.IsNaN(v) OrElse Double.IsInfinity(v))
         End Function
 
-        Private Shared Function NiceStep(ByVal raw As Double) As Double
-            If Not IsFinite(raw) OrElse raw <= 0 Then Return 1
-            Dim p As Double = Math.Pow(10, Math.Floor(Math.Log10(raw)))
-            Dim f As Double = raw / p
-            If f <= 1 Then
-                f = 1
-            ElseIf f <= 2 Then
-                f = 2
-            ElseIf f <= 5 Then
-                f = 5
-            Else
-                f = 10
-            End If
-            Return f * p
-        End Function
-
-        ''' <summary>An axis range from the data and the fixed limits (NaN: none), widened to whole
-        ''' steps where it is not fixed, with about five steps.</summary>
-        Private Shared Sub AxisRange(ByVal dataMin As Double, ByVal dataMax As Double,
-                                     ByVal fixedMin As Double, ByVal fixedMax As Double,
-                                     ByRef lo As Double, ByRef hi As Double, ByRef stepSize As Double)
-            Dim haveMin As Boolean = IsFinite(fixedMin)
-            Dim haveMax As Boolean = IsFinite(fixedMax)
-            lo = If(haveMin, fixedMin, dataMin)
-            hi = If(haveMax, fixedMax, dataMax)
-            If hi < lo Then
-                Dim t As Double = lo : lo = hi : hi = t
-            End If
+        ''' <summary>The range lo..hi widened to whole steps of 1, 2 or 5 times a power of ten,
+        ''' about five of them.</summary>
+        Private Shared Sub AxisRange(ByVal lo As Double, ByVal hi As Double, ByRef first As Double, ByRef last As Double, ByRef stepSize As Double)
             If hi = lo Then
-                Dim padding As Double = If(lo = 0, 1, Math.Abs(lo) * 0.1)
-                lo -= padding
-                hi += padding
+                lo -= If(lo = 0, 1, Math.Abs(lo) * 0.1)
+                hi += If(hi = 0, 1, Math.Abs(hi) * 0.1)
             End If
-            If Not IsFinite(hi - lo) Then
-                stepSize = Double.NaN
-                Exit Sub
-            End If
-            stepSize = NiceStep((hi - lo) / 5)
-            If Not haveMin Then lo = Math.Floor(lo / stepSize + 0.000000001) * stepSize
-            If Not haveMax Then hi = Math.Ceiling(hi / stepSize - 0.000000001) * stepSize
-            If hi <= lo Then hi = lo + stepSize
+            Dim p As Double = Math.Pow(10, Math.Floor(Math.Log10((hi - lo) / 5)))
+            Dim f As Double = (hi - lo) / 5 / p
+            stepSize = p * If(f <= 1, 1, If(f <= 2, 2, If(f <= 5, 5, 10)))
+            first = Math.Floor(lo / stepSize + 0.000000001) * stepSize
+            last = Math.Ceiling(hi / stepSize - 0.000000001) * stepSize
         End Sub
 
-        Private Shared Function Ticks(ByVal lo As Double, ByVal hi As Double, ByVal stepSize As Double) As List(Of Double)
-            Dim list As New List(Of Double)
-            If Not IsFinite(stepSize) OrElse stepSize <= 0 Then Return list
-            Dim first As Double = Math.Ceiling(lo / stepSize - 0.000000001) * stepSize
-            Dim k As Integer = 0
-            Do While k < 1000
-                Dim v As Double = first + k * stepSize
-                If v > hi + stepSize * 0.000000001 Then Exit Do
-                If Math.Abs(v) < stepSize * 0.000000001 Then v = 0
-                list.Add(v)
-                k += 1
-            Loop
-            Return list
-        End Function
-
-        Private Shared Function TickText(ByVal v As Double, ByVal stepSize As Double) As String
-            Dim decimals As Integer = 0
-            If IsFinite(stepSize) AndAlso stepSize > 0 Then
-                decimals = CInt(Math.Max(0, Math.Ceiling(-Math.Log10(stepSize) - 0.000000001)))
-            End If
-            If decimals > 10 OrElse Math.Abs(v) >= 1.0E+15 Then Return v.ToString("G6")
-            Return v.ToString("F" & decimals)
-        End Function
-
         ''' <summary>
-        ''' Paints the chart into the rectangle: Background.Color behind everything, the title
-        ''' (TitleBox.Label font/colour; above the plot, or at the bottom right for BottomRight),
-        ''' the plot area (ChartArea.Background.Color, ChartArea.Line.Color border), grid lines at the
-        ''' ticks (DefaultTick.GridLine.Color; ZeroTick.GridLine.Color for zero when set), tick marks
-        ''' (DefaultTick.Line.Length), tick values, the axis label texts, each series as a line or a
-        ''' curve (its Type, else DefaultSeries.Type) through its finite points with a marker at
-        ''' each point, and a legend of the named series along the bottom (LegendBox.Visible).
-        ''' When no point has an x value, the x axis is a category axis: point i of each series is
-        ''' at slot i, labelled with the element names. With no finite point NoDataLabel is shown.
+        ''' Paints the title above the plot, the x and y axes with a tick and its value at each step
+        ''' (on a chart that is not Scatter the x ticks are the points' indexes, labelled with the
+        ''' element names), the axis label texts, and each series as lines through its points with a
+        ''' dot at each.
         ''' </summary>
         Friend Sub Render(ByVal g As Graphics, ByVal area As Rectangle)
             g.SmoothingMode = SmoothingMode.AntiAlias
-            Using b As New SolidBrush(Pick(Background.Color, Color.White))
-                g.FillRectangle(b, area)
-            End Using
-            If area.Width < 20 OrElse area.Height < 20 Then Exit Sub
-
-            Dim textFont As Font = If(ChartArea.Label.Font, Font)
-            Dim titleFont As Font = If(TitleBox.Label.Font, BoldFont())
-            Dim titleColor As Color = Pick(TitleBox.Label.Color, Color.Black)
-            Dim fontH As Integer = CInt(Math.Ceiling(textFont.GetHeight(g)))
-            Const pad As Integer = 6
-
-            ' -- gather the points --
-            Dim seriesList As New List(Of Series)(m_series)
-            Dim categoryMode As Boolean = True
-            Dim maxCount As Integer = 0
-            For Each s As Series In seriesList
-                maxCount = Math.Max(maxCount, s.Elements.Count)
-                For Each el As Element In s.Elements
-                    If el.HasXValue Then categoryMode = False
-                Next
-            Next
+            g.FillRectangle(Brushes.White, area)
+            Dim fontH As Integer = CInt(Math.Ceiling(Font.GetHeight(g)))
+            g.DrawString(m_title, Font, Brushes.Black, area.Left + 4, area.Top + 2)
+            Dim scatter As Boolean = ([Type] = ChartType.Scatter)
             Dim xMin As Double = Double.PositiveInfinity, xMax As Double = Double.NegativeInfinity
             Dim yMin As Double = Double.PositiveInfinity, yMax As Double = Double.NegativeInfinity
-            Dim hasData As Boolean = False
-            For Each s As Series In seriesList
+            Dim count As Integer = 0
+            For si As Integer = 0 To m_series.Count - 1
+                Dim s As Series = m_series(si)
+                count = Math.Max(count, s.Elements.Count)
                 For i As Integer = 0 To s.Elements.Count - 1
-                    Dim el As Element = s.Elements(i)
-                    Dim x As Double = If(el.HasXValue, el.XValue, i)
-                    If IsFinite(x) AndAlso IsFinite(el.YValue) Then
-                        hasData = True
-                        xMin = Math.Min(xMin, x) : xMax = Math.Max(xMax, x)
-                        yMin = Math.Min(yMin, el.YValue) : yMax = Math.Max(yMax, el.YValue)
-                    End If
+                    Dim x As Double = If(scatter, s.Elements(i).XValue, i), y As Double = s.Elements(i).YValue
+                    If Not IsFinite(x) OrElse Not IsFinite(y) Then Continue For
+                    xMin = Math.Min(xMin, x) : xMax = Math.Max(xMax, x)
+                    yMin = Math.Min(yMin, y) : yMax = Math.Max(yMax, y)
                 Next
             Next
+            If xMin > xMax Then Exit Sub
 
-            ' -- title at the top --
-            Dim top As Integer = area.Top + pad
-            Dim title As String = If(TitleBox.Visible, m_title, "")
-            Dim titleAtBottom As Boolean = (TitleBox.Position = TitleBoxPosition.BottomRight)
-            Dim titleSize As SizeF = If(title = "", SizeF.Empty, g.MeasureString(title, titleFont))
-            If title <> "" AndAlso Not titleAtBottom Then
-                Using b As New SolidBrush(titleColor)
-                    g.DrawString(title, titleFont, b, area.Left + (area.Width - titleSize.Width) / 2, top)
-                End Using
-                top += CInt(Math.Ceiling(titleSize.Height)) + pad
-            End If
-
-            ' -- bottom row: legend (left) and a bottom-right title --
-            Dim legendItems As New List(Of Integer)
-            If ChartArea.LegendBox.Visible Then
-                For i As Integer = 0 To seriesList.Count - 1
-                    If Not String.IsNullOrEmpty(seriesList(i).Name) Then legendItems.Add(i)
-                Next
-            End If
-            Dim legendFont As Font = If(ChartArea.LegendBox.DefaultEntry.LabelStyle.Font, textFont)
-            Dim rowH As Integer = 0
-            If legendItems.Count > 0 Then rowH = CInt(Math.Ceiling(legendFont.GetHeight(g))) + 4
-            If title <> "" AndAlso titleAtBottom Then rowH = Math.Max(rowH, CInt(Math.Ceiling(titleSize.Height)))
-            Dim rowTop As Integer = area.Bottom - pad - rowH
-            Dim bottom As Integer = If(rowH > 0, rowTop - pad, area.Bottom - pad)
-
-            If Not hasData Then
-                Dim noData As String = If(NoDataLabel.Text, "")
-                Dim sz As SizeF = g.MeasureString(noData, textFont)
-                Using b As New SolidBrush(Pick(NoDataLabel.Color, Color.Black))
-                    g.DrawString(noData, If(NoDataLabel.Font, textFont), b,
-                                 area.Left + (area.Width - sz.Width) / 2, top + (bottom - top - sz.Height) / 2)
-                End Using
-                DrawBottomTitle(g, area, title, titleAtBottom, titleFont, titleColor, titleSize, rowTop, rowH, pad)
-                Exit Sub
-            End If
-
-            ' -- axis ranges --
-            Dim xLo, xHi, xStep, yLo, yHi, yStep As Double
-            If categoryMode Then
-                xLo = -0.5 : xHi = maxCount - 0.5 : xStep = 1
-            Else
-                AxisRange(xMin, xMax, XAxis.Minimum, XAxis.Maximum, xLo, xHi, xStep)
-            End If
-            AxisRange(yMin, yMax, YAxis.Minimum, YAxis.Maximum, yLo, yHi, yStep)
-            If Not IsFinite(xHi - xLo) OrElse Not IsFinite(yHi - yLo) OrElse xHi <= xLo OrElse yHi <= yLo Then Exit Sub
-            Dim yTicks As List(Of Double) = Ticks(yLo, yHi, yStep)
-            Dim xTicks As List(Of Double)
-            If categoryMode Then
-                xTicks = New List(Of Double)
-                For i As Integer = 0 To maxCount - 1
-                    xTicks.Add(i)
-                Next
-            Else
-                xTicks = Ticks(xLo, xHi, xStep)
-            End If
-
-            ' -- layout --
-            Dim xTickLen As Integer = Math.Max(0, XAxis.DefaultTick.Line.Length)
-            Dim yTickLen As Integer = Math.Max(0, YAxis.DefaultTick.Line.Length)
-            Dim xLabelText As String = If(XAxis.Label.Text, "")
-            Dim yLabelText As String = If(YAxis.Label.Text, "")
-            Dim xLabelFont As Font = If(XAxis.Label.Font, textFont)
-            Dim yLabelFont As Font = If(YAxis.Label.Font, textFont)
-            If xLabelText <> "" Then bottom -= CInt(Math.Ceiling(xLabelFont.GetHeight(g))) + 2
-            bottom -= fontH + xTickLen + 2
-            Dim maxTickW As Single = 0
-            For Each v As Double In yTicks
-                maxTickW = Math.Max(maxTickW, g.MeasureString(TickText(v, yStep), textFont).Width)
-            Next
-            Dim left As Integer = area.Left + pad
-            If yLabelText <> "" Then left += CInt(Math.Ceiling(yLabelFont.GetHeight(g))) + 4
-            left += CInt(Math.Ceiling(maxTickW)) + yTickLen + 2
-            Dim right As Integer = area.Right - pad - 10
-            top += fontH \ 2 ' room for half of the top tick value
-            Dim plot As New Rectangle(left, top, right - left, bottom - top)
+            Dim xLo As Double = -0.5, xHi As Double = count - 0.5, xStep As Double = 1, yLo, yHi, yStep As Double
+            If scatter Then AxisRange(xMin, xMax, xLo, xHi, xStep)
+            AxisRange(yMin, yMax, yLo, yHi, yStep)
+            Dim plot As New Rectangle(area.Left + 8 * fontH, area.Top + 3 * fontH, area.Width - 9 * fontH, area.Height - 6 * fontH)
             If plot.Width < 10 OrElse plot.Height < 10 Then Exit Sub
-
             Dim mapX As Func(Of Double, Single) = Function(v) CSng(plot.Left + (v - xLo) / (xHi - xLo) * plot.Width)
             Dim mapY As Func(Of Double, Single) = Function(v) CSng(plot.Bottom - (v - yLo) / (yHi - yLo) * plot.Height)
 
-            ' -- plot area, grid, ticks --
-            Using b As New SolidBrush(Pick(ChartArea.Background.Color, Color.White))
-                g.FillRectangle(b, plot)
-            End Using
-            Dim textBrush As New SolidBrush(Color.Black)
-            Try
-                ' category labels are thinned so they do not overlap
-                Dim every As Integer = 1
-                If categoryMode AndAlso maxCount > 0 Then
-                    Dim widest As Single = 0
-                    For i As Integer = 0 To maxCount - 1
-                        widest = Math.Max(widest, g.MeasureString(CategoryName(seriesList, i), textFont).Width)
-                    Next
-                    Dim slot As Double = plot.Width / maxCount
-                    If slot > 0 Then every = Math.Max(1, CInt(Math.Ceiling((widest + 4) / slot)))
-                End If
-                Using gridPen As New Pen(Pick(XAxis.DefaultTick.GridLine.Color, Color.LightGray)),
-                      tickPen As New Pen(Pick(XAxis.DefaultTick.Line.Color, Color.Gray))
-                    For k As Integer = 0 To xTicks.Count - 1
-                        If categoryMode AndAlso k Mod every <> 0 Then Continue For
-                        Dim v As Double = xTicks(k)
-                        Dim px As Single = mapX(v)
-                        If px < plot.Left - 0.5 OrElse px > plot.Right + 0.5 Then Continue For
-                        g.DrawLine(gridPen, px, plot.Top, px, plot.Bottom)
-                        g.DrawLine(tickPen, px, plot.Bottom, px, plot.Bottom + xTickLen)
-                        Dim s As String = If(categoryMode, CategoryName(seriesList, CInt(v)), TickText(v, xStep))
-                        Dim sz As SizeF = g.MeasureString(s, textFont)
-                        g.DrawString(s, textFont, textBrush, px - sz.Width / 2, plot.Bottom + xTickLen + 1)
-                    Next
-                End Using
-                Using gridPen As New Pen(Pick(YAxis.DefaultTick.GridLine.Color, Color.LightGray)),
-                      tickPen As New Pen(Pick(YAxis.DefaultTick.Line.Color, Color.Gray))
-                    For Each v As Double In yTicks
-                        Dim py As Single = mapY(v)
-                        If py < plot.Top - 0.5 OrElse py > plot.Bottom + 0.5 Then Continue For
-                        g.DrawLine(gridPen, plot.Left, py, plot.Right, py)
-                        g.DrawLine(tickPen, plot.Left - yTickLen, py, plot.Left, py)
-                        Dim s As String = TickText(v, yStep)
-                        Dim sz As SizeF = g.MeasureString(s, textFont)
-                        g.DrawString(s, textFont, textBrush, plot.Left - yTickLen - 1 - sz.Width, py - sz.Height / 2)
-                    Next
-                End Using
-                ' zero lines, where a colour is set for them
-                If Not categoryMode AndAlso Not XAxis.ZeroTick.GridLine.Color.IsEmpty AndAlso xLo < 0 AndAlso xHi > 0 Then
-                    Using p As New Pen(XAxis.ZeroTick.GridLine.Color)
-                        g.DrawLine(p, mapX(0), plot.Top, mapX(0), plot.Bottom)
-                    End Using
-                End If
-                If Not YAxis.ZeroTick.GridLine.Color.IsEmpty AndAlso yLo < 0 AndAlso yHi > 0 Then
-                    Using p As New Pen(YAxis.ZeroTick.GridLine.Color)
-                        g.DrawLine(p, plot.Left, mapY(0), plot.Right, mapY(0))
-                    End Using
-                End If
-                Using p As New Pen(Pick(ChartArea.Line.Color, Color.Gray))
-                    g.DrawRectangle(p, plot)
-                End Using
-
-                ' -- axis labels --
-                If xLabelText <> "" Then
-                    Dim sz As SizeF = g.MeasureString(xLabelText, xLabelFont)
-                    Using b As New SolidBrush(Pick(XAxis.Label.Color, Color.Black))
-                        g.DrawString(xLabelText, xLabelFont, b, plot.Left + (plot.Width - sz.Width) / 2,
-                                     plot.Bottom + xTickLen + fontH + 3)
-                    End Using
-                End If
-                If yLabelText <> "" Then
-                    Dim sz As SizeF = g.MeasureString(yLabelText, yLabelFont)
-                    Dim state As GraphicsState = g.Save()
-                    g.TranslateTransform(area.Left + pad, plot.Top + (plot.Height + sz.Width) / 2)
-                    g.RotateTransform(-90)
-                    Using b As New SolidBrush(Pick(YAxis.Label.Color, Color.Black))
-                        g.DrawString(yLabelText, yLabelFont, b, 0, 0)
-                    End Using
-                    g.Restore(state)
-                End If
-
-                ' -- series --
-                Dim clipState As GraphicsState = g.Save()
-                g.SetClip(New Rectangle(plot.Left - 4, plot.Top - 4, plot.Width + 8, plot.Height + 8))
-                For si As Integer = 0 To seriesList.Count - 1
-                    Dim s As Series = seriesList(si)
-                    Dim kind As SeriesType = If(s.HasType, s.Type, DefaultSeries.Type)
-                    Dim c As Color = Palette(si Mod Palette.Length)
-                    Dim run As New List(Of PointF)
-                    Using linePen As New Pen(c, 2), markBrush As New SolidBrush(c)
-                        For i As Integer = 0 To s.Elements.Count
-                            Dim ok As Boolean = False
-                            Dim pt As PointF
-                            If i < s.Elements.Count Then
-                                Dim el As Element = s.Elements(i)
-                                Dim x As Double = If(el.HasXValue, el.XValue, i)
-                                If IsFinite(x) AndAlso IsFinite(el.YValue) Then
-                                    pt = New PointF(mapX(x), mapY(el.YValue))
-                                    ok = True
-                                End If
-                            End If
-                            If ok Then
-                                run.Add(pt)
-                                g.FillEllipse(markBrush, pt.X - 3, pt.Y - 3, 6, 6)
-                            ElseIf run.Count > 0 Then
-                                ' a gap (or the end): draw the run of points so far
-                                If run.Count >= 2 Then
-                                    If kind = SeriesType.Spline Then
-                                        g.DrawCurve(linePen, run.ToArray())
-                                    Else
-                                        g.DrawLines(linePen, run.ToArray())
-                                    End If
-                                End If
-                                run.Clear()
-                            End If
-                        Next
-                    End Using
-                Next
-                g.Restore(clipState)
-
-                ' -- legend --
-                If legendItems.Count > 0 Then
-                    Dim x As Single = plot.Left
-                    Dim widths As New List(Of Single)
-                    Dim total As Single = 0
-                    For Each i As Integer In legendItems
-                        Dim w As Single = 22 + g.MeasureString(seriesList(i).Name, legendFont).Width + 8
-                        widths.Add(w)
-                        total += w
-                    Next
-                    Dim box As New RectangleF(x - 2, rowTop, total + 2, rowH)
-                    Using b As New SolidBrush(Pick(ChartArea.LegendBox.Background.Color, Color.White)),
-                          p As New Pen(Pick(ChartArea.LegendBox.Line.Color, Color.Gray))
-                        g.FillRectangle(b, box)
-                        g.DrawRectangle(p, box.X, box.Y, box.Width, box.Height)
-                    End Using
-                    Dim mid As Single = rowTop + rowH / 2.0F
-                    For k As Integer = 0 To legendItems.Count - 1
-                        Dim c As Color = Palette(legendItems(k) Mod Palette.Length)
-                        Using p As New Pen(c, 2), b As New SolidBrush(c)
-                            g.DrawLine(p, x + 2, mid, x + 18, mid)
-                            g.FillEllipse(b, x + 7, mid - 3, 6, 6)
-                        End Using
-                        Dim sz As SizeF = g.MeasureString(seriesList(legendItems(k)).Name, legendFont)
-                        g.DrawString(seriesList(legendItems(k)).Name, legendFont, textBrush, x + 22, mid - sz.Height / 2)
-                        x += widths(k)
+            g.DrawLine(Pens.Black, plot.Left, plot.Top, plot.Left, plot.Bottom)
+            g.DrawLine(Pens.Black, plot.Left, plot.Bottom, plot.Right, plot.Bottom)
+            For v As Double = If(scatter, xLo, 0) To xHi + xStep * 0.000000001 Step xStep
+                Dim text As String = v.ToString("G6")
+                If Not scatter Then
+                    For si As Integer = 0 To m_series.Count - 1
+                        If v < m_series(si).Elements.Count Then text = m_series(si).Elements(CInt(v)).Name : Exit For
                     Next
                 End If
-            Finally
-                textBrush.Dispose()
-            End Try
-
-            DrawBottomTitle(g, area, title, titleAtBottom, titleFont, titleColor, titleSize, rowTop, rowH, pad)
-        End Sub
-
-        Private Shared Sub DrawBottomTitle(ByVal g As Graphics, ByVal area As Rectangle, ByVal title As String,
-                                           ByVal atBottom As Boolean, ByVal f As Font, ByVal c As Color,
-                                           ByVal size As SizeF, ByVal rowTop As Integer, ByVal rowH As Integer,
-                                           ByVal pad As Integer)
-            If title = "" OrElse Not atBottom Then Exit Sub
-            Using b As New SolidBrush(c)
-                g.DrawString(title, f, b, area.Right - pad - size.Width, rowTop + (rowH - size.Height) / 2)
-            End Using
-        End Sub
-
-        ''' <summary>The name of point i in the first series that has one there.</summary>
-        Private Shared Function CategoryName(ByVal seriesList As List(Of Series), ByVal i As Integer) As String
-            For Each s As Series In seriesList
-                If i >= 0 AndAlso i < s.Elements.Count AndAlso Not String.IsNullOrEmpty(s.Elements(i).Name) Then
-                    Return s.Elements(i).Name
-                End If
+                g.DrawLine(Pens.Black, mapX(v), plot.Bottom, mapX(v), plot.Bottom + 4)
+                g.DrawString(text, Font, Brushes.Black, mapX(v) - g.MeasureString(text, Font).Width / 2, plot.Bottom + 5)
             Next
-            Return ""
-        End Function
+            For v As Double = yLo To yHi + yStep * 0.000000001 Step yStep
+                Dim text As String = v.ToString("G6")
+                g.DrawLine(Pens.Black, plot.Left - 4, mapY(v), plot.Left, mapY(v))
+                g.DrawString(text, Font, Brushes.Black, plot.Left - 5 - g.MeasureString(text, Font).Width, mapY(v) - fontH / 2.0F)
+            Next
+            g.DrawString(XAxis.Label.Text, Font, Brushes.Black, plot.Left + plot.Width / 2.0F, plot.Bottom + fontH + 8)
+            g.DrawString(YAxis.Label.Text, Font, Brushes.Black, area.Left + 4, plot.Top - fontH - 4)
+
+            For si As Integer = 0 To m_series.Count - 1
+                Dim points As New List(Of PointF)
+                For i As Integer = 0 To m_series(si).Elements.Count - 1
+                    Dim el As Element = m_series(si).Elements(i)
+                    Dim x As Double = If(scatter, el.XValue, i)
+                    If IsFinite(x) AndAlso IsFinite(el.YValue) Then points.Add(New PointF(mapX(x), mapY(el.YValue)))
+                Next
+                Using pen As New Pen(Palette(si Mod Palette.Length), 2), brush As New SolidBrush(pen.Color)
+                    If points.Count >= 2 Then g.DrawLines(pen, points.ToArray())
+                    For Each pt As PointF In points
+                        g.FillEllipse(brush, pt.X - 3, pt.Y - 3, 6, 6)
+                    Next
+                End Using
+            Next
+        End Sub
     End Class
 
 End Namespace

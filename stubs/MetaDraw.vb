@@ -10,7 +10,6 @@ Imports System.Drawing.Imaging
 
 Namespace MetaDrawLib
     Public Enum C_ObjectType
-        dtLine = 1
         dtPolyLine = 3
         Ellipse = 4
         ot_SOLID = 9
@@ -18,13 +17,11 @@ Namespace MetaDrawLib
     End Enum
 
     Public Enum C_LineStyle
-        Solid = 0
         Dash = 1
         Dot = 2
     End Enum
 
     Public Enum C_ClipBoardMask
-        None = 0
         Picture = 16
     End Enum
 End Namespace

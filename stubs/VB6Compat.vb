@@ -40,24 +40,17 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Function
     End Module
 
-    ' Groups the menu items of a VB6 control array under their indexes.
+    ' The menu items of a VB6 control array; the program reads no index back.
     Public Class ToolStripMenuItemArray
         Inherits Component
         Implements ISupportInitialize
-
-        Private ReadOnly items As New Dictionary(Of ToolStripItem, Short)
 
         Public Sub New(ByVal Container As IContainer)
             If Container IsNot Nothing Then Container.Add(Me)
         End Sub
 
         Public Sub SetIndex(ByVal Item As ToolStripItem, ByVal Index As Short)
-            items(Item) = Index
         End Sub
-
-        Public Function GetIndex(ByVal Item As ToolStripItem) As Short
-            Return items(Item)
-        End Function
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
