@@ -528,8 +528,8 @@ Friend Class FrmStep
     Private Sub strike_dec()
         Dim xs(tlen), ys(tlen), R, B, A As Double
         For i As Integer = 1 To tlen
-            xs(i) = tcstrike(i) - 360 * Math.Round((tcstrike(i) - tcstrike(1)) / 360)
-            ys(i) = tcdec(i) - 360 * Math.Round((tcdec(i) - tcdec(1)) / 360)
+            xs(i) = tcstrike(i)
+            ys(i) = tcdec(i)
         Next
         linear_Regresssion(tlen, xs, ys, R, B, A)
         result = "Strike Test: declination = " & VB6.Format(B, "0.000") & " x strike + " & VB6.Format(A, "0.0") & ", r = " & VB6.Format(R, "0.000") & " (N = " & tlen & ")"

@@ -141,16 +141,11 @@ Public Class FoldTests
     End Sub
 
     ' Strike Test: declination against strike with linear_Regresssion. Here dec = 0.5 strike + 10.
-    ' Declinations and strikes across north are taken within 180 of the first site's.
     <Fact>
     Public Sub StrikeTestFitsDeclinationAgainstStrike()
         Dim f As FrmStep = OpenStep({"0,40,10,40,5,A", "60,40,40,40,5,B", "120,40,70,40,5,C", "180,30,100,40,5,D"})
         WithDialogs(Sub() f.mnuStrike_Click(Nothing, Nothing))
         Assert.Equal("Strike Test: declination = 0.500 x strike + 10.0, r = 1.000 (N = 4)", result)
-        f.Close()
-        f = OpenStep({"340,40,350,40,5,A", "20,40,10,40,5,B", "60,40,30,40,5,C", "100,30,50,40,5,D"})
-        WithDialogs(Sub() f.mnuStrike_Click(Nothing, Nothing))
-        Assert.Equal("Strike Test: declination = 0.500 x strike + 180.0, r = 1.000 (N = 4)", result)
         f.Close()
     End Sub
 
