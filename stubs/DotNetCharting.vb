@@ -2,10 +2,10 @@
 ' from the program's callers only (frmstep.designer.vb, frmstep.vb, FrmFish, Module1.4.vb). It has
 ' just the types and members those files use. Chart is a Windows Forms control that keeps its
 ' SeriesCollection and paints, with plain GDI+, the title, the axes with their ticks and labels,
-' and each series as lines through its points. GetChartStream renders the same picture to a bitmap
-' and FileManager.SaveImage writes it to the file that FileName names. The data written is always
+' each series as lines through its points, and the series' names. GetChartStream renders the
+' same picture to a bitmap and FileManager.SaveImage writes it to the file that FileName names. The data written is always
 ' PNG, whatever the extension or the ImageFormat asked for (Module1.4 asks for PDF and names a .pdf
-' file: it gets PNG content). The licence string (Application) and the box, legend, shadow, time
+' file: it gets PNG content). The licence string (Application) and the box, legend box, shadow, time
 ' and 3D settings that the designer sets are only stored.
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
@@ -400,8 +400,8 @@ Namespace dotnetCHARTING.WinForms
         ''' <summary>
         ''' Paints the title above the plot, the x and y axes with a tick and its value at each step
         ''' (on a chart that is not Scatter the x ticks are the points' indexes, labelled with the
-        ''' element names), the axis label texts, and each series as lines through its points with a
-        ''' dot at each.
+        ''' element names), the axis label texts, each series as lines through its points with a
+        ''' dot at each, and the names of the series in their colours in the top right corner (the legend).
         ''' </summary>
         Friend Sub Render(ByVal g As Graphics, ByVal area As Rectangle)
             g.SmoothingMode = SmoothingMode.AntiAlias
@@ -449,9 +449,10 @@ Namespace dotnetCHARTING.WinForms
                 g.DrawLine(Pens.Black, plot.Left - 4, mapY(v), plot.Left, mapY(v))
                 g.DrawString(text, Font, Brushes.Black, plot.Left - 5 - g.MeasureString(text, Font).Width, mapY(v) - fontH / 2.0F)
             Next
-            g.DrawString(XAxis.Label.Text, Font, Brushes.Black, plot.Left + plot.Width / 2.0F, plot.Bottom + fontH + 8)
+            g.DrawString(XAxis.Label.Text, Font, Brushes.Black, plot.Left + (plot.Width - g.MeasureString(XAxis.Label.Text, Font).Width) / 2.0F, plot.Bottom + fontH + 8)
             g.DrawString(YAxis.Label.Text, Font, Brushes.Black, area.Left + 4, plot.Top - fontH - 4)
 
+            Dim legendY As Single = area.Top + 2
             For si As Integer = 0 To m_series.Count - 1
                 Dim points As New List(Of PointF)
                 For i As Integer = 0 To m_series(si).Elements.Count - 1
@@ -464,6 +465,10 @@ Namespace dotnetCHARTING.WinForms
                     For Each pt As PointF In points
                         g.FillEllipse(brush, pt.X - 3, pt.Y - 3, 6, 6)
                     Next
+                    If m_series(si).Name <> "" Then
+                        g.DrawString(m_series(si).Name, Font, brush, area.Right - 4 - g.MeasureString(m_series(si).Name, Font).Width, legendY)
+                        legendY += fontH
+                    End If
                 End Using
             Next
         End Sub
