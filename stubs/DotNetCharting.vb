@@ -3,10 +3,10 @@
 ' just the types and members those files use. Chart is a Windows Forms control that keeps its
 ' SeriesCollection and paints, with plain GDI+, the title, the axes with their ticks and labels,
 ' each series as lines through its points, and the series' names. GetChartStream renders the
-' same picture to a bitmap and FileManager.SaveImage writes it to the file that FileName names. The data written is always
-' PNG, whatever the extension or the ImageFormat asked for (Module1.4 asks for PDF and names a .pdf
-' file: it gets PNG content). The licence string (Application) and the box, legend box, shadow, time
-' and 3D settings that the designer sets are only stored.
+' same picture to a bitmap and FileManager.SaveImage writes it to the file that FileName names.
+' The data written is always PNG, whatever the extension or the ImageFormat asked for (Module1.4
+' asks for PDF and names a .pdf file: it gets PNG content). The licence string (Application) and
+' the box, legend box, shadow, time and 3D settings that the designer sets are only stored.
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.IO
@@ -401,7 +401,7 @@ Namespace dotnetCHARTING.WinForms
         ''' Paints the title above the plot, the x and y axes with a tick and its value at each step
         ''' (on a chart that is not Scatter the x ticks are the points' indexes, labelled with the
         ''' element names), the axis label texts, each series as lines through its points with a
-        ''' dot at each, and the names of the series in their colours in the top right corner (the legend).
+        ''' dot at each, and the series' names in their colours in the top right corner (the legend).
         ''' </summary>
         Friend Sub Render(ByVal g As Graphics, ByVal area As Rectangle)
             g.SmoothingMode = SmoothingMode.AntiAlias
