@@ -42,9 +42,9 @@ skipalfa:
         mdec = Atan(Y / X) / PIE
         ' Atan alone spans only -90 to 90, so these shifts set the quadrant from the signs of X
         ' and Y.
-        If (X < 0 And Y < 0) Then mdec = mdec + 180
+        If (X < 0 And Y <= 0) Then mdec = mdec + 180
         If (X < 0 And Y > 0) Then mdec = mdec + 180
-        If (X > 0 And Y < 0) Then mdec = mdec + 360
+        If (X >= 0 And Y < 0) Then mdec = mdec + 360
         minc = Atan(Z / C) / PIE
     End Sub
 

@@ -19,7 +19,7 @@ Partial Module Module1
         Dim a7 As Object
         mdraw.Visible = True
 
-        ' Any exception ends the drawing silently, leaving the objects already added on the
+        ' Any exception ends the drawing with a message, leaving the objects already added on the
         ' control.
         Try
             mdraw.Clear()
@@ -128,10 +128,11 @@ Partial Module Module1
                     mdraw.LineColor = Color.Blue
                 Next b
             End If
+            a1 = 1
             For b = 1 To datlen
-                ' Takes the first step whose x position lies inside the picture; setting b to
-                ' datlen ends the loop after it.
-                If xcenter + Xx(b) > 0 And xcenter + Xx(b) < deltax Then
+                ' Takes the first step whose x position lies inside the picture and off the centre
+                ' (step 1 when none does); setting b to datlen ends the loop after it.
+                If xcenter + Xx(b) > 0 And xcenter + Xx(b) < deltax And Xx(b) <> 0 Then
                     '------------------------24 Sept 2002 Upgrade inserted to improve basic program--------
                     a1 = b
                     '------------------------------------------------------------------------------------
@@ -238,6 +239,7 @@ Partial Module Module1
                 Add_Object_SquareZIJ(mdraw, a2, a6, ColorTranslator.ToOle(Color.White))
             Next b
         Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
     End Sub
 

@@ -104,7 +104,6 @@ Partial Module Module1
             Series0.Elements.Add(Punkt)
         Next
         SeriesCol.Add(Series0)
-        chart1.SeriesCollection.Add(SeriesCol)
         For i = 1 To 11
             Punkt1 = New Element
             Pst1 = CStr((i * 10) - 10)
@@ -150,7 +149,6 @@ Partial Module Module1
             Series0.Elements.Add(Punkt)
         Next
         SeriesCol.Add(Series0)
-        chart1.SeriesCollection.Add(SeriesCol)
         For i = 1 To 11
             Punkt = New Element
             Punkt.Name = CStr((i - 1) * 10)
@@ -159,7 +157,6 @@ Partial Module Module1
         Next
 
         SeriesCol.Add(Series1)
-        chart1.SeriesCollection.Add(SeriesCol)
 
         For i = 1 To 11
             Punkt2 = New Element

@@ -295,7 +295,7 @@ Module PCA
         ala = e(1, 3) / deg - sper1
         bb = System.Math.Sin(f(1, 3) / deg) * System.Math.Sin(sper2) + System.Math.Cos(f(1, 3) / deg) * System.Math.Cos(sper2) * System.Math.Cos(ala)
         ' Keeps the denominator of the Sqrt nonzero.
-        If System.Math.Abs(bb) >= 1 Then bb = 0.9999
+        If System.Math.Abs(bb) >= 1 Then bb = 0.9999 * System.Math.Sign(bb)
         paa1 = -System.Math.Atan(bb / System.Math.Sqrt(-bb * bb + 1)) * deg + 90
         If paa1 > 90 Then
             e(1, 3) = e(1, 3) + 180

@@ -4,7 +4,7 @@ Friend Class frmMain
 	Inherits System.Windows.Forms.Form
 	
     Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        ' An exception in any step skips the steps after it; the form still opens.
+        ' An exception in any step skips the steps after it and is shown; the form still opens.
         Try
             Iapd_Start_Path = My.Application.Info.DirectoryPath
             direct = My.Application.Info.DirectoryPath
@@ -15,6 +15,7 @@ Friend Class frmMain
             default_Renamed()
             student_test()
         Catch
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
     End Sub
 	''demagnetization selection

@@ -34,7 +34,7 @@ Partial Module Module1
         If datlen < 1 Then Exit Sub
 
         mdraw.Visible = True
-        ' Any error ends drawing with no report, leaving the objects added so far.
+        ' Any error ends drawing with a message, leaving the objects added so far.
         Try
             mdraw.Clear()
             mdraw.PicXSize = VB6.PixelsToTwipsX(mdraw.Width())
@@ -167,10 +167,11 @@ Partial Module Module1
 
             End If
 
+            idummy = 1
             For chr = 1 To datlen
-                ' Picks the first step whose x falls inside the plot; setting chr to datlen ends
-                ' the loop early.
-                If (xcenter + Xx(chr) > 0) And (xcenter + Xx(chr) < ax) Then
+                ' Picks the first step whose x falls inside the plot and off the centre (step 1 when
+                ' none does); setting chr to datlen ends the loop early.
+                If (xcenter + Xx(chr) > 0) And (xcenter + Xx(chr) < ax) And (Xx(chr) <> 0) Then
                     idummy = chr
                     chr = datlen
                 End If
@@ -275,6 +276,7 @@ Partial Module Module1
             Next chr
 
         Catch
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
     End Sub
 

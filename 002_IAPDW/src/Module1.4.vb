@@ -133,7 +133,6 @@ Module Module1
 
 		' --- Add series to collection (required for charting)
 		myCollection.Add(series1)
-		chart1.SeriesCollection.Add(myCollection)
 
 		For i = 1 To 11
 			tmpElm1 = New Element
@@ -196,7 +195,6 @@ Module Module1
 			series1.Elements.Add(tmpElm)
 		Next i
 		myCollection.Add(series1)
-		chart1.SeriesCollection.Add(myCollection)
 
 		For i = 1 To 11
 			tmpElm1 = New Element
@@ -206,7 +204,6 @@ Module Module1
 			series2.Elements.Add(tmpElm1)
 		Next i
 		myCollection.Add(series2)
-		chart1.SeriesCollection.Add(myCollection)
 
 		For i = 1 To 11
 

@@ -307,7 +307,7 @@ Module PCA
 
         dec = Math.Sin(Dir_i(1, 3) / deg) * Math.Sin(dp1) + Math.Cos(Dir_i(1, 3) / deg) * Math.Cos(dp1) * Math.Cos(delta)
 
-        If Math.Abs(dec) >= 1 Then dec = 0.9999
+        If Math.Abs(dec) >= 1 Then dec = 0.9999 * Math.Sign(dec)
         ang = -Math.Atan(dec / Math.Sqrt(-dec * dec + 1)) * deg + 90
         If ang > 90 Then
             Dir_d(1, 3) = Dir_d(1, 3) + 180
