@@ -106,6 +106,7 @@ Partial Friend Class FrmFish
 			
 			
 		Catch
+			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try 
         ' Runs on every path, including a cancelled dialog or a failed write.
         FileClose(1)
@@ -324,6 +325,7 @@ Partial Friend Class FrmFish
 			Next FF
 			FileClose(1)
 		Catch 
+			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try 
 
         ' Closes every file opened with FileOpen, so a write interrupted by an error does not

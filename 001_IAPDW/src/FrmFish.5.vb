@@ -392,7 +392,7 @@ End Sub
 			
 			OpenFileDialog1.FileName = "*.gsl"
 			
-			OpenFileDialog1.ShowDialog()
+			If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Try
 			filename_iap = OpenFileDialog1.FileName
 			
 			filename_iap = Trim(filename_iap)
@@ -438,6 +438,8 @@ End Sub
 			Next p
 			Label11.Text = flip
 		Catch 
+			FileClose(1)
+			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try
 		
 		' This runs even when loading failed or was cancelled, so no earlier Fisher result stays

@@ -6,11 +6,12 @@ Partial Friend Class FrmFish
     Public Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpen.Click
         Dim msg As String
         Dim k As Object
+        Dim i As Integer
         Try
             OpenFileDialog1.Filter = "Demagnetization Files (*.gsl)|*.gsl"
             OpenFileDialog1.FilterIndex = 1
             OpenFileDialog1.FileName = "*.gsl"
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Try
             filename_iap = OpenFileDialog1.FileName
             filename_iap = Trim$(filename_iap)
             FileOpen(1, filename_iap, OpenMode.Input)
@@ -32,7 +33,7 @@ Partial Friend Class FrmFish
             Array.Clear(stat_k, 0, stat_k.Length)
 
 
-            Dim i = 1
+            i = 1
             Do While Not EOF(1)
                 ' Each record is 14 values in this fixed order. mnusavefilter_Click writes them in
                 ' the same order, so the two must change together. Records are stored from index
@@ -79,6 +80,9 @@ Partial Friend Class FrmFish
 
             Label11.Text = msg
         Catch ex As Exception
+            ' The arrays were cleared once i is set: flen keeps the records read before the failure.
+            If i > 0 Then flen = i - 1
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
 
         ' These resets run even when opening or reading fails, because they sit after the Try
@@ -130,8 +134,8 @@ Partial Friend Class FrmFish
                 End If
             End If
         Next i
-        ' This is the sample spread, dividing by C - 1, so it needs at least two counted records.
-        sqnum = System.Math.Sqrt(M2 / (C - 1))
+        ' This is the sample spread, dividing by C - 1; a single counted record has no spread.
+        If C > 1 Then sqnum = System.Math.Sqrt(M2 / (C - 1))
         Text10.Text = Trim$(Str$(CDbl(VB6.Format(meanD, "0.0"))))
         Text11.Text = Trim$(Str$(CDbl(VB6.Format(sqnum, "0.0"))))
         Text12.Text = Trim$(Str$(C))
@@ -212,8 +216,8 @@ Partial Friend Class FrmFish
             End If
         Next i
 
-        ' Needs at least two counted records, as in mnuQ_Click.
-        N = System.Math.Sqrt(M2 / (c - 1))
+        ' Needs at least two counted records, as in mnuQ_Click; one record has no spread.
+        If c > 1 Then N = System.Math.Sqrt(M2 / (c - 1))
         Text10.Text = Trim$(Str$(CDbl(VB6.Format(KMEANI, "0.0"))))
         Text11.Text = Trim$(Str$(CDbl(VB6.Format(N, "0.0"))))
         Text12.Text = Trim$(Str$(c))

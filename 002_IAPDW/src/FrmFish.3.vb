@@ -64,7 +64,7 @@ Partial Friend Class FrmFish
         Try
             sfd.Title = "Save Fisher Mean"
             sfd.Filter = "Supported Formats|*.gsl|Datafile (*.gsl)|*.gsl"
-            sfd.CheckFileExists = True
+            sfd.CheckFileExists = False
             sfd.FilterIndex = 1
 
             fishname = Text15.Text  'save the filename
@@ -73,7 +73,7 @@ Partial Friend Class FrmFish
             Else
                 sfd.FileName = "*.gsl"
             End If
-            sfd.ShowDialog()
+            If sfd.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Try
             fishname = sfd.FileName
             ' When checked, each save adds another record to the end of the file instead of
             ' replacing it.
@@ -105,6 +105,7 @@ Partial Friend Class FrmFish
             PrintLine(1, Val(Text5.Text))
 
         Catch
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
         ' Runs after the Try even when writing failed, so file number 1 is always released.
         FileClose(1)
@@ -197,9 +198,12 @@ Partial Friend Class FrmFish
             xcom2 = InputBox(PRMPT, TITLE, DefaultX)
             For i = 1 To flen
                 fDEC(i) = fDEC(i) + xcom2
-                ' Only the upper end wraps: 355 + 10 = 365 becomes 5.
+                ' Both ends wrap: 355 + 10 = 365 becomes 5, 5 - 10 = -5 becomes 355.
                 If fDEC(i) > 360 Then
                     fDEC(i) = fDEC(i) - 360
+                End If
+                If fDEC(i) < 0 Then
+                    fDEC(i) = fDEC(i) + 360
                 End If
             Next i
             reload_grid()
@@ -294,6 +298,7 @@ Partial Friend Class FrmFish
                 FileClose(1)
             End If
         Catch
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
         ' Closes every open file, not just number 1, so the file is released even if the loop
         ' failed.

@@ -299,9 +299,8 @@ Partial Friend Class FrmFish
             OpenFileDialog1.Filter = "Demagnetization Files (*.gsl)|*.gsl"
             OpenFileDialog1.FilterIndex = 1
             OpenFileDialog1.FileName = "*.gsl"
-            ' If the dialog is cancelled the name stays "*.gsl", so FileOpen throws; the Catch
-            ' ignores it, and the charts are still hidden below.
-            OpenFileDialog1.ShowDialog()
+            ' If the dialog is cancelled nothing is read, and the charts are still hidden below.
+            If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Try
             filename_iap = OpenFileDialog1.FileName
             filename_iap = Trim(filename_iap)
             FileOpen(1, filename_iap, OpenMode.Input)
@@ -344,6 +343,8 @@ Partial Friend Class FrmFish
             Next
             Label11.Text = m99
         Catch exc As Exception
+            FileClose(1)
+            MsgBox(exc.Message, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
         ' After a merge, any Fisher plots describe the old data set, so they are hidden.
         CheckBox1.Checked = False

@@ -19,7 +19,7 @@ Partial Friend Class FrmFish
 			OpenFileDialog1.Filter = "Demagnetization Files (*.gsl)|*.gsl"
 			OpenFileDialog1.FilterIndex = 1
 			OpenFileDialog1.FileName = "*.gsl"
-			OpenFileDialog1.ShowDialog()
+			If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Try
 			filename_iap = OpenFileDialog1.FileName
 			filename_iap = VB.Trim(filename_iap)
 			
@@ -86,6 +86,9 @@ Partial Friend Class FrmFish
 			Next 
 			Label11.Text = b
 		Catch
+			' The arrays were cleared once j is set: flen keeps the records read before the failure.
+			If j > 0 Then flen = j - 1
+			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try
 		
 		''''''INIZIALITION
@@ -137,8 +140,8 @@ Partial Friend Class FrmFish
 			End If
 		Next 
 		
-		' Sample deviation divides by inc - 1, so it needs at least two counted rows.
-		devst = Math.Sqrt(summ / (inc - 1))
+		' Sample deviation divides by inc - 1; a single counted row has no deviation.
+		If inc > 1 Then devst = Math.Sqrt(summ / (inc - 1))
 		
 		' Rounded to one decimal; Trim drops the leading space Str adds to positive numbers.
 		Text10.Text = Trim(Str(CDbl(VB6.Format(mean, "0.0"))))
@@ -230,7 +233,7 @@ Partial Friend Class FrmFish
 			End If
 		Next 
 		
-		devst = Math.Sqrt(summ / (inc - 1))
+		If inc > 1 Then devst = Math.Sqrt(summ / (inc - 1))
 		
 		Text10.Text = Trim(Str(CDbl(VB6.Format(mean, "0.0"))))
 		Text11.Text = Trim(Str(CDbl(VB6.Format(devst, "0.0"))))

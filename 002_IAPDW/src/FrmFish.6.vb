@@ -137,6 +137,30 @@ Partial Class FrmFish
                         temp = line_mad(right + t)
                         line_mad(right + t) = line_mad(right)
                         line_mad(right) = temp
+                        temp = line_strike(right + t)
+                        line_strike(right + t) = line_strike(right)
+                        line_strike(right) = temp
+                        temp = line_dip(right + t)
+                        line_dip(right + t) = line_dip(right)
+                        line_dip(right) = temp
+                        temp = stat_r(right + t)
+                        stat_r(right + t) = stat_r(right)
+                        stat_r(right) = temp
+                        temp = stat_k(right + t)
+                        stat_k(right + t) = stat_k(right)
+                        stat_k(right) = temp
+                        temp = stat_n(right + t)
+                        stat_n(right + t) = stat_n(right)
+                        stat_n(right) = temp
+                        tempstr = line_loc(right + t)
+                        line_loc(right + t) = line_loc(right)
+                        line_loc(right) = tempstr
+                        tempstr = line_comp(right + t)
+                        line_comp(right + t) = line_comp(right)
+                        line_comp(right) = tempstr
+                        tempstr = line_comm(right + t)
+                        line_comm(right + t) = line_comm(right)
+                        line_comm(right) = tempstr
                         tempstr = samp(right + t)
                         samp(right + t) = samp(right)
                         samp(right) = tempstr
@@ -317,7 +341,7 @@ Partial Class FrmFish
     End Sub
 
     Private Sub WriteTwovariablePlotToPDFvectorFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteTwovariablePlotToPDFvectorFileToolStripMenuItem.Click
-        SaveDotNetcharting(Chart1, "CoVPlot")
+        SaveDotNetcharting(Chart3, "CoVPlot")
     End Sub
 
     Private Sub SwitchDipTOPlungeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SwitchDipTOPlungeToolStripMenuItem.Click

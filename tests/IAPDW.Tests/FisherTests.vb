@@ -246,4 +246,54 @@ Public Class FisherTests
         End Try
     End Sub
 
+    ' Q ratio and susceptibility of a single counted record: its mean, and no spread.
+    <Fact>
+    Public Sub QRatioAndSusceptibilityOfOneRecordHaveNoSpread()
+        SetRows(New Object(,) {{"A", "ChRM", 30, 40, 2, "12.56636"}})
+        Dim f As FrmFish = ShownForm()
+        Try
+            f.mnuQ.PerformClick()
+            Assert.Equal({"4", "0", "1"}, {f.Text10.Text, f.Text11.Text, f.Text12.Text})
+            f.mnuSus1.PerformClick()
+            Assert.Equal({"12.6", "0", "1"}, {f.Text10.Text, f.Text11.Text, f.Text12.Text})
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' A .gsl that ends inside a record: Open keeps the records before it, Merge keeps the rows it had
+    ' and frees the file for the next merge; both say so. Saves into a missing folder say so too.
+    <Fact>
+    Public Sub FilesThatFailToReadOrWriteAreReported()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "fishio" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim rec As String = String.Join(vbCrLf, {"S1", "A", "0", "10", "ChRM", "30", "40", "2", "0", "0", "100", "0", "0", "0"}) & vbCrLf
+        Dim good As String = Path.Combine(dir, "good.gsl"), bad As String = Path.Combine(dir, "bad.gsl")
+        File.WriteAllText(good, rec)
+        File.WriteAllText(bad, rec & "S2" & vbCrLf & "A" & vbCrLf & "0" & vbCrLf)
+        Dim titles As New List(Of String)
+        Dim note As Action(Of Form) = Sub(d)
+                                          titles.Add(d.Text)
+                                          d.Close()
+                                      End Sub
+        SetRows(Sites)
+        Dim f As FrmFish = ShownForm()
+        Try
+            WithDialogs(Sub() f.mnuOpen.PerformClick(), bad, note)
+            Assert.Equal(1, IAPDW1.flen)
+            Assert.Equal(30.0F, IAPDW1.fDEC(1))
+            WithDialogs(Sub() f.mnuMerge.PerformClick(), bad, note)
+            Assert.Equal(1, IAPDW1.flen)
+            WithDialogs(Sub() f.mnuMerge.PerformClick(), good, note)
+            Assert.Equal(2, IAPDW1.flen)
+            Assert.Equal({"Error TRAP", "Error TRAP"}, titles)
+            WithDialogs(Sub() f.Command2.PerformClick(), Path.Combine(dir, "none", "m.gsl"), note)
+            WithDialogs(Sub() f.mnufold.PerformClick(), Path.Combine(dir, "none", "m.sbc"), note)
+            Assert.Equal({"Error TRAP", "Error TRAP", "Error TRAP", "Error TRAP"}, titles)
+        Finally
+            f.Dispose()
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
 End Class
