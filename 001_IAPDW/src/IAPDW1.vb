@@ -472,15 +472,16 @@ Module IAPDW1
 
 
 		' kappa = (N - 1) / (N - R). For example, N = 10 and R = 9.8 give kappa = 45. Identical
-		' directions (R = N) give 99999 in place of infinity.
-		If flen - R = 0 Then
+		' directions (R = N) and one direction (whose R may round a little away from 1) give 99999
+		' in place of infinity.
+		If flen - R = 0 Or flen = 1 Then
 			kappa = 99999.0#
 		Else
 			kappa = (flen - 1) / (flen - R)
 		End If
 
 		halfangle = 0.05 'IAPD DEFAULTS
-		If R = flen Then
+		If R = flen Or flen = 1 Then
 			alfa = 0
 		Else
 
@@ -542,20 +543,34 @@ Module IAPDW1
 		Dim j As Object
 		Dim i As Object
 		Dim t As String
+		Dim data_end As Long
 
 
 		Try
-			CObj(frmMain.Controls("CMDialog1")).Filter = ("Datafiles (*.*)|" & "*.*" & "|")
-			CObj(frmMain.Controls("CMDialog1")).Filter = ("Datafiles (*.*)|" & "*.*" & "|")
-			CObj(frmMain.Controls("CMDialog1")).FilterIndex = 1
-			CObj(frmMain.Controls("CMDialog1")).FilterIndex = 1
-			CObj(frmMain.Controls("CMDialog1")).FileName = "*.*"
-			CObj(frmMain.Controls("CMDialog1")).FileName = "*.*"
-			CObj(frmMain.Controls("CMDialog1")).ShowDialog()
-			nf = CObj(frmMain.Controls("CMDialog1")).FileName
+			frmMain.CMDialog1Open.Filter = ("Datafiles (*.*)|" & "*.*")
+			frmMain.CMDialog1Open.Filter = ("Datafiles (*.*)|" & "*.*")
+			frmMain.CMDialog1Open.FilterIndex = 1
+			frmMain.CMDialog1Open.FilterIndex = 1
+			frmMain.CMDialog1Open.FileName = "*.*"
+			frmMain.CMDialog1Open.FileName = "*.*"
+			If frmMain.CMDialog1Open.ShowDialog() <> DialogResult.OK Then Exit Sub
+			nf = frmMain.CMDialog1Open.FileName
 			co_system = 1
 
 			FileOpen(1, nf, OpenMode.Input)
+
+			' The data end where the last bottum_lines lines of the file begin.
+			data_end = 0
+			While Not EOF(1)
+				t = LineInput(1)
+				data_end = data_end + 1
+			End While
+			Seek(1, 1)
+			For j = 1 To data_end - bottum_lines
+				t = LineInput(1)
+			Next
+			data_end = Seek(1)
+			Seek(1, 1)
 
 			' Only the last header line is kept, in TITLE.
 			For j = 1 To header_lines
@@ -566,7 +581,7 @@ Module IAPDW1
 			i = 1
 			' READ DATA AND SEARCH FOR AND SPECIFIED MARKERS AND VALUES
 
-			While Not EOF(1)
+			While Not EOF(1) And Seek(1) < data_end
 				' READ AND BREAK A LINE OF DATA
 				For j = 1 To data_lines
 					' Input splits each row into data_lines fields. datafree holds 51 slots, so
@@ -622,6 +637,10 @@ Module IAPDW1
 			SAMPLE = nf
 			frmTable.ShowDialog()
 		Catch
+			' The steps read before the error are kept, and the user is told.
+			If i > 0 Then NUMBER = i - 1
+			datlen = NUMBER
+			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try
 		FileClose()
 	End Sub
@@ -657,7 +676,7 @@ Module IAPDW1
 		Dim Sx As Object, Sx2 As Object, Sy2 As Object, Sxy As Object
 		Dim N As Object
 		Dim dN As Object
-		Dim ra(50) As Object
+		Dim ra(1000) As Object
 		Dim sumx, sumy As Object
 		Dim t1, t2 As Object
 		Dim startVG As Object
@@ -886,7 +905,7 @@ Module IAPDW1
 		Try
 			path = Dir(Iapd_Start_Path & "\iapdw.set", vbNormal)
 			If path <> "" Then
-				FileOpen(3, path, OpenMode.Input)
+				FileOpen(3, Iapd_Start_Path & "\iapdw.set", OpenMode.Input)
 				' The field order must match save_defaults line for line. The last two values are
 				' read and discarded. When no settings file is found, every default is kept.
 				Input(3, IP1)
@@ -943,9 +962,12 @@ Module IAPDW1
 		Dim ok11 As Object
 
 
+		' A read error closes file 1 and goes on to the caller.
+		On Error GoTo read_error
 		If Form = "o" Then GoTo OXFORD
 		If Form = "c" Then GoTo Ceed
 		If Form = "a" Then GoTo Arhus
+		If Form = "f" Then Exit Sub ' free_import in open_type has read the file
 		If Form = "g" Then
 			read2g()
 			Exit Sub
@@ -1219,6 +1241,10 @@ Arhus:
 			Final = "NO DATA WAS READ - CHECK DATA FORMAT"
 			MsgBox(Final, MsgBoxStyle.OkOnly, "Error TRAP")
 		End If
+		Exit Sub
+read_error:
+		FileClose(1)
+		Err.Raise(Err.Number, Err.Source, Err.Description)
 	End Sub
 	Public Sub pallat(ByRef ic As Object, ByRef pl As Object)
 
@@ -1372,7 +1398,9 @@ Arhus:
 		Else
 
 			FileOpen(1, nf, OpenMode.Output)
-			l4 = Left(SAMPLE, 8)
+			' The name is right-aligned in columns 1..8, since open_file pads the title so that its
+			' first blank lands at column 9.
+			l4 = Right(Space(8) & Left(SAMPLE, 8), 8)
 			Print(1, l4)
 			' These TAB positions set the Oxford header columns; open_file reads the same header
 			' back through fixed Mid offsets.
@@ -1661,6 +1689,9 @@ Arhus:
 		' bb satisfies tan(bb) = 2 / tan(I). dp and dm below use the same bb: dp = alfa(1 +
 		' 3cos²bb)/2 and dm = alfa sin(bb) / cos(I).
 		bb = Math.Atan(2 / Math.Tan(t2))
+		' atan gives -90..90, but bb (the colatitude p) lies in 0..180: a negative inclination has
+		' bb above 90.
+		If bb < 0 Then bb = bb + pi
 		dm = alfa * Math.Sin(bb) / Math.Cos(t2)
 		t3 = Math.Sin(g) * Math.Cos(bb) + Math.Cos(g) * Math.Sin(bb) * Math.Cos(t1)
 		dp = 0.5 * alfa * (1 + 3 * Math.Cos(bb) * Math.Cos(bb))
@@ -1684,6 +1715,7 @@ Arhus:
 		End If
 
 		If L < 0 Then L = 360 + L
+		If L >= 360 Then L = L - 360
 		dp = Math.Abs(dp)
 		dm = Math.Abs(dm)
 	End Sub
@@ -1857,16 +1889,17 @@ Arhus:
 		test = Trim(test)
 		k = Len(test)
 		i = 1
-		' ASK starts out empty, which compares equal to 0, so the loop always runs at least once.
-		' It stops at the first character examined that is not NUL.
-		While ASK = 0
+		' ASK starts out empty, which compares equal to 0, so the loop runs at least once unless
+		' test is empty. It stops at the first character that is not NUL, or when none is left.
+		While ASK = 0 And k > 0
 			ASK = Asc(Mid(test, i, 1))
 
 			If ASK = 0 Then
 				test = Right(test, k - 1)
 				k = k - 1
+			Else
+				i = i + 1
 			End If
-			i = i + 1
 		End While
 
 	End Sub
@@ -1911,9 +1944,11 @@ Arhus:
 		' cosine of the arc.
 		CARTESIAN22(TOT, Y2, xb, yb, zb, X1)
 		dotproduct = xa * xb + ya * yb + za * zb
-		' The early exit avoids dividing by a zero square root in the arccosine below.
-		If System.Math.Abs(dotproduct) = 1 Then
+		' The early exit avoids dividing by a zero (or, rounded past 1, no) square root in the
+		' arccosine below: equal directions are 0 apart, opposite ones 180 degrees (pi in radians).
+		If System.Math.Abs(dotproduct) >= 1 Then
 			arcangle = 0
+			If dotproduct < 0 Then arcangle = pi / deg
 			Exit Sub
 		End If
 		arcangle = -Math.Atan(dotproduct / Math.Sqrt(-dotproduct * dotproduct + 1)) + pi / 2

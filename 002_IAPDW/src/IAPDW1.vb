@@ -474,17 +474,18 @@ Module IAPDW1
         r = Math.Sqrt((x * x) + (y * y) + (z * z))
         z1 = Math.Sqrt((x * x) + (y * y))
 
-        If (tlen - r) = 0 Then
+        If (tlen - r) = 0 Or tlen = 1 Then
             kappa = 99999.0!
         Else
             ' kappa = (N-1)/(N-R). Example: N=10 and R=9.8 give 9/0.2 = 45. N equal to R (one
-            ' sample, or identical directions) would divide by zero, so 99999 is used instead.
+            ' sample, whose R may round a little away from 1, or identical directions) would divide
+            ' by zero, so 99999 is used instead.
             kappa = (tlen - 1) / (tlen - r)
         End If
         z_Renamed = 0.05
 
-        ' An exact N=R also skips the alfa95 formula, whose exponent 1/(N-1) has no value for N=1.
-        If r = tlen Then
+        ' N=R (or N=1) also skips the alfa95 formula, whose exponent 1/(N-1) has no value for N=1.
+        If r = tlen Or tlen = 1 Then
             alfa = 0
             GoTo pole1
         End If
@@ -533,14 +534,16 @@ pole1:
 err_fisher:
     End Sub
     ''' <summary>
-    ''' Reads a user-chosen text file laid out by header_lines, data_lines and the *_col settings.
-    ''' Any error ends the import silently, and the FileClose() after the Try closes whatever was
-    ''' left open.
+    ''' Reads a user-chosen text file laid out by header_lines, data_lines and the *_col settings;
+    ''' the last bottum_lines lines are not data. A read error ends the import with a message,
+    ''' keeping the steps read so far, and the FileClose() after the Try closes whatever was left
+    ''' open. Cancel in the file dialog reads nothing.
     ''' </summary>
     Sub free_import() ' loads in the optional and free format data files    
         Dim w99, temp, temp1 As Object
         Dim bline As String
         Dim w As Object
+        Dim data_end As Long
         Try
             With frmMain.CMDialog1Open
                 .Filter = "Datafiles (*.*)|*.*"
@@ -561,16 +564,28 @@ err_fisher:
                 .FileName = "*.*"
             End With
             With frmMain.CMDialog1Open
-                .ShowDialog()
+                If .ShowDialog() <> DialogResult.OK Then Exit Sub
             End With
             nf = frmMain.CMDialog1Open.FileName
             co_system = 1
             FileOpen(1, nf, OpenMode.Input)
+            ' The data end where the last bottum_lines lines of the file begin.
+            data_end = 0
+            While Not (EOF(1))
+                bline = LineInput(1)
+                data_end = data_end + 1
+            End While
+            Seek(1, 1)
+            For w = 1 To data_end - bottum_lines
+                bline = LineInput(1)
+            Next
+            data_end = Seek(1)
+            Seek(1, 1)
             For w = 1 To header_lines ' reads the title
                 TITLE = LineInput(1)
             Next
             w99 = 1
-            While Not (EOF(1))
+            While Not (EOF(1)) And Seek(1) < data_end
                 ' Each step is exactly data_lines comma- or space-separated values, not one text
                 ' line. datafree holds up to 50 values.
                 For w = 1 To data_lines
@@ -617,6 +632,9 @@ err_fisher:
             SAMPLE = nf
             frmTable.ShowDialog()
         Catch
+            If w99 > 0 Then NUMBER = w99 - 1
+            datlen = NUMBER
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
         FileClose()
 
@@ -643,7 +661,7 @@ err_fisher:
         Dim sklope, ymean As Object
         Dim g As Object
         Dim w As Object
-        Dim aaa(50) As Object
+        Dim aaa(1000) As Object
         If (TELL < 2) Then GoTo skipplane
 
         For g = 1 To TELL - 1
@@ -706,8 +724,7 @@ err_fisher:
             ' the plot centre.
             frmZij.MDraw.AddObject(1, Int(ACOS), Int(dmin), Int(fmin), Int(fmax))
             ' Yy is swapped for zz so the same sums serve the vertical projection. aaa holds
-            ' indices up to 50, so max must stay at or below 50. Yy is restored before the next
-            ' component reads it.
+            ' the same indices as Yy. Yy is restored before the next component reads it.
             For n = low To max
                 aaa(n) = Yy(n)
                 Yy(n) = zz(n)
@@ -902,7 +919,7 @@ exit_Mcfad:
     ''' <summary>
     ''' Reads nf in the format chosen by Form into the step arrays, starting at index 1. Sets NUMBER
     ''' and datlen to the step count and TELL to 1, and starts in geographic coordinates. The step
-    ''' arrays hold indices up to 250.
+    ''' arrays hold indices up to 250. A read error closes file 1 and goes on to the caller.
     ''' </summary>
     Sub open_file() ' loads in the direction
         Dim w99 As Integer
@@ -913,6 +930,7 @@ exit_Mcfad:
         Dim blank As String
         Dim tabvalue(10) As String
         Dim spacepos As Integer
+        On Error GoTo read_error
         If Form = "o" Then GoTo openzij
         If Form = "c" Then GoTo openseries
         If Form = "2G" Then GoTo open_2G
@@ -1274,6 +1292,10 @@ open_cal:         ' Caltech FSU Key West South Florida Archives
             MsgBox(info, MsgBoxStyle.OkOnly, "Error TRAP")
         End If
 get_out:
+        Exit Sub
+read_error:
+        FileClose(1)
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
     ''' <summary>
     ''' Paleolatitude in degrees from inclination ic. Example: inc 60 gives 40.9.
@@ -1910,6 +1932,7 @@ no_save1:
     End Sub
     ''' <summary>
     ''' Trims spaces, then drops leading characters with code 0 up to the first other character.
+    ''' A field of blanks or NULs only comes back empty.
     ''' </summary>
     Sub strip12(ByRef test As String)
         test = (Trim(test))
@@ -1920,15 +1943,15 @@ no_save1:
         pos = 1
         Dim temp As Object
 
-        While temp = 0
+        While temp = 0 And w > 0
             temp = Asc(Mid(test, pos, 1))
             If temp = 0 Then
                 test = Right(test, w - 1)
                 w = w - 1
 
+            Else
+                pos = pos + 1
             End If
-
-            pos = pos + 1
         End While
     End Sub
 
@@ -1967,10 +1990,12 @@ exit_parametric_test:
 
 
         temp = ((x1 * x2) + (y1 * y2) + (z1 * z2))
-        ' A dot product of exactly 1 in size is caught here, before sqrt(1 - temp^2) becomes zero
-        ' in the division below.
-        If System.Math.Abs(temp) = 1 Then
+        ' A dot product of 1 in size (or just above it by rounding) is caught here, before sqrt(1 -
+        ' temp^2) becomes zero or has no value in the division below: equal directions are 0
+        ' apart, opposite ones 180 degrees (pi in radians).
+        If System.Math.Abs(temp) >= 1 Then
             arcangle = 0
+            If temp < 0 Then arcangle = pi / deg
             GoTo exit_arc
         End If
         ' pi/2 minus the arcsin is the arccos, in radians.

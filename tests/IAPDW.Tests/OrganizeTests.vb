@@ -84,6 +84,11 @@ Public Class OrganizeTests
         Assert.Equal(2.5, IAPDW1.a95(2), 2)
         Assert.Equal(120.0, IAPDW1.rike, 2)
         Assert.Equal(30.0, IAPDW1.dip, 2)
+        ' A row that is not numbers fails to read; the next file opens all the same.
+        Dim bad = Put("bad.d", "BG02", "5", "120", "30", "0 ten 20.5 3.5 1.5")
+        Assert.ThrowsAny(Of Exception)(Sub() Read("b", bad))
+        Read("b", p)
+        Assert.Equal(2, IAPDW1.datlen)
     End Sub
 
     <Fact>
@@ -125,6 +130,8 @@ Public Class OrganizeTests
         For k As Integer = 1 To 10
             Dim l As String = k.ToString() & "   " & (k * 10).ToString().PadLeft(8) & "-20.0".PadLeft(7) & "15.0".PadLeft(5) & " " &
                 (k * 30).ToString("0.0").PadLeft(6) & (k - 50).ToString("0.0").PadLeft(6) & New String(" "c, 21) & (k * 0.000001).ToString("0.000E+00").PadLeft(11)
+            If k = 2 Then l = l.Replace("  60.0", ChrW(0) & ChrW(0) & "60.0") ' a field led by NULs
+            If k = 3 Then l = l.Replace(" 15.0", "     ") ' a blank field
             sb.Append(l.PadRight(160)).Append(vbCrLf)
         Next
         Dim p = Path.Combine(dir, "g2.dat")
@@ -132,6 +139,8 @@ Public Class OrganizeTests
         Read("g", p)
         Assert.Equal(10, IAPDW1.datlen)
         AssertStep(1, 10, 30, -49, 1)
+        AssertStep(2, 20, 60, -48, 2)
+        Assert.Equal(0.0, IAPDW1.coreinc(3), 2)
         AssertStep(9, 90, 270, -41, 9)
         AssertStep(10, 100, 300, -40, 10)
         Assert.Equal(340.0, IAPDW1.coredec(10), 2) ' -20 wraps into 0..360
@@ -200,6 +209,13 @@ Public Class OrganizeTests
         IAPDW1.open_file()
         Assert.Equal(2, IAPDW1.datlen)
         AssertStep(2, 100, 350.5, -40, 1.25)
+        ' Bottom lines (a count kept in iapdw.set) follow the data and are not read as steps.
+        IAPDW1.bottum_lines = 2
+        p = Put("foot.txt", "free file", "second header", "0 2.5 10.0 20.0 1.5", "50 2 15 25 1", "100 1.25 350.5 -40 2.0", "end of data", "3 steps")
+        WithDialogs(AddressOf IAPDW1.free_import, p, CloseIt)
+        Assert.Equal(3, IAPDW1.datlen)
+        AssertStep(3, 100, 350.5, -40, 1.25)
+        Assert.Equal(p, IAPDW1.SAMPLE)
     End Sub
 
     <Fact>

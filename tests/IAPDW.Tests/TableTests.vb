@@ -137,4 +137,21 @@ Public Class TableTests
         End Try
     End Sub
 
+    ' The Zijderveld line fit of a component saved over steps 1..60 draws its two lines (the
+    ' plotted points on y = 2x and z = x) and leaves the plotted points as they were.
+    <Fact>
+    Public Sub LineFitOfAComponentPastStepFifty()
+        IAPDW1.default_Renamed()
+        For t As Integer = 1 To 60
+            IAPDW1.Xx(t) = 100 - t : IAPDW1.Yy(t) = 2 * (100 - t) : IAPDW1.zz(t) = 100 - t
+        Next
+        IAPDW1.TELL = 2 : IAPDW1.Atell(2, 1) = 0 : IAPDW1.Atell(10, 1) = 1 : IAPDW1.Atell(11, 1) = 60
+        Dim zij = Global.IAPDW.My.MyProject.Forms.frmZij
+        zij.MDraw.Clear()
+        IAPDW1.line_fit()
+        Assert.Equal(2, zij.MDraw.ObjectCount)
+        Assert.Equal(198.0, CDbl(IAPDW1.Yy(1)), 3)
+        Assert.Equal(80.0, CDbl(IAPDW1.Yy(60)), 3)
+    End Sub
+
 End Class

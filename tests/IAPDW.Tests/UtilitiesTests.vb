@@ -75,6 +75,17 @@ Public Class UtilitiesTests
         f.Command1_Click(Nothing, Nothing)
         Near(38.27, f.Text11) : Near(6.27, f.Text12)
         Assert.Equal("Do NOT share a common mean at 95% confidence", f.Text13.Text)
+        ' Two groups of one polarity: the inverted mean is opposite the first, 180 degrees off,
+        ' also where the dot product rounds past -1; a perfect reversal (rounding past 1) is 0.
+        Fill(f, "10", "50", "10", "9.8", "45", "10", "50", "12", "11.7", "36.7")
+        f.Command1_Click(Nothing, Nothing)
+        Near(180, f.Text11)
+        Fill(f, "0", "-77.6", "10", "9.8", "45", "0", "-77.6", "12", "11.7", "36.7")
+        f.Command1_Click(Nothing, Nothing)
+        Near(180, f.Text11)
+        Fill(f, "0", "83.2", "10", "9.8", "45", "180", "-83.2", "12", "11.7", "36.7")
+        f.Command1_Click(Nothing, Nothing)
+        Assert.Equal("0.0", f.Text11.Text)
     End Sub
 
     ' Weights 1/e^2: mean 98.667, error 1/sqrt(1/4 + 1/16 + 1) = 0.873, MSWD 2.667/2.
