@@ -93,6 +93,7 @@ Friend Class frmGreat
             If dip3 > 360 Then dip3 = dip3 - 360
             Draw_Great_MD(MDraw, dip3, dip4, 0, 1)
         Catch
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
     End Sub
 
@@ -197,15 +198,15 @@ Friend Class frmGreat
     End Sub
 
     Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpen.Click
-
+        Dim i As Integer
         Try
             CommonDialog1Open.Filter = "Great Cicle Files (*.chc)|*.chc"
             CommonDialog1Open.FilterIndex = 1
             CommonDialog1Open.FileName = "*.chc"
-            CommonDialog1Open.ShowDialog()
+            ' Cancel ends here quietly.
+            If CommonDialog1Open.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             filename_iap = CommonDialog1Open.FileName
             If filename_iap <> "" Then
-                Dim i As Integer
                 FileOpen(1, filename_iap, OpenMode.Input)
                 ' All arrays are cleared first so that rows from a longer earlier file do not
                 ' remain past the new flen.
@@ -248,12 +249,17 @@ Friend Class frmGreat
 
             End If
         Catch
+            ' A file or record that cannot be read: the file is closed, flen counts the planes read
+            ' before it, and the user is told.
+            FileClose(1)
+            If i > 0 Then flen = i - 1
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
     End Sub
     Sub mnuSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSave.Click
+        Dim i As Integer
         Try
             'Save Plane File
-            Dim i As Integer
             Dim fopen As System.Windows.Forms.SaveFileDialog
             fopen = New System.Windows.Forms.SaveFileDialog
             Dim sTmp As String
@@ -318,6 +324,9 @@ Friend Class frmGreat
             FileClose(vFileName)
             show_data(filename_iap)
         Catch
+            FileClose(1)
+            If i > 0 Then flen = i - 1
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
 
     End Sub

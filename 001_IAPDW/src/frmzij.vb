@@ -174,7 +174,7 @@ Friend Class frmZij
 		TELL = 1
 		cplanes = 1
 		normal = - 1
-        RadioButton2.Checked = True
+        RadioButton1.Checked = True
 		Call load_comp()
 		Call Zijder_MD3(MDraw)
 		'  ////////////////////////////////////////////////////////////////
@@ -302,7 +302,7 @@ Friend Class frmZij
 	
 	Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command8.Click
 		'  ////////////////////////////////////////////////////////////////
-		If gridx > 0 And gridy = 1 Then
+		If gridx > 0 And gridy = 2 Then
 			Dim t As Object
 			Dim lim As Object
             Dim b As Object
@@ -333,6 +333,8 @@ Friend Class frmZij
                 Next lim
                 cplanes = cplanes - 1
             Next t
+            ' The selection is used once; a further Delete needs a new click on a row header.
+            gridy = 0
 
             Call load_comp()
 		Else
@@ -395,6 +397,7 @@ Friend Class frmZij
                 Next lim
                 TELL = TELL - 1
             Next t
+            gridy = 0
 
             Call load_comp()
             Call Zijder_MD3(MDraw)
@@ -428,7 +431,7 @@ Friend Class frmZij
         Dim a As Object
         Dim Max As Object
         Dim t As Object
-        Text4.Text = CStr(a)
+        Text4.Text = IAPDW1.location
         Text5.Text = Str(bed_strike)
         Text6.Text = Str(bed_dip)
         MDraw.MousePointer = 5
@@ -629,6 +632,8 @@ Friend Class frmZij
 
             Call Zijder_MD3(MDraw)
         Catch ex As Exception
+            ' Cancel in the open dialog leaves nf empty and ends here quietly.
+            If nf <> "" Then MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
         '        //////////////////////////////////////////////////////////////
     End Sub
@@ -868,9 +873,10 @@ Friend Class frmZij
     End Sub
 
     Private Sub grid1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grid1.RowHeaderMouseClick
-        ' Both grids write the same selection fields, so whichever grid was clicked last decides
-        ' what the Delete buttons remove. The range maths assumes a contiguous block whose element
-        ' 0 is its highest row, e.g. indices 2..4 give RowSelected 5, count 3, gridx 3, erow 5.
+        ' Both grids write the same selection fields; gridy tells which table they belong to (1
+        ' lines, 2 planes), so each Delete button acts only on its own table. The range maths
+        ' assumes a contiguous block whose element 0 is its highest row, e.g. indices 2..4 give
+        ' RowSelected 5, count 3, gridx 3, erow 5.
         RowSelected = grid1.SelectedRows(0).Index 'The index of the first selected row.
         RowSelected = RowSelected + 1 ' /// start with first row 1
         RowNumbers = grid1.SelectedRows.Count
@@ -889,7 +895,7 @@ Friend Class frmZij
         RowNumbers = grid2.SelectedRows.Count
         erow = RowSelected
         If (RowNumbers = 1) Then : gridx = RowSelected : Else : gridx = RowSelected - RowNumbers + 1 : End If
-        gridy = 1
+        gridy = 2
     End Sub
 
     ' Mono raises no RowHeaderMouseClick; a click on a row header comes there only as MouseClick.

@@ -56,9 +56,9 @@ Friend Class frmGreat
     Sub mnuCalc_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCalc.Click
         Dim X, Y, dec2
 
-        ' Any error jumps to the empty Catch, so the steps after it are skipped silently; text
-        ' boxes filled before the error keep their new values, and Save stays disabled if the
-        ' error comes before it is enabled.
+        ' Any error jumps to the Catch, which shows it; the steps after it are skipped, text boxes
+        ' filled before the error keep their new values, and Save stays disabled if the error
+        ' comes before it is enabled.
         Try
             ' The dialog is modal, so calc_great runs only after it closes and uses sa and sb as
             ' they stand at that point.
@@ -96,7 +96,7 @@ Friend Class frmGreat
             Draw_Great_MD(MDraw, X, Y, CInt(False), 1)
 
         Catch
-
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
 
     End Sub
@@ -221,12 +221,13 @@ Friend Class frmGreat
     End Sub
     'UPGRADE_WARNING: Event mnuOpen.Click has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
     Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpen.Click
-
+        Dim ii As Integer
         Try
             CommonDialog1Open.Filter = "Great Cicle Files (*.chc)|*.chc"
             CommonDialog1Open.FilterIndex = 1
             CommonDialog1Open.FileName = "*.chc"
-            CommonDialog1Open.ShowDialog()
+            ' Cancel ends here quietly.
+            If CommonDialog1Open.ShowDialog() <> DialogResult.OK Then Exit Sub
             filename_iap = CommonDialog1Open.FileName
             If filename_iap <> "" Then
                 ' The arrays are cleared only after the open succeeds, so a failed open leaves the
@@ -250,7 +251,7 @@ Friend Class frmGreat
                 ' Each record has six fields, read in the order from, to, dec, inc, MAD and
                 ' sample; this is the order that mnuSave_Click writes. An empty file gives flen =
                 ' 0, and then the grid is not rebuilt.
-                Dim ii As Integer = 1
+                ii = 1
                 Do While Not EOF(1)
                     Input(1, line_from(ii))
                     Input(1, line_to(ii))
@@ -267,6 +268,11 @@ Friend Class frmGreat
                 End If
             End If
         Catch
+            ' A file or record that cannot be read: the file is closed, flen counts the planes read
+            ' before it, and the user is told.
+            FileClose(1)
+            If ii > 0 Then flen = ii - 1
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
 
     End Sub
@@ -294,7 +300,8 @@ Friend Class frmGreat
                 Exit Sub
             Else
                 FileOpen(1, filename_iap, OpenMode.Append)
-                ii = 1
+                ' ii stays 0 until the reload clears the arrays, so a failed write keeps flen.
+                ii = 0
 
                 ' One record is written in the field order that the Input loop below reads back.
                 PrintLine(1, felt(sa), felt(sb), VB6.Format(gdec, "0.0"), VB6.Format(ginc, "0.0"), VB6.Format(madp, "0.0"), SAMPLE)
@@ -332,6 +339,9 @@ Friend Class frmGreat
                 show_data(filename_iap)
             End If
         Catch
+            FileClose(1)
+            If ii > 0 Then flen = ii - 1
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
     End Sub
     ''' <summary>

@@ -151,7 +151,7 @@ Partial Friend Class frmZij
 		TELL = 1
 		cplanes = 1
 		normal = True
-        RadioButton2.Checked = True
+        RadioButton1.Checked = True
 		load_comp()
 		Module1.Zijder_MD3(MDraw)
 		
@@ -168,7 +168,7 @@ Partial Friend Class frmZij
 				comm = "LINE(PCA)" 
 			End If
 			comp = "?" 
-			sitename = Text4.Text
+			IAPDW1.location = Text4.Text
 			' Bedding is re-read from the boxes so the latest edits are saved.
 			bed_strike = Val(Text5.Text)
 			bed_dip = Val(Text6.Text)
@@ -186,7 +186,7 @@ Partial Friend Class frmZij
 		If cplanes > 1 Then
 			comm = "PLANE" 
 			comp = "?" 
-            sitename = Text4.Text
+            IAPDW1.location = Text4.Text
             bed_strike = Val(Text5.Text)
             bed_dip = Val(Text6.Text)
             save_planes()
@@ -280,7 +280,7 @@ Partial Friend Class frmZij
 		Dim prws As Object
 		Dim a As Object
 
-        If gridx > 0 And gridy = 1 Then
+        If gridx > 0 And gridy = 2 Then
 			erow = gridx
 			' Same block removal as Command9, applied to ctell and cplanes.
 			xrow = IAPDW1.erow
@@ -301,6 +301,8 @@ Partial Friend Class frmZij
 				Next 
 				cplanes = cplanes - 1
 			Next 
+			' The selection is used once; a further Delete needs a new click on a row header.
+			gridy = 0
             load_comp()
 		Else
 			Dim k As MsgBoxResult
@@ -357,10 +359,15 @@ Partial Friend Class frmZij
 						Atell(4, a) = Atell(4, a + 1)
 						Atell(5, a) = Atell(5, a + 1)
 						Atell(6, a) = Atell(6, a + 1)
+						' LINEFIND's fitted ends, which lnf_fit draws, move with their line.
+						xtell(1, a) = xtell(1, a + 1) : xtell(2, a) = xtell(2, a + 1)
+						ytell(1, a) = ytell(1, a + 1) : ytell(2, a) = ytell(2, a + 1)
+						ztell(1, a) = ztell(1, a + 1) : ztell(2, a) = ztell(2, a + 1)
 					End If
 				Next a
 				TELL = TELL - 1
 			Next mrow
+			gridy = 0
 			load_comp()
             Module1.Zijder_MD3(MDraw)
         Else
@@ -389,7 +396,7 @@ Partial Friend Class frmZij
 		' gives 1026 - 107 = 919.
 		MDraw.Height = (Screen.PrimaryScreen.Bounds.Height * 0.95) - MDraw.Top
 		
-		Text4.Text = sitename
+		Text4.Text = IAPDW1.location
 		Text5.Text = brike.ToString()
 		Text6.Text = bdip.ToString()
 		MDraw.MousePointer = 5
@@ -569,7 +576,8 @@ Partial Friend Class frmZij
 	Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpen.Click
 		Dim m As Integer
 		
-		' Any failure while opening, reading or drawing ends the handler silently.
+		' A failure while opening, reading or drawing is shown; Cancel in the open dialog leaves nf
+		' empty and ends quietly.
 		Try
 			open_type()
 			open_file()
@@ -580,6 +588,7 @@ Partial Friend Class frmZij
 			Next m
             Module1.Zijder_MD3(MDraw)
         Catch
+            If nf <> "" Then MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try
 	End Sub
 	
@@ -643,7 +652,7 @@ Partial Friend Class frmZij
 
         ' LABEL comes first, then the parameters one per line. This order is the file layout, so
         ' keep it.
-        FileOpen(1, "line.inn", OpenMode.Output)
+        FileOpen(1, Iapd_Start_Path & "\line.inn", OpenMode.Output)
 		
 		PrintLine(1, LABEL)
 		PrintLine(1, lnfrho)
@@ -671,10 +680,10 @@ Partial Friend Class frmZij
 
         FileClose(1)
 		
-		' An lnf.txt left in the current directory is removed before the run.
-		RFound = Dir("lnf.txt")
+		' An lnf.txt left in the program's folder is removed before the run.
+		RFound = Dir(Iapd_Start_Path & "\lnf.txt")
 		If RFound <> "" Then
-			Kill("lnf.txt")
+			Kill(Iapd_Start_Path & "\lnf.txt")
 		End If
 		
         ' Shell waits for iapdlnf32.exe to exit, so lnf.txt is complete by the time Command1 reads
@@ -803,7 +812,8 @@ Partial Friend Class frmZij
         Else
             gridx = RowSelected - RowNumbers + 1
         End If
-        ' The delete buttons refuse to act until a row header click has set gridy to 1.
+        ' The delete buttons refuse to act until a row header click has set gridy, 1 for this
+        ' table and 2 for the planes table.
         gridy = 1
 
     End Sub
@@ -821,7 +831,7 @@ Partial Friend Class frmZij
         Else
             gridx = RowSelected - RowNumbers + 1
         End If
-        gridy = 1
+        gridy = 2
 
     End Sub
     Private Sub Frame1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Frame1.Enter

@@ -112,7 +112,7 @@ Public Class ZijderveldTests
         Assert.Equal(2, CInt(IAPDW1.TELL))
         Assert.Equal(8, CInt(IAPDW1.Atell(10, 1)))
         ' Planes Delete of the selected row.
-        IAPDW1.gridx = 1 : IAPDW1.erow = 1 : IAPDW1.gridy = 1
+        ClickRowHeader(Zij.grid2, 0)
         Fire(Zij, "Command8_Click")
         Assert.Equal(1, CInt(IAPDW1.cplanes))
         Assert.Equal(0, Zij.grid2.Rows.Count)
@@ -225,6 +225,75 @@ Public Class ZijderveldTests
         Dim g As New frmGreat
         g.mnuInter_Click(Nothing, Nothing)
         Near(30, Val(g.Text1.Text)) : Near(20, Val(g.Text2.Text))
+    End Sub
+
+    ' Six steps along the great circle whose pole is dec 120, inc 30, then six along the one whose
+    ' pole is dec 20, inc -40.
+    Private Shared Sub AlongTwoGreatCircles()
+        Dim poles()() As Double = {Vec(120, 30, 1), Vec(20, -40, 1)}
+        For c As Integer = 0 To 1
+            Dim p() As Double = poles(c)
+            Dim a() As Double = {p(1), -p(0), 0}
+            Dim n As Double = Math.Sqrt(a(0) ^ 2 + a(1) ^ 2)
+            a(0) /= n : a(1) /= n
+            Dim b() As Double = {p(1) * a(2) - p(2) * a(1), p(2) * a(0) - p(0) * a(2), p(0) * a(1) - p(1) * a(0)}
+            For k As Integer = 0 To 5
+                Dim th As Double = (10 + 15 * k) * Math.PI / 180, m As Double = 14 - 6 * c - k
+                SetStep(6 * c + k + 1, 60 * c + 10 * k, {(Math.Cos(th) * a(0) + Math.Sin(th) * b(0)) * m, (Math.Cos(th) * a(1) + Math.Sin(th) * b(1)) * m, (Math.Cos(th) * a(2) + Math.Sin(th) * b(2)) * m})
+            Next
+        Next
+    End Sub
+
+    ' A click on the header of row r of frmZij's table, as its RowHeaderMouseClick handler takes it.
+    Private Shared Sub ClickRowHeader(grid As DataGridView, r As Integer)
+        grid.ClearSelection()
+        grid.Rows(r).Selected = True
+        GetType(frmZij).GetMethod(grid.Name & "_RowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Zij, New Object() {grid, Nothing})
+    End Sub
+
+    ' Each Delete removes the rows chosen in its own table, once: clicked again, or after rows
+    ' were chosen in the other table, it asks for a selection and removes nothing.
+    <Fact>
+    Public Sub DeleteTakesOnlyAFreshSelectionInItsOwnTable()
+        AlongTwoGreatCircles()
+        IAPDW1.suppress = 0
+        Fire(Zij, "Command1_Click")
+        Assert.Equal(3, CInt(IAPDW1.TELL)) : Assert.Equal(3, CInt(IAPDW1.cplanes))
+        WithDialogs(Sub()
+                        ClickRowHeader(Zij.grid1, 0)
+                        Fire(Zij, "Command8_Click")
+                        Fire(Zij, "Command9_Click")
+                        Fire(Zij, "Command9_Click")
+                        ClickRowHeader(Zij.grid2, 0)
+                        Fire(Zij, "Command8_Click")
+                        Fire(Zij, "Command8_Click")
+                    End Sub)
+        Assert.Equal(2, CInt(IAPDW1.TELL)) : Assert.Equal(2, CInt(IAPDW1.cplanes))
+        Assert.Equal(110, CInt(IAPDW1.Atell(1, 1)))
+        Near(200, IAPDW1.ctell(3, 1)) : Near(40, IAPDW1.ctell(4, 1))
+    End Sub
+
+    ' Great Circles: a plane file with a record that does not read (a dec of "abc"), opened or
+    ' appended to by Save Plane, leaves file number 1 free, so the next plane file opens.
+    <Fact>
+    Public Sub PlaneFileReadErrorsLeaveTheFileNumberFree()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "iapdw-great-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim bad As String = Path.Combine(dir, "bad.chc"), good As String = Path.Combine(dir, "good.chc")
+        File.WriteAllText(bad, "0 50 120.0 30.0 0.1 S1" & vbCrLf & "60 110 abc 40.0 0.1 S1" & vbCrLf)
+        File.WriteAllText(good, "0 50 120.0 30.0 0.1 S1" & vbCrLf & "60 110 200.0 40.0 0.1 S1" & vbCrLf)
+        AlongAGreatCircle()
+        Dim g As New frmGreat
+        WithDialogs(Sub() g.mnuOpen_Click(Nothing, Nothing), bad, Nothing)
+        IAPDW1.flen = 0
+        WithDialogs(Sub() g.mnuOpen_Click(Nothing, Nothing), good, Nothing)
+        Assert.Equal(2, IAPDW1.flen)
+        WithDialogs(Sub() g.mnuCalc_Click(Nothing, Nothing), Sub(d As frmMan) Fire(d, "Command1_Click"))
+        WithDialogs(Sub() g.mnuSave_Click(Nothing, Nothing), bad, Nothing)
+        IAPDW1.flen = 0
+        WithDialogs(Sub() g.mnuOpen_Click(Nothing, Nothing), good, Nothing)
+        Assert.Equal(2, IAPDW1.flen)
+        Assert.Equal(2, g.grid1.Rows.Count)
     End Sub
 
 End Class
