@@ -19,7 +19,7 @@ Partial Friend Class FrmNrm
         If Text2.Text = "" Then Text2.Text = "NRM"
         entry = Trim(Text1.Text)
 
-        ' Any error ends the scan with no message. FileClose() below then closes every file still
+        ' Any error ends the scan and is shown. FileClose() below then closes every file still
         ' open.
         Try
             List1.Items.Clear()
@@ -96,6 +96,7 @@ Partial Friend Class FrmNrm
             FileClose(2)
             List1.Items.Add("Finished..Saved as NRM.gsl")
         Catch
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
         FileClose()
 	End Sub
@@ -186,7 +187,7 @@ Partial Friend Class FrmNrm
             FileClose(2)
             List1.Items.Add("Finished....")
         Catch
-
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
 	End Sub
 	

@@ -56,6 +56,7 @@ Friend Class Form1
 				save_file()
 			End If
 		Catch
+			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try
 		
 		FileClose()
@@ -233,6 +234,12 @@ Friend Class Form1
 					Exit For
 				End If
 			Next j
+			' A sample with no orientation entry is not converted: the boxes still hold another
+			' sample's strike and dip.
+			If j > msamp Then
+				MsgBox("No orientation for " & sampleName & ": not converted", MsgBoxStyle.Critical, "Warning")
+				Continue For
+			End If
 			
 			List3.Items.Clear()
 			List4.Items.Clear()
@@ -349,9 +356,11 @@ Friend Class Form1
 			End If
 			dialog.Dispose()
 			
-			' On cancel nfl is empty, FileOpen throws, and the empty Catch ends the sub with
+			' On cancel nfl is empty, FileOpen throws, and the Catch ends the sub quietly with
 			' nothing loaded.
 			FileOpen(45, nfl, OpenMode.Input)
+			List1.Items.Clear()
+			List2.Items.Clear()
 			
 			items = 1
 			delim = Chr(9) ' delimited by TAB
@@ -397,6 +406,9 @@ Friend Class Form1
 				
 			Next i
 		Catch
+			' A file that fails part-way keeps the rows read.
+			If items > 0 Then mlen = items - 1
+			If nfl <> "" Then MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try
 		
 		' FileClose with no arguments closes every open file, so file 45 is released even after an
@@ -431,6 +443,8 @@ Friend Class Form1
 			Do While Not EOF(45)
 				
 				cline = LineInput(45) ' Read line into variable.
+				' A blank line is no entry.
+				If Trim(cline) = "" Then Continue Do
 				
 				For i = 1 To 4
 					locate = InStr(cline, " ")
@@ -455,6 +469,10 @@ Friend Class Form1
 			
 			FileClose(45)
 		Catch
+			' Cancel leaves nfl empty and ends here quietly. A file that fails part-way keeps the
+			' entries read.
+			If items > 0 Then msamp = items - 1
+			If nfl <> "" Then MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
 		End Try
 		
 		FileClose()

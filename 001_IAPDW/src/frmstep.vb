@@ -186,6 +186,7 @@ Friend Class FrmStep
         frmEDS.Text3.Text = ""
         frmEDS.Text4.Text = ""
         frmEDS.Text5.Text = ""
+        frmEDS.Text6.Text = ""
 
         frmEDS.ShowDialog()
 
@@ -334,17 +335,22 @@ Friend Class FrmStep
 
         ' Merged records go after the current data, starting at index tlen + 1.
         i = tlen + 1
-        Do While Not EOF(1)
-            ' Each record is strike, dip, dec, inc, alpha95, site. This differs from the grid
-            ' column order and must match the order mnuSave writes.
-            Input(1, tcstrike(i))
-            Input(1, tcdip(i))
-            Input(1, tcdec(i))
-            Input(1, tcinc(i))
-            Input(1, tcalfa(i))
-            Input(1, tcsamp(i))
-            i = i + 1
-        Loop
+        Try
+            Do While Not EOF(1)
+                ' Each record is strike, dip, dec, inc, alpha95, site. This differs from the grid
+                ' column order and must match the order mnuSave writes.
+                Input(1, tcstrike(i))
+                Input(1, tcdip(i))
+                Input(1, tcdec(i))
+                Input(1, tcinc(i))
+                Input(1, tcalfa(i))
+                Input(1, tcsamp(i))
+                i = i + 1
+            Loop
+        Catch ex As Exception
+            ' A record that cannot be read ends the merge; the records read whole are kept.
+            VB.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error TRAP")
+        End Try
         tlen = i - 1
 
         FileClose(1)
@@ -352,8 +358,8 @@ Friend Class FrmStep
         Call grid()
     End Sub
     Public Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpen.Click
+        Dim i As Integer
         Try
-            Dim i As Integer
 
             Dim openDialog1 As New OpenFileDialog
             openDialog1.Title = "Open Demagnetization File"
@@ -384,6 +390,13 @@ Friend Class FrmStep
             Grid1.Visible = True
             Call grid()
         Catch ex As Exception
+            ' Cancel leaves filename_sbc empty and ends here quietly. A file that fails part-way
+            ' keeps the records read whole.
+            If filename_sbc <> "" Then
+                If i > 0 Then tlen = i - 1
+                Call grid()
+                VB.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error TRAP")
+            End If
         End Try
         ' FileClose with no arguments closes every open file. This includes file 1 when reading
         ' stopped before the inner FileClose.
@@ -473,6 +486,7 @@ Friend Class FrmStep
             FileClose(1)
 
         Catch ex As Exception
+            VB.MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
         FileClose()
 
@@ -1036,9 +1050,9 @@ Friend Class FrmStep
         UpdateArray(DV)
     End Sub
     ''' <summary>
-    ''' Stores the selection as 1-based rows. erow is the clicked row, and gridx is the first row of
-    ''' a block of RowNumbers rows ending there. mnuInv and mnuDel swap the two ends if they come
-    ''' out reversed.
+    ''' Stores the selection as 1-based rows: gridx is the lowest selected row and erow the highest.
+    ''' SelectedRows holds the rows newest first, not by row, so after a shift-click the first of
+    ''' them need not be an end of the block.
     ''' </summary>
     Private Sub Grid1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Grid1.RowHeaderMouseClick
 
@@ -1049,7 +1063,11 @@ Friend Class FrmStep
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected - RowNumbers + 1
+            gridx = RowSelected
+            For Each rw As DataGridViewRow In Grid1.SelectedRows
+                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+                If rw.Index + 1 > erow Then erow = rw.Index + 1
+            Next
         End If
 
       

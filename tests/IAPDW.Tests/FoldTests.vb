@@ -175,4 +175,39 @@ Public Class FoldTests
         Assert.Equal(0.0F, fDEC(12))
     End Sub
 
+    ' File > Save As to a folder that is not there (a mistyped or removed one): nothing is written,
+    ' and the user is told so instead of taking the sites for saved.
+    <Fact>
+    Public Sub SaveThatCannotWriteIsReported()
+        Dim f As FrmStep = OpenStep(Sites)
+        Dim file As String = Path.Combine(Path.GetTempPath(), "iapdw-missing-" & Guid.NewGuid().ToString("N"), "sites.sbc")
+        Dim shown As String = ""
+        WithDialogs(Sub() f.mnuSave_Click(Nothing, Nothing), file, Sub(d)
+                                                                      shown = d.Text
+                                                                      d.Close()
+                                                                  End Sub)
+        f.Close()
+        Assert.Equal("Error TRAP", shown)
+    End Sub
+
+    ' Row 6 selected, then row 3 shift-clicked: Mono adds rows 3 to 5 after row 6, and the click on
+    ' row 3's header (raised as Mono does, as MouseClick) takes the block 3 to 6. Edit > Invert
+    ' turns those four rows and no other.
+    <Fact>
+    Public Sub ShiftClickedBlockIsInvertedWhole()
+        Dim f As FrmStep = OpenStep(Sites)
+        f.Grid1.ClearSelection()
+        For Each r As Integer In {5, 2, 3, 4}
+            f.Grid1.Rows(r).Selected = True
+        Next
+        Dim header As System.Drawing.Rectangle = f.Grid1.GetCellDisplayRectangle(-1, 2, False)
+        GetType(Control).GetMethod("OnMouseClick", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).Invoke(f.Grid1, {New MouseEventArgs(MouseButtons.Left, 1, header.X + 5, header.Y + 5, 0)})
+        f.mnuInv_Click(Nothing, Nothing)
+        f.Close()
+        Assert.Equal(328.7F, tcdec(2))
+        Assert.Equal(149.9F, tcdec(3), 3)
+        Assert.Equal(-36.2F, tcinc(6))
+        Assert.Equal(35.5F, tcdec(7))
+    End Sub
+
 End Class
