@@ -265,9 +265,9 @@ Partial Friend Class FrmFish
     End Sub
     Private Sub grid1_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grid1.RowHeaderMouseClick
 
-        ' RowSelected is 1-based to match the arrays. gridx is the first row of a block that ends
-        ' at RowSelected: with 3 rows selected and index 5 first in the collection, RowSelected is
-        ' 6 and gridx is 4.
+        ' RowSelected is 1-based to match the arrays. gridx is the lowest selected row and erow the
+        ' highest: SelectedRows holds the rows newest first, not by row, so after a shift-click
+        ' the first of them need not be an end of the block.
         RowSelected = grid1.SelectedRows(0).Index
         RowSelected += 1
         RowNumbers = grid1.SelectedRows.Count
@@ -275,7 +275,11 @@ Partial Friend Class FrmFish
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected - RowNumbers + 1
+            gridx = RowSelected
+            For Each rw As DataGridViewRow In grid1.SelectedRows
+                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+                If rw.Index + 1 > erow Then erow = rw.Index + 1
+            Next
         End If
         gridy = 1
 

@@ -874,14 +874,22 @@ Friend Class frmZij
 
     Private Sub grid1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grid1.RowHeaderMouseClick
         ' Both grids write the same selection fields; gridy tells which table they belong to (1
-        ' lines, 2 planes), so each Delete button acts only on its own table. The range maths
-        ' assumes a contiguous block whose element 0 is its highest row, e.g. indices 2..4 give
-        ' RowSelected 5, count 3, gridx 3, erow 5.
+        ' lines, 2 planes), so each Delete button acts only on its own table. gridx and erow are
+        ' the lowest and highest selected rows (1-based): SelectedRows holds the rows newest first,
+        ' not by row, e.g. indices 2..4 give gridx 3, erow 5.
         RowSelected = grid1.SelectedRows(0).Index 'The index of the first selected row.
         RowSelected = RowSelected + 1 ' /// start with first row 1
         RowNumbers = grid1.SelectedRows.Count
         erow = RowSelected
-        If (RowNumbers = 1) Then : gridx = RowSelected : Else : gridx = RowSelected - RowNumbers + 1 : End If
+        If (RowNumbers = 1) Then
+            gridx = RowSelected
+        Else
+            gridx = RowSelected
+            For Each rw As DataGridViewRow In grid1.SelectedRows
+                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+                If rw.Index + 1 > erow Then erow = rw.Index + 1
+            Next
+        End If
         gridy = 1
     End Sub
 
@@ -894,7 +902,15 @@ Friend Class frmZij
         RowSelected = RowSelected + 1 ' /// start with first row 1
         RowNumbers = grid2.SelectedRows.Count
         erow = RowSelected
-        If (RowNumbers = 1) Then : gridx = RowSelected : Else : gridx = RowSelected - RowNumbers + 1 : End If
+        If (RowNumbers = 1) Then
+            gridx = RowSelected
+        Else
+            gridx = RowSelected
+            For Each rw As DataGridViewRow In grid2.SelectedRows
+                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+                If rw.Index + 1 > erow Then erow = rw.Index + 1
+            Next
+        End If
         gridy = 2
     End Sub
 

@@ -256,8 +256,8 @@ Partial Class FrmFish
 
     Private Sub grid1_RowHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grid1.RowHeaderMouseClick
 
-        ' The index becomes 1-based. With N rows selected, gridx = RowSelected - N + 1. For
-        ' example, row 8 with 3 rows selected gives 6.
+        ' The index becomes 1-based. With N rows selected, gridx is the lowest of them and erow the
+        ' highest, as SelectedRows holds them newest first, not by row.
         RowSelected = Me.grid1.SelectedRows.Item(0).Index
         RowSelected = RowSelected + 1
         RowNumbers = Me.grid1.SelectedRows.Count
@@ -265,7 +265,11 @@ Partial Class FrmFish
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected - RowNumbers + 1
+            gridx = RowSelected
+            For Each rw As DataGridViewRow In Me.grid1.SelectedRows
+                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+                If rw.Index + 1 > erow Then erow = rw.Index + 1
+            Next
         End If
         gridy = 1
 

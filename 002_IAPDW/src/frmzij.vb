@@ -800,9 +800,8 @@ Partial Friend Class frmZij
     End Sub
     Private Sub grid1_RowHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grid1.RowHeaderMouseClick
 
-        ' SelectedRows(0) is taken as the bottom of a contiguous block, and indexes become 1-based
-        ' to match Atell. For example, three rows with SelectedRows(0).Index 4 give erow 5 and
-        ' gridx 3.
+        ' gridx and erow are the lowest and highest selected rows, and indexes become 1-based to
+        ' match Atell: SelectedRows holds the rows newest first, not by row.
         RowSelected = grid1.SelectedRows(0).Index
         RowSelected = RowSelected + 1 '(*) nos gusta el 1 
         RowNumbers = grid1.SelectedRows.Count
@@ -810,7 +809,11 @@ Partial Friend Class frmZij
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected - RowNumbers + 1
+            gridx = RowSelected
+            For Each rw As DataGridViewRow In grid1.SelectedRows
+                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+                If rw.Index + 1 > erow Then erow = rw.Index + 1
+            Next
         End If
         ' The delete buttons refuse to act until a row header click has set gridy, 1 for this
         ' table and 2 for the planes table.
@@ -829,7 +832,11 @@ Partial Friend Class frmZij
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected - RowNumbers + 1
+            gridx = RowSelected
+            For Each rw As DataGridViewRow In grid2.SelectedRows
+                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+                If rw.Index + 1 > erow Then erow = rw.Index + 1
+            Next
         End If
         gridy = 2
 

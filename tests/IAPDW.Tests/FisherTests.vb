@@ -99,6 +99,23 @@ Public Class FisherTests
         End Try
     End Sub
 
+    ' Rows chosen from the last up (a shift-click above) are inverted as one block, all of them.
+    <Fact>
+    Public Sub InvertTakesABlockChosenFromTheBottomUp()
+        SetRows(New Object(,) {{"A", "C", 10, 40, 2, ""}, {"A", "C", 20, 30, 2, ""}, {"A", "C", 30, 20, 2, ""}})
+        Dim f As FrmFish = ShownForm()
+        Try
+            f.grid1.ClearSelection()
+            For Each r As Integer In {2, 0, 1}
+                f.grid1.Rows(r).Selected = True
+            Next
+            WithDialogs(Sub() f.mnuInv.PerformClick())
+            Assert.Equal({-40.0F, -30.0F, -20.0F}, {IAPDW1.fINC(1), IAPDW1.fINC(2), IAPDW1.fINC(3)})
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SwitchDipToPlungeAndIndividualBedding()
         SetRows(New Object(,) {{"A", "C", 10, -30, 2, ""}, {"A", "C", 50, 20, 2, ""}})

@@ -271,6 +271,16 @@ Public Class ZijderveldTests
         Assert.Equal(2, CInt(IAPDW1.TELL)) : Assert.Equal(2, CInt(IAPDW1.cplanes))
         Assert.Equal(110, CInt(IAPDW1.Atell(1, 1)))
         Near(200, IAPDW1.ctell(3, 1)) : Near(40, IAPDW1.ctell(4, 1))
+        ' A block chosen from its last row up (a shift-click above) is deleted whole.
+        Fire(Zij, "Command1_Click")
+        WithDialogs(Sub()
+                        Zij.grid1.ClearSelection()
+                        Zij.grid1.Rows(1).Selected = True
+                        Zij.grid1.Rows(0).Selected = True
+                        GetType(frmZij).GetMethod("grid1_RowHeaderMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Zij, New Object() {Zij.grid1, Nothing})
+                        Fire(Zij, "Command9_Click")
+                    End Sub)
+        Assert.Equal(1, CInt(IAPDW1.TELL))
     End Sub
 
     ' Great Circles: a plane file with a record that does not read (a dec of "abc"), opened or
