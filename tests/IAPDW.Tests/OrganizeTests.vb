@@ -317,6 +317,53 @@ Public Class OrganizeTests
         Assert.True(File.Exists(Path.Combine(dir, "AA1.dat")))
     End Sub
 
+    ' Import Michigan File, its gaps: a blank line in the orientation file (between the entries and
+    ' at the end) is no entry, so a sample looked up past it gets its own orientation, when selected
+    ' and in Autoconvert; a sample with no entry is left out of Autoconvert with a warning, not
+    ' written with the strike of the sample before it; a second demagnetization file replaces the
+    ' sample list of the first.
+    <Fact>
+    Public Sub MichiganOrientationGapsAndASecondFile()
+        Dim demag = Put("mi.txt", "AA1 0 1.5 0.0025 10.0 20.0 NRM", "BB2 0 1.0 0.004 100.0 30.0 NRM")
+        Dim convert = Function(orient As String) As List(Of String)
+                          Dim shown As New List(Of String)
+                          Dim f As New Form1
+                          f.Show()
+                          WithDialogs(Sub()
+                                          f.mnuOpen_Click(Nothing, Nothing)
+                                          f.mnuOrient_Click(Nothing, Nothing)
+                                      End Sub, demag, orient)
+                          Dim cwd = Environment.CurrentDirectory
+                          Try
+                              Environment.CurrentDirectory = dir
+                              WithDialogs(Sub() f.mnUauto_Click(Nothing, Nothing), Sub(d As Form)
+                                                                                       shown.Add(d.Text)
+                                                                                       d.Close()
+                                                                                   End Sub)
+                          Finally
+                              Environment.CurrentDirectory = cwd
+                          End Try
+                          f.List2.SelectedIndex = 1
+                          shown.Add(f.Text1.Text & "/" & f.Text2.Text)
+                          f.Close()
+                          Return shown
+                      End Function
+        Assert.Equal({"30/80"}, convert(Put("mo.txt", "AA1 90 90 0 0", "", "BB2 30 80 0 0", "")).ToArray())
+        Read("o", Path.Combine(dir, "BB2.dat"))
+        Assert.Equal(30.0, IAPDW1.rike, 2)
+        File.Delete(Path.Combine(dir, "BB2.dat"))
+        Assert.Equal("Warning", convert(Put("mo.txt", "AA1 90 90 0 0"))(0))
+        Assert.False(File.Exists(Path.Combine(dir, "BB2.dat")))
+        Dim g As New Form1
+        g.Show()
+        WithDialogs(Sub()
+                        g.mnuOpen_Click(Nothing, Nothing)
+                        g.mnuOpen_Click(Nothing, Nothing)
+                    End Sub, demag, Put("mj.txt", "CC3 0 1.0 0.004 100.0 30.0 NRM"))
+        Assert.Equal({"CC3"}, g.List2.Items.Cast(Of String).ToArray())
+        g.Close()
+    End Sub
+
     ' Exit writes iapdw.set in the program's folder; the next start reads it from there, whatever
     ' the current folder is.
     <Fact>
