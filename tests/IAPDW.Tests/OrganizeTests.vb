@@ -274,6 +274,17 @@ Public Class OrganizeTests
         Assert.Equal("Free", IAPDW1.coreToGeo)
     End Sub
 
+    ' Import Michigan File shown, with its demagnetization and orientation files opened from its menu.
+    Private Shared Function OpenMichigan(demag As String, orient As String) As Form1
+        Dim f As New Form1
+        f.Show()
+        WithDialogs(Sub()
+                        f.mnuOpen_Click(Nothing, Nothing)
+                        f.mnuOrient_Click(Nothing, Nothing)
+                    End Sub, demag, orient)
+        Return f
+    End Function
+
     ' Import Michigan File: core directions with the core orientation give geographic ones; Save
     ' writes an Oxford .dat that the Oxford reader reads back; Autoconvert writes every sample.
     <Fact>
@@ -282,12 +293,7 @@ Public Class OrganizeTests
                                   "BB2 0 1.0 0.004 100.0 30.0 NRM")
         Dim orient = Put("mo.txt", "AA1 90 90 0 0", "BB2 0 90 0 0")
         Dim saved = Path.Combine(dir, "AA1out.dat")
-        Dim f As New Form1
-        f.Show()
-        WithDialogs(Sub()
-                        f.mnuOpen_Click(Nothing, Nothing)
-                        f.mnuOrient_Click(Nothing, Nothing)
-                    End Sub, demag, orient)
+        Dim f As Form1 = OpenMichigan(demag, orient)
         Assert.Equal(2, f.List2.Items.Count)
         Assert.Equal("BB2", f.List2.Items(1))
         f.List2.SelectedIndex = 0
@@ -327,12 +333,7 @@ Public Class OrganizeTests
         Dim demag = Put("mi.txt", "AA1 0 1.5 0.0025 10.0 20.0 NRM", "BB2 0 1.0 0.004 100.0 30.0 NRM")
         Dim convert = Function(orient As String) As List(Of String)
                           Dim shown As New List(Of String)
-                          Dim f As New Form1
-                          f.Show()
-                          WithDialogs(Sub()
-                                          f.mnuOpen_Click(Nothing, Nothing)
-                                          f.mnuOrient_Click(Nothing, Nothing)
-                                      End Sub, demag, orient)
+                          Dim f As Form1 = OpenMichigan(demag, orient)
                           Dim cwd = Environment.CurrentDirectory
                           Try
                               Environment.CurrentDirectory = dir
