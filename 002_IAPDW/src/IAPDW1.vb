@@ -549,16 +549,7 @@ err_fisher:
                 .Filter = "Datafiles (*.*)|*.*"
             End With
             With frmMain.CMDialog1Open
-                .Filter = "Datafiles (*.*)|*.*"
-            End With
-            With frmMain.CMDialog1Open
                 .FilterIndex = 1
-            End With
-            With frmMain.CMDialog1Open
-                .FilterIndex = 1
-            End With
-            With frmMain.CMDialog1Open
-                .FileName = "*.*"
             End With
             With frmMain.CMDialog1Open
                 .FileName = "*.*"
@@ -960,8 +951,6 @@ exit_Mcfad:
             coreinc(w99) = 0.0#
             DEC(w99) = geodec(w99)
             INC(w99) = geoinc(w99)
-            coredec(w99) = 0.0#
-            coreinc(w99) = 0.0#
             temp = DEC(w99) * PIE
             temp1 = INC(w99) * PIE
             X5(w99) = Math.Cos(temp) * Math.Cos(temp1) * itt(w99)
