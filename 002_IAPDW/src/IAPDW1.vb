@@ -377,9 +377,6 @@ Module IAPDW1
         lnfCAIC = 2
         lnfklin = 0
         lnfIAIC = 0
-        Dim y As Object
-        Dim v As Object
-        v = 1 - y
 
         lnfspcon = 1.64
         lnfIPRINT = 1
@@ -1373,8 +1370,6 @@ read_error:
             longp = yscenter + a
             Xx(s) = latp
             Yy(s) = longp
-            If (linc < 0) Then GoTo line_50
-line_50:
 
 
         Next
@@ -1950,7 +1945,6 @@ no_save1:
     ''' </summary>
     Sub McFadden_McElhinny_1990(ByRef n12 As Object, ByRef r1 As Object, ByRef r2 As Object, ByRef ycangle As Object)
         Dim end_array, critical_value As Object
-        Dim tell_start As String = "Input Error"
         If n12 = 0 Then GoTo exit_parametric_test
         If r1 = 0 Or r2 = 0 Then GoTo exit_parametric_test
         ' (N - R1 - R2)(R1 + R2)/(R1 R2) times (20^(1/(N-2)) - 1) gives 1 minus the cosine of the
