@@ -786,36 +786,36 @@ skipplane:
         If (TELL < 2) Then GoTo ikke_pl
         Dim c As Object = 100
         Dim mfactor As Object
-        Dim ic, ol, sg, hg, dx, dz As Object
+        Dim x1, x2, y1, y2, z1, z2 As Object
         Dim cg As Short
         mfactor = c * fac ' the dimension of m1f1
         For cg = 1 To TELL - 1
-            ic = (xtell(1, cg) * mfactor) / itt(1)
-            sg = (ytell(1, cg) * mfactor) / itt(1)
+            x1 = (xtell(1, cg) * mfactor) / itt(1)
+            y1 = (ytell(1, cg) * mfactor) / itt(1)
 
 
-            ol = (xtell(2, cg) * mfactor) / itt(1)
-            hg = (ytell(2, cg) * mfactor) / itt(1)
-            dx = (ztell(1, cg) * mfactor) / itt(1)
-            dz = (ztell(2, cg) * mfactor) / itt(1)
+            x2 = (xtell(2, cg) * mfactor) / itt(1)
+            y2 = (ytell(2, cg) * mfactor) / itt(1)
+            z1 = (ztell(1, cg) * mfactor) / itt(1)
+            z2 = (ztell(2, cg) * mfactor) / itt(1)
             ' In the 270 view the horizontal axis takes Y and the vertical axis takes -X. The Z
             ' segment keeps its vertical values.
             If proj = 270 Then
-                sg = ((-1 * xtell(1, cg)) * mfactor) / itt(1)
-                ic = (ytell(1, cg) * mfactor) / itt(1)
-                hg = ((-1 * xtell(2, cg)) * mfactor) / itt(1)
-                ol = (ytell(2, cg) * mfactor) / itt(1)
+                y1 = ((-1 * xtell(1, cg)) * mfactor) / itt(1)
+                x1 = (ytell(1, cg) * mfactor) / itt(1)
+                y2 = ((-1 * xtell(2, cg)) * mfactor) / itt(1)
+                x2 = (ytell(2, cg) * mfactor) / itt(1)
 
             End If
-            ic = ic + xcenter
-            sg = sg + ycenter
-            ol = ol + xcenter
-            hg = hg + ycenter
+            x1 = x1 + xcenter
+            y1 = y1 + ycenter
+            x2 = x2 + xcenter
+            y2 = y2 + ycenter
 
-            frmZij.MDraw.AddObject(1, Int(ic), Int(sg), Int(ol), Int(hg))
-            dx = dx + ycenter
-            dz = dz + ycenter
-            frmZij.MDraw.AddObject(1, Int(ic), Int(dx), Int(ol), Int(dz))
+            frmZij.MDraw.AddObject(1, Int(x1), Int(y1), Int(x2), Int(y2))
+            z1 = z1 + ycenter
+            z2 = z2 + ycenter
+            frmZij.MDraw.AddObject(1, Int(x1), Int(z1), Int(x2), Int(z2))
 
         Next
 ikke_pl:
