@@ -631,25 +631,25 @@ err_fisher:
     ''' <summary>
     ''' For each saved component g (1..TELL-1), fits the plotted points low..max of Xx by least
     ''' squares, first against Yy and then against zz. Each fitted segment is added to the
-    ''' Zijderveld drawing. The local fac, sa and sb hide the module variables.
+    ''' Zijderveld drawing. The local fac hides the module variable.
     ''' </summary>
     Sub line_fit()
 
 
-        Dim fac, sd, sa, sb As Object ' sd is the slope and sb the intercept of the fitted line
+        Dim fac, slope, xmean, intercept As Object
         Dim d As Object
         Dim low, max As Short
         Dim n As Object
         ' direction is North Up South Down in orgthognoal plots
 
-        Dim ACOS As Object
-        Dim Xy, Xy2, XX2, X22, Y22, X2 As Object
-        Dim X6 As Object
-        Dim kk, sy, sx As Object
-        Dim sklope, ymean As Object
+        Dim x_start As Object
+        Dim npts, sxx, sum_y, sum_yy, syy, sum_xy As Object
+        Dim resvar As Object
+        Dim corr, sum_xx, sum_x, slope_err As Object
+        Dim sxy, ymean As Object
         Dim g As Object
         Dim w As Object
-        Dim aaa(1000) As Object
+        Dim yy_saved(1000) As Object
         If (TELL < 2) Then GoTo skipplane
 
         For g = 1 To TELL - 1
@@ -657,121 +657,121 @@ err_fisher:
             fac = Atell(4, g) * PIE
             low = Atell(10, g)
             max = Atell(11, g)
-            sx = 0
-            sy = 0
-            XX2 = 0
-            X22 = 0
-            X2 = 0
-            Xy = 0
+            sum_x = 0
+            sum_xx = 0
+            sum_y = 0
+            sum_yy = 0
+            sum_xy = 0
+            npts = 0
             For n = low To max
-                sx = sx + Xx(n)
-                sy = sy + (Xx(n) * Xx(n))
-                XX2 = XX2 + Yy(n)
-                X22 = X22 + (Yy(n) * Yy(n))
-                X2 = X2 + (Xx(n) * Yy(n))
-                Xy = Xy + 1
+                sum_x = sum_x + Xx(n)
+                sum_xx = sum_xx + (Xx(n) * Xx(n))
+                sum_y = sum_y + Yy(n)
+                sum_yy = sum_yy + (Yy(n) * Yy(n))
+                sum_xy = sum_xy + (Xx(n) * Yy(n))
+                npts = npts + 1
             Next
             ' Uses Sxy, Sxx and Syy about the means: slope = Sxy/Sxx and intercept = (sum y -
             ' slope*sum x)/n. Example: points (0,0), (1,2), (2,4) give Sxy=4, Sxx=2, slope 2 and
             ' intercept 0.
-            sklope = X2 - ((sx * XX2) / Xy)
-            Xy2 = sy - ((sx * sx) / Xy)
-            Y22 = X22 - ((XX2 * XX2) / Xy)
+            sxy = sum_xy - ((sum_x * sum_y) / npts)
+            sxx = sum_xx - ((sum_x * sum_x) / npts)
+            syy = sum_yy - ((sum_y * sum_y) / npts)
             ' The 0.0001 keeps the correlation finite when all points share one x or one y.
-            kk = sklope / (Math.Sqrt((Xy2 * Y22) + 0.0001))
-            sd = sklope / Xy2
-            sb = (XX2 - (sd * sx)) / Xy
-            sa = sx / Xy
-            ymean = XX2 / Xy
+            corr = sxy / (Math.Sqrt((sxx * syy) + 0.0001))
+            slope = sxy / sxx
+            intercept = (sum_y - (slope * sum_x)) / npts
+            xmean = sum_x / npts
+            ymean = sum_y / npts
             ' With two points the line passes through both, so the slope error is taken as 0.
             ' Otherwise n-2 is the divisor.
-            If Xy = 2 Then
-                sy = 0
+            If npts = 2 Then
+                slope_err = 0
             Else
-                X6 = (Y22 - ((sklope * sklope) / Xy2)) / (Xy - 2)
-                If X6 <= 0 Then
-                    sy = 0
+                resvar = (syy - ((sxy * sxy) / sxx)) / (npts - 2)
+                If resvar <= 0 Then
+                    slope_err = 0
                 Else
-                    sy = Math.Sqrt(X6 / Xy2)
+                    slope_err = Math.Sqrt(resvar / sxx)
                 End If
             End If
             ' Forces the line through the plot origin for components flagged above 9000 when anch
             ' is 2.
-            If (Atell(2, g) > 9000 And anch = 2) Then sb = 0
-            w = Xy
-            ACOS = Xx(low)
-            Dim dmin, fmin, fmax As Object
-            dmin = sb + (sd * ACOS)
-            fmin = Xx(max)
-            fmax = sb + (sd * fmin)
-            ACOS = ACOS + xcenter
-            dmin = dmin + ycenter
-            fmin = fmin + xcenter
-            fmax = fmax + ycenter
+            If (Atell(2, g) > 9000 And anch = 2) Then intercept = 0
+            w = npts
+            x_start = Xx(low)
+            Dim y_start, x_end, y_end As Object
+            y_start = intercept + (slope * x_start)
+            x_end = Xx(max)
+            y_end = intercept + (slope * x_end)
+            x_start = x_start + xcenter
+            y_start = y_start + ycenter
+            x_end = x_end + xcenter
+            y_end = y_end + ycenter
             ' The endpoints are the fitted values at the first and last x of the range, shifted by
             ' the plot centre.
-            frmZij.MDraw.AddObject(1, Int(ACOS), Int(dmin), Int(fmin), Int(fmax))
-            ' Yy is swapped for zz so the same sums serve the vertical projection. aaa holds
+            frmZij.MDraw.AddObject(1, Int(x_start), Int(y_start), Int(x_end), Int(y_end))
+            ' Yy is swapped for zz so the same sums serve the vertical projection. yy_saved holds
             ' the same indices as Yy. Yy is restored before the next component reads it.
             For n = low To max
-                aaa(n) = Yy(n)
+                yy_saved(n) = Yy(n)
                 Yy(n) = zz(n)
             Next
-            sx = 0
-            sy = 0
-            XX2 = 0
-            X22 = 0
-            X2 = 0
-            Xy = 0
+            sum_x = 0
+            sum_xx = 0
+            sum_y = 0
+            sum_yy = 0
+            sum_xy = 0
+            npts = 0
             For n = low To max
-                sx = sx + Xx(n)
-                sy = sy + (Xx(n) * Xx(n))
-                XX2 = XX2 + Yy(n)
-                X22 = X22 + (Yy(n) * Yy(n))
-                X2 = X2 + (Xx(n) * Yy(n))
-                Xy = Xy + 1
+                sum_x = sum_x + Xx(n)
+                sum_xx = sum_xx + (Xx(n) * Xx(n))
+                sum_y = sum_y + Yy(n)
+                sum_yy = sum_yy + (Yy(n) * Yy(n))
+                sum_xy = sum_xy + (Xx(n) * Yy(n))
+                npts = npts + 1
             Next
 
-            sklope = X2 - ((sx * XX2) / Xy)
-            Xy2 = sy - ((sx * sx) / Xy)
-            Y22 = X22 - ((XX2 * XX2) / Xy)
-            kk = sklope / (Math.Sqrt((Xy2 * Y22) + 0.0001))
-            sd = sklope / Xy2
-            sb = (XX2 - (sd * sx)) / Xy
-            sa = sx / Xy
-            ymean = XX2 / Xy
-            If Xy = 2 Then
-                sy = 0
+            sxy = sum_xy - ((sum_x * sum_y) / npts)
+            sxx = sum_xx - ((sum_x * sum_x) / npts)
+            syy = sum_yy - ((sum_y * sum_y) / npts)
+            corr = sxy / (Math.Sqrt((sxx * syy) + 0.0001))
+            slope = sxy / sxx
+            intercept = (sum_y - (slope * sum_x)) / npts
+            xmean = sum_x / npts
+            ymean = sum_y / npts
+            If npts = 2 Then
+                slope_err = 0
             Else
-                X6 = (Y22 - ((sklope * sklope) / Xy2)) / (Xy - 2)
-                If X6 <= 0 Then
-                    sy = 0
+                resvar = (syy - ((sxy * sxy) / sxx)) / (npts - 2)
+                If resvar <= 0 Then
+                    slope_err = 0
                 Else
-                    sy = Math.Sqrt(X6 / Xy2)
+                    slope_err = Math.Sqrt(resvar / sxx)
                 End If
             End If
-            w = Xy
+            w = npts
             For n = low To max
-                Yy(n) = aaa(n)
+                Yy(n) = yy_saved(n)
             Next n
 
-            If (Atell(2, g) > 9000 And anch = 2) Then sb = 0
+            If (Atell(2, g) > 9000 And anch = 2) Then intercept = 0
 
 
-            ACOS = Xx(low)
+            x_start = Xx(low)
 
-            Dim dmin1, fmin1, fmax1 As Object
-            dmin1 = sb + (sd * ACOS)
+            Dim z_start, x_end2, z_end As Object
+            z_start = intercept + (slope * x_start)
 
-            fmin1 = Xx(max)
-            fmax1 = sb + (sd * fmin1)
-            ACOS = ACOS + xcenter
-            dmin1 = dmin1 + ycenter
+            x_end2 = Xx(max)
+            z_end = intercept + (slope * x_end2)
+            x_start = x_start + xcenter
+            z_start = z_start + ycenter
 
 
-            fmin1 = fmin1 + xcenter
-            fmax1 = fmax1 + ycenter
-            frmZij.MDraw.AddObject(1, Int(ACOS), Int(dmin1), Int(fmin1), Int(fmax1))
+            x_end2 = x_end2 + xcenter
+            z_end = z_end + ycenter
+            frmZij.MDraw.AddObject(1, Int(x_start), Int(z_start), Int(x_end2), Int(z_end))
 
         Next g
 
