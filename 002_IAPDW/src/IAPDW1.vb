@@ -442,12 +442,12 @@ Module IAPDW1
     Sub fisher(ByRef flen As Object, ByRef mdec As Object, ByRef minc As Object, ByRef alfa As Object, ByRef kappa As Object, ByRef r As Object, ByRef pal As Object, ByRef temp As Object)
         ' remember one can substtititute Vgp's for unit vectors
         On Error Resume Next
-        Dim lat As Object
-        Dim long_Renamed As Object
+        Dim decRad As Object
+        Dim incRad As Object
         Dim n As Short
         'n is set by the filter
         ' x,y,z are the centroid vector
-        Dim z_Renamed, z1, tlen As Object
+        Dim p_level, rxy, tlen As Object
         Dim x As Object = 0
         Dim y As Object = 0
         Dim z As Object = 0
@@ -459,17 +459,17 @@ Module IAPDW1
             ' becomes -1, so only samples that pass every filter set are summed.
             Filter_Renamed(n, a)
             If n = -1 Then ' Apply Filters
-                lat = fDEC(a) * PIE
-                long_Renamed = fINC(a) * PIE
-                x = x + Math.Cos(lat) * Math.Cos(long_Renamed)
-                y = y + Math.Sin(lat) * Math.Cos(long_Renamed)
-                z = z + Math.Sin(long_Renamed)
+                decRad = fDEC(a) * PIE
+                incRad = fINC(a) * PIE
+                x = x + Math.Cos(decRad) * Math.Cos(incRad)
+                y = y + Math.Sin(decRad) * Math.Cos(incRad)
+                z = z + Math.Sin(incRad)
                 temp = temp + 1
             End If
         Next a
         tlen = temp
         r = Math.Sqrt((x * x) + (y * y) + (z * z))
-        z1 = Math.Sqrt((x * x) + (y * y))
+        rxy = Math.Sqrt((x * x) + (y * y))
 
         If (tlen - r) = 0 Or tlen = 1 Then
             kappa = 99999.0!
@@ -479,7 +479,7 @@ Module IAPDW1
             ' by zero, so 99999 is used instead.
             kappa = (tlen - 1) / (tlen - r)
         End If
-        z_Renamed = 0.05
+        p_level = 0.05
 
         ' N=R (or N=1) also skips the alfa95 formula, whose exponent 1/(N-1) has no value for N=1.
         If r = tlen Or tlen = 1 Then
@@ -489,7 +489,7 @@ Module IAPDW1
         Dim wtest As Object
         ' cos(alfa95) = 1 - (N-R)/R * ((1/0.05)^(1/(N-1)) - 1). For N=10 and R=9.8, 20^(1/9) is
         ' 1.395, so wtest = 1 - 0.0204*0.395 = 0.9919.
-        wtest = 1 - ((tlen - r) / r * (((1 / z_Renamed) ^ (1 / (tlen - 1))) - 1))
+        wtest = 1 - ((tlen - r) / r * (((1 / p_level) ^ (1 / (tlen - 1))) - 1))
         ' A value outside -1..1 has no arccos, so the cone is reported as the full 180 degrees.
         If Math.Abs(wtest) > 1 Then
             alfa = 180
@@ -523,8 +523,8 @@ pole1:
         If x < 0 And y < 0 Then mdec = mdec + 180
         If x < 0 And y > 0 Then mdec = mdec + 180
         If x > 0 And y < 0 Then mdec = mdec + 360
-        If z1 = 0 Then z1 = 0.00000000001
-        minc = Math.Atan(z / z1) / PIE
+        If rxy = 0 Then rxy = 0.00000000001
+        minc = Math.Atan(z / rxy) / PIE
         ' Paleolatitude from tan(lat) = tan(inc)/2. Example: inc 60 gives atan(0.866) = 40.9
         ' degrees.
         pal = Math.Atan(0.5 * Math.Tan(minc * PIE)) / PIE
