@@ -1732,32 +1732,32 @@ no_save1:
     Sub vgp(ByRef dc As Object, ByRef ic As Object, ByRef alfa As Object, ByRef g As Object, ByRef M As Object, ByRef c As Object, ByRef L As Object, ByRef dp As Object, ByRef dm As Object)
         On Error Resume Next
         Dim latp As Object
-        Dim temp1, del, lat, long_Renamed, temp As Object
+        Dim p, del, decRad, incRad, temp As Object
         ' tan(0) would make the colatitude formula below divide by zero.
         If ic = 0 Then ic = 0.0001
-        lat = dc * PIE
-        long_Renamed = ic * PIE
+        decRad = dc * PIE
+        incRad = ic * PIE
         g = g * PIE
         ' Magnetic colatitude p from tan(inc) = 2 cot(p). Example: inc 60 gives atan(2/1.732) =
         ' 49.1 degrees.
-        temp1 = Math.Atan(2 / Math.Tan(long_Renamed))
+        p = Math.Atan(2 / Math.Tan(incRad))
         ' atan gives -90..90, but p lies in 0..180: a negative inclination has p above 90.
-        If temp1 < 0 Then temp1 = temp1 + pi
+        If p < 0 Then p = p + pi
         ' dm = alfa sin p / cos inc. Example: alfa 5 and inc 60 give 5*0.756/0.5 = 7.56.
-        dm = (alfa * Math.Sin(temp1)) / Math.Cos(long_Renamed)
+        dm = (alfa * Math.Sin(p)) / Math.Cos(incRad)
         ' Sine of the pole latitude, from the spherical triangle formed by site, pole and north.
-        latp = (Math.Sin(g) * Math.Cos(temp1)) + (Math.Cos(g) * Math.Sin(temp1) * Math.Cos(lat))
+        latp = (Math.Sin(g) * Math.Cos(p)) + (Math.Cos(g) * Math.Sin(p) * Math.Cos(decRad))
         ' dp = alfa/2 (1 + 3 cos^2 p). Example: alfa 5 and p 49.1 give 2.5*(1+3*0.429) = 5.72.
-        dp = 0.5 * alfa * (1 + (3 * Math.Cos(temp1) * Math.Cos(temp1)))
+        dp = 0.5 * alfa * (1 + (3 * Math.Cos(p) * Math.Cos(p)))
         ' atan(x/sqrt(1-x^2)) is arcsin(x) in radians. c is turned into degrees further down.
         c = Math.Atan(latp / Math.Sqrt((-latp * latp) + 1))
-        del = (Math.Sin(temp1) * Math.Sin(lat)) / Math.Cos(c)
+        del = (Math.Sin(p) * Math.Sin(decRad)) / Math.Cos(c)
         temp = Math.Atan(del / Math.Sqrt((-del * del) + 1))
         temp = temp / PIE
 
         ' Decides which side of the site meridian the pole lies on. The arcsin alone cannot tell
         ' beta from 180 - beta.
-        If Math.Cos(temp1) > (Math.Sin(g) * Math.Sin(c)) Then
+        If Math.Cos(p) > (Math.Sin(g) * Math.Sin(c)) Then
             L = M + temp
         Else
 
