@@ -826,17 +826,17 @@ ikke_pl:
     ''' "Input Error".
     ''' </summary>
     Sub Mcfad(ByRef n1 As Object, ByRef r1 As Object, ByRef k1 As Object, ByRef n2 As Object, ByRef r2 As Object, ByRef k2 As Object, ByRef r3 As Object, ByRef result As String)
-        Dim start_critical_value, res, F1, f2, kratio As Object
+        Dim n12, res, F1, f2, kratio As Object
         Dim ncv, cv As Object
         result = "Input Error"
         If n1 = 0 Or n2 = 0 Then GoTo exit_Mcfad
         If r1 = 0 Or r2 = 0 Then GoTo exit_Mcfad
         If k1 = 0 Or k2 = 0 Then GoTo exit_Mcfad
         If r3 = 0 Then GoTo exit_Mcfad
-        start_critical_value = (n1 + n2)
+        n12 = (n1 + n2)
         ' Critical value 20^(1/(N-2)) - 1 with N = n1+n2, where 20 is 1/0.05. Example: N=12 gives
         ' 20^0.1 - 1 = 0.349.
-        cv = (20 ^ (1 / (start_critical_value - 2))) - 1
+        cv = (20 ^ (1 / (n12 - 2))) - 1
         kratio = (k2 / k1)
         ' Group 2 is weighted by k2/k1 so groups of different precision can be combined. The
         ' statistic grows as r3 falls below r1 + r2.
@@ -1426,16 +1426,16 @@ read_error:
 
 
         Dim w As Object
-        Dim t_array As String = Chr(13)
+        Dim sep As String = Chr(13)
 
         If Form = "o" Then GoTo save_zzz
         FileOpen(1, nf, OpenMode.Output)
         ' Fields are separated by carriage returns, and Print adds no line end. open_file reads
         ' the Bergen format back in this order.
-        Print(1, SAMPLE + t_array & site & t_array & rike & t_array & dip & t_array)
+        Print(1, SAMPLE + sep & site & sep & rike & sep & dip & sep)
 
         For w = 1 To datlen
-            Print(1, felt(w) & t_array & geodec(w) & t_array & geoinc(w) & t_array & itt(w) & t_array & a95(w) & t_array)
+            Print(1, felt(w) & sep & geodec(w) & sep & geoinc(w) & sep & itt(w) & sep & a95(w) & sep)
         Next
 
         FileClose(1)
