@@ -13,7 +13,7 @@ Module IAPDW1
     Public co_system As Integer ' 1=geographic, 0=core, 2=geographic (tectonic ) coordinates
     Public site As Object ' sample number
     Public brike As Single ' bedding strike
-    Public rike As Single ' bedding dip
+    Public rike As Single ' sample (core) strike
     Public dip As Single
     Public bdip As Single ' bedding dip
     Public TITLE As String ' sample title after the _ in the title
@@ -203,14 +203,14 @@ Module IAPDW1
     Public geoinc(250) As Single ' the array of geographic incs
     Public itt(250) As Single ' the array of intensities ..
     Public a95(250) As Single ' the array of alfa95 error for the zijderveld diagram
-    Public coredec(250) As Single ' the array of bedding plane dec
-    Public coreinc(250) As Single ' the array of bedding plane inc
+    Public coredec(250) As Single ' the array of core (sample) decs
+    Public coreinc(250) As Single ' the array of core (sample) incs
     ''' <summary>
     ''' DEC/INC hold the directions in the current co_system. X5/Y5/Z5 are built from them and must
     ''' be rebuilt whenever they change. Step arrays use indices 1..250.
     ''' </summary>
     Public DEC(250) As Single ' the array of geographic or tectonic Declinations
-    Public INC(250) As Single ' the array of geographic or tectonic Declinations
+    Public INC(250) As Single ' the array of geographic or tectonic Inclinations
     Public datafree(50) As Object
     Public Xx(1000) As Object
     Public Yy(1000) As Object
