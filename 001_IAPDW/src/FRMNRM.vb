@@ -12,7 +12,6 @@ Partial Friend Class FrmNrm
         Dim entry As String
 
 
-        Dim iiii As Object
         Dim h, d As Object
 
         ' An empty output name falls back to NRM, giving NRM.gsl.
@@ -116,7 +115,6 @@ Partial Friend Class FrmNrm
         Dim entry As String
 
 
-        Dim iiii As Object
         Dim h, d As Object
 
         If Text2.Text = "" Then Text2.Text = "NRM"

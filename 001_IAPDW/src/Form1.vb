@@ -14,8 +14,6 @@ Friend Class Form1
 	''' intensity, core declination and core inclination.
 	''' </summary>
 	Dim par(6, 2000) As Object
-	Dim msamples(500) As Object
-	Dim husk(500) As Object
 	Dim mlen As Object
 	Dim Mcomment(2000) As String
 	''' <summary>
@@ -65,7 +63,7 @@ Friend Class Form1
 	
 	Private Sub List2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles List2.SelectedIndexChanged
 		Dim cd, uz, ang, ang1, strike, dip1, polarity As Object
-		Dim x, y, j, k, m, i, no, nuj, strike1, de1, gerg, gerg1, sampleName As Object
+		Dim x, j, k, m, i, no, nuj, strike1, de1, gerg, gerg1, sampleName As Object
 		Dim X1, Y1, Z1, Dec, Inc, Rlen As Object
 		
 		sampleName = List2.Text
@@ -158,7 +156,7 @@ Friend Class Form1
 			
 			Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, polarity, de1, no, strike1, nuj)
 			
-			Dim de, ine, Lat, LonE, IP_Dec, IP_Inc As Object
+			Dim de, ine, Lat, LonE, IP_Dec As Object
 			de = coredec(i)
 			ine = coreinc(i)
 			
@@ -192,7 +190,7 @@ Friend Class Form1
 	End Sub
 	Public Sub mnUauto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnUauto.Click
 		Dim ang, ang1, cd, uz, strike, dip1, no, polarity, sampleName As Object
-		Dim x, y, j, m, i, de1, gerg, gerg1, strike1, nuj As Object
+		Dim x, j, m, i, de1, gerg, gerg1, strike1, nuj As Object
 		Dim X1, Y1, Z1, Dec, Inc, Rlen As Object
 		Dim music As Object
 		Dim no1 As Object
@@ -292,7 +290,7 @@ Friend Class Form1
 				
 				Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, polarity, de1, no, strike1, nuj)
 				
-				Dim de, ine, Lat, LonE, IP_Dec, IP_Inc As Object
+				Dim de, ine, Lat, LonE, IP_Dec As Object
 				de = coredec(i)
 				ine = coreinc(i)
 				
@@ -337,11 +335,9 @@ Friend Class Form1
 		' ************************************************************
 		' **********  MACRO: OPEN DEMAGNETIZATION TABLE FILE   *******
 		' ************************************************************
-		Dim atta, locate, items, i As Object
+		Dim locate, items, i As Object
 		Dim nfl As String
-		Dim fname As String
 		Dim delim, cline As String
-		Dim ch As Short
 		Try
 			
 			Dim dialog As New OpenFileDialog
@@ -417,13 +413,10 @@ Friend Class Form1
 	End Sub
 	Public Sub mnuOrient_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOrient.Click
 		Dim i As Object
-		Dim fname As String
 		Dim cline As String
-		Dim ch As Short
 		Dim delim As String
 		Dim items As Object
 		Dim locate As Object
-		Dim atta As Object
 		Dim nfl As String
 		Try
 			Dim dialog As New OpenFileDialog

@@ -5,16 +5,9 @@ Imports VB = Microsoft.VisualBasic
 Module MCFOLD
 
     ' This contains a number of fold test routines
-    Dim ginc(25, 200) As Object ' array for formation means
-    Dim gdec(25, 200) As Object ' array for formation means
     Dim n(200) As Object ' array for numbers of sites in formation
     Public fs As Object
     Dim r(200) As Object ' array for vector resultant of each formation
-    Dim meandec(200) As Object ' array for each formation mean direction
-    Dim MeanInc(200) As Object ' array for each formnlist ion mean inclination
-    Dim a95(200) As Object ' array for each formation a95 value
-    Dim dipd(25, 200) As Object  ' cont dist
-    Dim dip(25, 200) As Object  ' discrete
     Public kappaval(200) As Object
     Public fval(200) As Object
 

@@ -4,8 +4,6 @@ Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Friend Class FrmStep
     Inherits System.Windows.Forms.Form
-    Dim key_input As Boolean
-    Dim xmax As Single
     Dim DV As DataView
 
     ''' <summary>
@@ -31,8 +29,6 @@ Friend Class FrmStep
 
     End Sub
     Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
-        Dim result As String
-
         'McFadden Fold Test (McFadden and Jones, 1981).'
 
         UpdateArray(DV)
@@ -49,8 +45,6 @@ Friend Class FrmStep
 
     Private Sub FrmStep_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        Dim result As String
-
         Text1.Text = Trim(Str(plungestrike))
         Text2.Text = Trim(Str(plungefall))
 
@@ -66,7 +60,6 @@ Friend Class FrmStep
 
         Frame31.Width = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
         Grid1.Visible = False
-        key_input = False
         If tlen <> 0 Then
             Call grid()
         End If
@@ -176,7 +169,6 @@ Friend Class FrmStep
     End Sub
 
     Public Sub mnuAdd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAdd.Click
-        Dim answ As Object
         ' gridx points the entry dialog at the next free index. tlen grows only if the dialog was
         ' not cancelled.
         gridx = tlen + 1
