@@ -192,19 +192,16 @@ Friend Class Form1
 		Dim ang, ang1, cd, uz, strike, dip1, no, polarity, sampleName As Object
 		Dim x, j, m, i, de1, gerg, gerg1, strike1, nuj As Object
 		Dim X1, Y1, Z1, Dec, Inc, Rlen As Object
-		Dim music As Object
 		Dim no1 As Object
 		
 		' Both files must be loaded first, since every output row needs data and orientation.
 		If mlen = 0 Then
-			music = "Open Demagnetization File first"
-			MsgBox(music, MsgBoxStyle.Critical, "Warning")
+			MsgBox("Open Demagnetization File first", MsgBoxStyle.Critical, "Warning")
 			Exit Sub
 		End If
 		
 		If msamp = 0 Then
-			music = "Open Orientation File first"
-			MsgBox(music, MsgBoxStyle.Critical, "Warning")
+			MsgBox("Open Orientation File first", MsgBoxStyle.Critical, "Warning")
 			Exit Sub
 		End If
 		

@@ -191,7 +191,6 @@ Friend Class FrmStep
 
     Public Sub mnuDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim i, ii, k, l, j As Integer
-        Dim kk As Object
 
         If gridx > 0 And gridy = 1 Then
             k = gridx
@@ -223,15 +222,13 @@ Friend Class FrmStep
             Next
             Call grid()
         Else
-            kk = "Select a line first"
-            VB.MsgBox(kk, MsgBoxStyle.Information, "Information")
+            VB.MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
     End Sub
 
     Public Sub mnuEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
-        Dim k As Object
         If gridx > 0 And gridy = 1 Then
             frmEDS.Text1.Text = Trim(Str(tcdec(gridx)))
             frmEDS.Text2.Text = Trim(Str(tcinc(gridx)))
@@ -245,8 +242,7 @@ Friend Class FrmStep
                 Call grid()
             End If
         Else
-            k = "Select a line first"
-            VB.MsgBox(k, MsgBoxStyle.Information, "Information")
+            VB.MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
     End Sub
@@ -261,7 +257,6 @@ Friend Class FrmStep
     ''' </summary>
     Public Sub mnuInv_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuInv.Click
         Dim i, ii, k, l As Integer
-        Dim kk As Object
 
         If gridx > 0 And gridy = 1 Then
             k = gridx
@@ -279,8 +274,7 @@ Friend Class FrmStep
             Next
             Call grid()
         Else
-            kk = "Select a line first"
-            VB.MsgBox(kk, MsgBoxStyle.Information, "Information")
+            VB.MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
 
