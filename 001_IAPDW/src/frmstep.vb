@@ -674,7 +674,6 @@ Friend Class FrmStep
             .Rows.Add(drNewRow)
         Next laag
 
-        tlen = tlen
         If tlen = 1 Then Exit Sub
 
         Akk = 0
