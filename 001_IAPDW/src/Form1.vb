@@ -62,9 +62,9 @@ Friend Class Form1
 	
 	
 	Private Sub List2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles List2.SelectedIndexChanged
-		Dim cd, uz, ang, ang1, strike, dip1, polarity As Object
-		Dim x, j, k, m, i, no, nuj, strike1, de1, gerg, gerg1, sampleName As Object
-		Dim X1, Y1, Z1, Dec, Inc, Rlen As Object
+		Dim cd, ang, ang1, strike, dip1, F1 As Object
+		Dim x, j, k, m, i, F2, F3, RHO, MU, gdec, ginc, sampleName As Object
+		Dim X1, Y1, Z1, XG, YG, ZG As Object
 		
 		sampleName = List2.Text
 		
@@ -109,7 +109,6 @@ Friend Class Form1
 				' match wins.
 				m = Len(Trim(VB.UCase(misamp(k))))
 				cd = Mid(misamp(k), 1, m - 1)
-				uz = Len(Trim(VB.UCase(sampleName)))
 				m = Len(Trim(VB.UCase(cd)))
 				' With no match the boxes keep their earlier values, so the strike and dip from
 				' the previous sample are used.
@@ -154,25 +153,24 @@ Friend Class Form1
 			ang = 45
 			ang1 = 45
 			
-			Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, polarity, de1, no, strike1, nuj)
+			Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, F1, F2, F3, RHO, MU)
 			
-			Dim de, ine, Lat, LonE, IP_Dec As Object
+			Dim de, ine, decRad, incRad As Object
 			de = coredec(i)
 			ine = coreinc(i)
 			
-			Lat = de / deg
-			LonE = ine / deg
-			IP_Dec = 1
+			decRad = de / deg
+			incRad = ine / deg
 			
-			CARTESIAN(Lat, LonE, X1, Y1, Z1, IP_Dec)
+			CARTESIAN(decRad, incRad, X1, Y1, Z1, 1)
 			
-			Spec_To_Geographic(X1, Y1, Z1, polarity, de1, no, Dec, Inc, Rlen)
+			Spec_To_Geographic(X1, Y1, Z1, F1, F2, F3, XG, YG, ZG)
 			
-			DECL(Dec, Inc, Rlen, gerg, gerg1)
+			DECL(XG, YG, ZG, gdec, ginc)
 			
-			geodec(i) = CSng(gerg)
+			geodec(i) = CSng(gdec)
 			
-			geoinc(i) = CSng(gerg1)
+			geoinc(i) = CSng(ginc)
 		Next i
 		
 		co_system = 1
@@ -189,9 +187,9 @@ Friend Class Form1
 		
 	End Sub
 	Public Sub mnUauto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnUauto.Click
-		Dim ang, ang1, cd, uz, strike, dip1, no, polarity, sampleName As Object
-		Dim x, j, m, i, de1, gerg, gerg1, strike1, nuj As Object
-		Dim X1, Y1, Z1, Dec, Inc, Rlen As Object
+		Dim ang, ang1, cd, strike, dip1, F1, sampleName As Object
+		Dim x, j, m, i, F2, F3, RHO, MU, gdec, ginc As Object
+		Dim X1, Y1, Z1, XG, YG, ZG As Object
 		Dim no1 As Object
 		
 		' Both files must be loaded first, since every output row needs data and orientation.
@@ -215,7 +213,6 @@ Friend Class Form1
 			For j = 1 To msamp
 				m = Len(Trim(VB.UCase(misamp(j))))
 				cd = Mid(misamp(j), 1, m - 1)
-				uz = Len(Trim(VB.UCase(sampleName)))
 				m = Len(Trim(VB.UCase(cd)))
 				If VB.UCase(cd) = UCase(Mid(CStr(sampleName), 1, m)) Then
 					Text1.Text = CStr(Val(micstrike(j)))
@@ -285,25 +282,24 @@ Friend Class Form1
 				ang = 45
 				ang1 = 45
 				
-				Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, polarity, de1, no, strike1, nuj)
+				Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, F1, F2, F3, RHO, MU)
 				
-				Dim de, ine, Lat, LonE, IP_Dec As Object
+				Dim de, ine, decRad, incRad As Object
 				de = coredec(i)
 				ine = coreinc(i)
 				
-				Lat = de / deg
-				LonE = ine / deg
-				IP_Dec = 1
+				decRad = de / deg
+				incRad = ine / deg
 				
-				CARTESIAN(Lat, LonE, X1, Y1, Z1, IP_Dec)
+				CARTESIAN(decRad, incRad, X1, Y1, Z1, 1)
 				
-				Spec_To_Geographic(X1, Y1, Z1, polarity, de1, no, Dec, Inc, Rlen)
+				Spec_To_Geographic(X1, Y1, Z1, F1, F2, F3, XG, YG, ZG)
 				
-				DECL(Dec, Inc, Rlen, gerg, gerg1)
+				DECL(XG, YG, ZG, gdec, ginc)
 				
-				geodec(i) = CSng(gerg)
+				geodec(i) = CSng(gdec)
 				
-				geoinc(i) = CSng(gerg1)
+				geoinc(i) = CSng(ginc)
 			Next i
 			
 			co_system = 1
