@@ -427,7 +427,6 @@ Friend Class FrmStep
             Z5(i) = System.Math.Sin(it) * itt(i)
         Next i
 
-        ' This sets the module-level datlen, not the local one in unfold.
         datlen = CShort(tlen)
 
         'MEAN
@@ -581,7 +580,7 @@ Friend Class FrmStep
         ' TAHNA IS IN REALITY.
         ' FOLD TEST
 
-        Dim datlen As Integer
+        Dim dof As Integer
         Dim DV As DataView
         Dim drNewRow As DataRow
         Dim laag As Integer, Akk As Object
@@ -847,16 +846,16 @@ Friend Class FrmStep
         DataGridView1.DataSource = DV
         ' Degrees of freedom for the F table is 2N - 2, so 5 sites give 8. It is capped at 100 so
         ' it never indexes ftest past 100.
-        datlen = tlen * 2 - 2
-        If (datlen > 100) Then datlen = 100
+        dof = tlen * 2 - 2
+        If (dof > 100) Then dof = 100
         ' The McElhinny test compares the largest k over the steps with the smallest. The change
         ' in grouping counts as significant when their ratio exceeds the critical F value.
-        If kmax / kmin > ftest(datlen) Then
-            result = "McElhinny Test - SIGNIFICANT (p=0.05):CR=" & ftest(datlen)
+        If kmax / kmin > ftest(dof) Then
+            result = "McElhinny Test - SIGNIFICANT (p=0.05):CR=" & ftest(dof)
         Else
-            result = "McElhinny Test - NOT SIGNIFICANT (p=0.05):CR=" & ftest(datlen)
+            result = "McElhinny Test - NOT SIGNIFICANT (p=0.05):CR=" & ftest(dof)
         End If
-        CriticalValue = kmax / ftest(datlen)
+        CriticalValue = kmax / ftest(dof)
     End Sub
 
 
