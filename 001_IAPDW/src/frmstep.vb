@@ -585,12 +585,12 @@ Friend Class FrmStep
         Dim drNewRow As DataRow
         Dim laag As Integer, Akk As Object
         Dim ant, val1 As Integer
-        Dim val2 As Object
+        Dim fraction As Object
         Dim Dec(300), Inc(300) As Double
         Dim d, it, ak, fak, dipf As Object
         Dim dec1, inc1 As Single
-        Dim i2, i99 As Integer
-        Dim ii, i3, sumx, sumy, sumz, r, q, k, p, a, f As Object
+        Dim i2, t As Integer
+        Dim decRad, incRad, sumx, sumy, sumz, r, q, k, p, a, f As Object
 
 
         If tlen < 2 Then Exit Sub
@@ -632,16 +632,16 @@ Friend Class FrmStep
             ' With start 0, SLUTT 1 and spet 0.1 this runs 11 times, at 0, 0.1, … 1.0. The extra
             ' 0.05 stops rounding in the repeated 0.1 additions from pushing the last value just
             ' past 1.0 and dropping the 100% step.
-            For val2 = start To (SLUTT + 0.05) Step spet
+            For fraction = start To (SLUTT + 0.05) Step spet
                 If plungefall <> 0 Then
                     ' plunge_corr hands back the plunge-corrected direction in d and it. It also
                     ' hands back the corrected bedding strike and dip in ak and fak, so only fak
                     ' is scaled by the step fraction.
                     plunge_corr(d, it, ak, fak, laag)
-                    dipf = fak * val2
+                    dipf = fak * fraction
                 Else
                     ak = tcstrike(laag)
-                    dipf = tcdip(laag) * val2
+                    dipf = tcdip(laag) * fraction
                     d = tcdec(laag)
                     it = tcinc(laag)
                 End If
@@ -668,7 +668,7 @@ Friend Class FrmStep
                 If val1 = 9 Then drNewRow("80%") = Trim$(Str(CDbl(VB6.Format(dec1, "0.0")))) + "/" + Trim$(Str(CDbl(VB6.Format(inc1, "0.0"))))
                 If val1 = 10 Then drNewRow("90%") = Trim$(Str(CDbl(VB6.Format(dec1, "0.0")))) + "/" + Trim$(Str(CDbl(VB6.Format(inc1, "0.0"))))
                 If val1 = 11 Then drNewRow("100%") = Trim$(Str(CDbl(VB6.Format(dec1, "0.0")))) + "/" + Trim$(Str(CDbl(VB6.Format(inc1, "0.0"))))
-            Next val2
+            Next fraction
 
             .Rows.Add(drNewRow)
         Next laag
@@ -685,14 +685,14 @@ Friend Class FrmStep
             sumx = 0
             sumy = 0
             sumz = 0
-            For i99 = 1 To tlen ' loop to create and sum Cartesian widths
-                ii = XDEC(i99, i2) * PIE
-                i3 = YDEC(i99, i2) * PIE
+            For t = 1 To tlen ' loop to create and sum Cartesian vectors
+                decRad = XDEC(t, i2) * PIE
+                incRad = YDEC(t, i2) * PIE
                 'Genererer cartesiske vektorer av verdier
-                sumx = sumx + (Math.Cos(ii) * Math.Cos(i3))
-                sumy = sumy + (Math.Sin(ii) * Math.Cos(i3))
-                sumz = sumz + Math.Sin(i3)
-            Next i99
+                sumx = sumx + (Math.Cos(decRad) * Math.Cos(incRad))
+                sumy = sumy + (Math.Sin(decRad) * Math.Cos(incRad))
+                sumz = sumz + Math.Sin(incRad)
+            Next t
             ' R is the length of the sum of unit vectors. It ranges from 0 to tlen and reaches
             ' tlen only when all directions coincide.
             r = Math.Sqrt((sumx * sumx) + (sumy * sumy) + (sumz * sumz))
