@@ -11,9 +11,6 @@ Partial Friend Class FrmNrm
 
         Dim entry As String
 
-
-        Dim h, d As Object
-
         ' An empty output name falls back to NRM, giving NRM.gsl.
         If Text2.Text = "" Then Text2.Text = "NRM"
         entry = Trim(Text1.Text)
@@ -37,8 +34,6 @@ Partial Friend Class FrmNrm
                 nf = Trim(entry)
 
                 If nf <> "" Then open_file()
-                h = 999
-                d = 999
                 ' Only files with itt(1) > 0 get a record, but every scanned file is still added
                 ' to List1.
                 If (itt(1)) > 0 Then
@@ -70,8 +65,6 @@ Partial Friend Class FrmNrm
 
                     If nf <> "" Then
                         open_file()
-                        h = 999
-                        d = 999
                         If (itt(1)) > 0 Then
                             PrintLine(2, Mid(nf, 1, Len(nf) - 4))
                             PrintLine(2, Site)
@@ -114,9 +107,6 @@ Partial Friend Class FrmNrm
 
         Dim entry As String
 
-
-        Dim h, d As Object
-
         If Text2.Text = "" Then Text2.Text = "NRM"
         entry = Trim(Text1.Text)
         Try
@@ -132,8 +122,6 @@ Partial Friend Class FrmNrm
                 nf = Trim(entry)
 
                 If nf <> "" Then open_file()
-                h = 999
-                d = 999
                 If (itt(1)) > 0 Then
                     PrintLine(2, Mid(nf, 1, Len(nf) - 4))
                     PrintLine(2, Location)
@@ -159,8 +147,6 @@ Partial Friend Class FrmNrm
 
                     If nf <> "" Then
                         open_file()
-                        h = 999
-                        d = 999
                         If (itt(1)) > 0 Then
                             PrintLine(2, Mid(nf, 1, Len(nf) - 4))
                             PrintLine(2, Location)
