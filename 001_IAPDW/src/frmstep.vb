@@ -875,9 +875,7 @@ Friend Class FrmStep
     ''' ToolStripMenuItemN opens step N - 1, for the fraction (N - 2) * 10%.
     ''' </summary>
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
-        Dim ColSelected As Integer
-        ColSelected = 1
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(1)
 
     End Sub
     ''' <summary>
@@ -950,72 +948,52 @@ Friend Class FrmStep
     End Sub
 
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
-        Dim ColSelected As Integer
-        ColSelected = 2
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(2)
     End Sub
 
  
     Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
-        Dim ColSelected As Integer
-        ColSelected = 3
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(3)
     End Sub
 
    
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
-        Dim ColSelected As Integer
-        ColSelected = 4
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(4)
     End Sub
 
     
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
-        Dim ColSelected As Integer
-        ColSelected = 5
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(5)
     End Sub
 
  
     Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
-        Dim ColSelected As Integer
-        ColSelected = 6
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(6)
     End Sub
 
  
     Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
-        Dim ColSelected As Integer
-        ColSelected = 7
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(7)
     End Sub
 
    
     Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
-        Dim ColSelected As Integer
-        ColSelected = 8
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(8)
     End Sub
 
    
     Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
-        Dim ColSelected As Integer
-        ColSelected = 9
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(9)
     End Sub
 
   
     Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
-        Dim ColSelected As Integer
-        ColSelected = 10
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(10)
     End Sub
 
    
     Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem12.Click
-        Dim ColSelected As Integer
-        ColSelected = 11
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(11)
     End Sub
 
     Private Sub mnuHP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHP.Click
