@@ -11,7 +11,6 @@ Friend Class FrmStep
     ''' this test and True after the McFadden test.
     ''' </summary>
     Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-        Dim result As String
 
         'Unfold Plot (Classical McElhinny)
 
@@ -19,8 +18,7 @@ Friend Class FrmStep
             UpdateArray(DV)
             unfold(0, 100, 10)
 
-            result = "Classic McElhinny Foldtest"
-            Call Draw_Unfold(Chart1, result, 1)
+            Call Draw_Unfold(Chart1, "Classic McElhinny Foldtest", 1)
             fold_test = False
 
         Else
