@@ -14,8 +14,6 @@ Friend Class Form1
 	''' intensity, core declination and core inclination.
 	''' </summary>
 	Dim par(6, 2000) As Object
-	Dim msamples(500) As Object
-	Dim husk(500) As Object
 	Dim mlen As Object
 	Dim Mcomment(2000) As String
 	''' <summary>
@@ -64,9 +62,9 @@ Friend Class Form1
 	
 	
 	Private Sub List2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles List2.SelectedIndexChanged
-		Dim cd, uz, ang, ang1, strike, dip1, polarity As Object
-		Dim x, y, j, k, m, i, no, nuj, strike1, de1, gerg, gerg1, sampleName As Object
-		Dim X1, Y1, Z1, Dec, Inc, Rlen As Object
+		Dim cd, ang, ang1, strike, dip1, F1 As Object
+		Dim x, j, k, m, i, F2, F3, RHO, MU, gdec, ginc, sampleName As Object
+		Dim X1, Y1, Z1, XG, YG, ZG As Object
 		
 		sampleName = List2.Text
 		
@@ -111,7 +109,6 @@ Friend Class Form1
 				' match wins.
 				m = Len(Trim(VB.UCase(misamp(k))))
 				cd = Mid(misamp(k), 1, m - 1)
-				uz = Len(Trim(VB.UCase(sampleName)))
 				m = Len(Trim(VB.UCase(cd)))
 				' With no match the boxes keep their earlier values, so the strike and dip from
 				' the previous sample are used.
@@ -156,25 +153,24 @@ Friend Class Form1
 			ang = 45
 			ang1 = 45
 			
-			Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, polarity, de1, no, strike1, nuj)
+			Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, F1, F2, F3, RHO, MU)
 			
-			Dim de, ine, Lat, LonE, IP_Dec, IP_Inc As Object
+			Dim de, ine, decRad, incRad As Object
 			de = coredec(i)
 			ine = coreinc(i)
 			
-			Lat = de / deg
-			LonE = ine / deg
-			IP_Dec = 1
+			decRad = de / deg
+			incRad = ine / deg
 			
-			CARTESIAN(Lat, LonE, X1, Y1, Z1, IP_Dec)
+			CARTESIAN(decRad, incRad, X1, Y1, Z1, 1)
 			
-			Spec_To_Geographic(X1, Y1, Z1, polarity, de1, no, Dec, Inc, Rlen)
+			Spec_To_Geographic(X1, Y1, Z1, F1, F2, F3, XG, YG, ZG)
 			
-			DECL(Dec, Inc, Rlen, gerg, gerg1)
+			DECL(XG, YG, ZG, gdec, ginc)
 			
-			geodec(i) = CSng(gerg)
+			geodec(i) = CSng(gdec)
 			
-			geoinc(i) = CSng(gerg1)
+			geoinc(i) = CSng(ginc)
 		Next i
 		
 		co_system = 1
@@ -191,22 +187,19 @@ Friend Class Form1
 		
 	End Sub
 	Public Sub mnUauto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnUauto.Click
-		Dim ang, ang1, cd, uz, strike, dip1, no, polarity, sampleName As Object
-		Dim x, y, j, m, i, de1, gerg, gerg1, strike1, nuj As Object
-		Dim X1, Y1, Z1, Dec, Inc, Rlen As Object
-		Dim music As Object
+		Dim ang, ang1, cd, strike, dip1, F1, sampleName As Object
+		Dim x, j, m, i, F2, F3, RHO, MU, gdec, ginc As Object
+		Dim X1, Y1, Z1, XG, YG, ZG As Object
 		Dim no1 As Object
 		
 		' Both files must be loaded first, since every output row needs data and orientation.
 		If mlen = 0 Then
-			music = "Open Demagnetization File first"
-			MsgBox(music, MsgBoxStyle.Critical, "Warning")
+			MsgBox("Open Demagnetization File first", MsgBoxStyle.Critical, "Warning")
 			Exit Sub
 		End If
 		
 		If msamp = 0 Then
-			music = "Open Orientation File first"
-			MsgBox(music, MsgBoxStyle.Critical, "Warning")
+			MsgBox("Open Orientation File first", MsgBoxStyle.Critical, "Warning")
 			Exit Sub
 		End If
 		
@@ -220,7 +213,6 @@ Friend Class Form1
 			For j = 1 To msamp
 				m = Len(Trim(VB.UCase(misamp(j))))
 				cd = Mid(misamp(j), 1, m - 1)
-				uz = Len(Trim(VB.UCase(sampleName)))
 				m = Len(Trim(VB.UCase(cd)))
 				If VB.UCase(cd) = UCase(Mid(CStr(sampleName), 1, m)) Then
 					Text1.Text = CStr(Val(micstrike(j)))
@@ -290,25 +282,24 @@ Friend Class Form1
 				ang = 45
 				ang1 = 45
 				
-				Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, polarity, de1, no, strike1, nuj)
+				Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, F1, F2, F3, RHO, MU)
 				
-				Dim de, ine, Lat, LonE, IP_Dec, IP_Inc As Object
+				Dim de, ine, decRad, incRad As Object
 				de = coredec(i)
 				ine = coreinc(i)
 				
-				Lat = de / deg
-				LonE = ine / deg
-				IP_Dec = 1
+				decRad = de / deg
+				incRad = ine / deg
 				
-				CARTESIAN(Lat, LonE, X1, Y1, Z1, IP_Dec)
+				CARTESIAN(decRad, incRad, X1, Y1, Z1, 1)
 				
-				Spec_To_Geographic(X1, Y1, Z1, polarity, de1, no, Dec, Inc, Rlen)
+				Spec_To_Geographic(X1, Y1, Z1, F1, F2, F3, XG, YG, ZG)
 				
-				DECL(Dec, Inc, Rlen, gerg, gerg1)
+				DECL(XG, YG, ZG, gdec, ginc)
 				
-				geodec(i) = CSng(gerg)
+				geodec(i) = CSng(gdec)
 				
-				geoinc(i) = CSng(gerg1)
+				geoinc(i) = CSng(ginc)
 			Next i
 			
 			co_system = 1
@@ -337,11 +328,9 @@ Friend Class Form1
 		' ************************************************************
 		' **********  MACRO: OPEN DEMAGNETIZATION TABLE FILE   *******
 		' ************************************************************
-		Dim atta, locate, items, i As Object
+		Dim locate, items, i As Object
 		Dim nfl As String
-		Dim fname As String
 		Dim delim, cline As String
-		Dim ch As Short
 		Try
 			
 			Dim dialog As New OpenFileDialog
@@ -417,13 +406,10 @@ Friend Class Form1
 	End Sub
 	Public Sub mnuOrient_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOrient.Click
 		Dim i As Object
-		Dim fname As String
 		Dim cline As String
-		Dim ch As Short
 		Dim delim As String
 		Dim items As Object
 		Dim locate As Object
-		Dim atta As Object
 		Dim nfl As String
 		Try
 			Dim dialog As New OpenFileDialog

@@ -4,8 +4,6 @@ Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Friend Class FrmStep
     Inherits System.Windows.Forms.Form
-    Dim key_input As Boolean
-    Dim xmax As Single
     Dim DV As DataView
 
     ''' <summary>
@@ -13,7 +11,6 @@ Friend Class FrmStep
     ''' this test and True after the McFadden test.
     ''' </summary>
     Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-        Dim result As String
 
         'Unfold Plot (Classical McElhinny)
 
@@ -21,8 +18,7 @@ Friend Class FrmStep
             UpdateArray(DV)
             unfold(0, 100, 10)
 
-            result = "Classic McElhinny Foldtest"
-            Call Draw_Unfold(Chart1, result, 1)
+            Call Draw_Unfold(Chart1, "Classic McElhinny Foldtest", 1)
             fold_test = False
 
         Else
@@ -31,8 +27,6 @@ Friend Class FrmStep
 
     End Sub
     Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
-        Dim result As String
-
         'McFadden Fold Test (McFadden and Jones, 1981).'
 
         UpdateArray(DV)
@@ -49,8 +43,6 @@ Friend Class FrmStep
 
     Private Sub FrmStep_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        Dim result As String
-
         Text1.Text = Trim(Str(plungestrike))
         Text2.Text = Trim(Str(plungefall))
 
@@ -66,7 +58,6 @@ Friend Class FrmStep
 
         Frame31.Width = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
         Grid1.Visible = False
-        key_input = False
         If tlen <> 0 Then
             Call grid()
         End If
@@ -176,7 +167,6 @@ Friend Class FrmStep
     End Sub
 
     Public Sub mnuAdd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAdd.Click
-        Dim answ As Object
         ' gridx points the entry dialog at the next free index. tlen grows only if the dialog was
         ' not cancelled.
         gridx = tlen + 1
@@ -199,7 +189,6 @@ Friend Class FrmStep
 
     Public Sub mnuDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim i, ii, k, l, j As Integer
-        Dim kk As Object
 
         If gridx > 0 And gridy = 1 Then
             k = gridx
@@ -231,15 +220,13 @@ Friend Class FrmStep
             Next
             Call grid()
         Else
-            kk = "Select a line first"
-            VB.MsgBox(kk, MsgBoxStyle.Information, "Information")
+            VB.MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
     End Sub
 
     Public Sub mnuEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
-        Dim k As Object
         If gridx > 0 And gridy = 1 Then
             frmEDS.Text1.Text = Trim(Str(tcdec(gridx)))
             frmEDS.Text2.Text = Trim(Str(tcinc(gridx)))
@@ -253,8 +240,7 @@ Friend Class FrmStep
                 Call grid()
             End If
         Else
-            k = "Select a line first"
-            VB.MsgBox(k, MsgBoxStyle.Information, "Information")
+            VB.MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
     End Sub
@@ -269,7 +255,6 @@ Friend Class FrmStep
     ''' </summary>
     Public Sub mnuInv_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuInv.Click
         Dim i, ii, k, l As Integer
-        Dim kk As Object
 
         If gridx > 0 And gridy = 1 Then
             k = gridx
@@ -287,8 +272,7 @@ Friend Class FrmStep
             Next
             Call grid()
         Else
-            kk = "Select a line first"
-            VB.MsgBox(kk, MsgBoxStyle.Information, "Information")
+            VB.MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
 
@@ -441,7 +425,6 @@ Friend Class FrmStep
             Z5(i) = System.Math.Sin(it) * itt(i)
         Next i
 
-        ' This sets the module-level datlen, not the local one in unfold.
         datlen = CShort(tlen)
 
         'MEAN
@@ -595,17 +578,17 @@ Friend Class FrmStep
         ' TAHNA IS IN REALITY.
         ' FOLD TEST
 
-        Dim datlen As Integer
+        Dim dof As Integer
         Dim DV As DataView
         Dim drNewRow As DataRow
         Dim laag As Integer, Akk As Object
         Dim ant, val1 As Integer
-        Dim val2 As Object
+        Dim fraction As Object
         Dim Dec(300), Inc(300) As Double
         Dim d, it, ak, fak, dipf As Object
         Dim dec1, inc1 As Single
-        Dim i2, i99 As Integer
-        Dim ii, i3, sumx, sumy, sumz, r, q, k, p, a, f As Object
+        Dim i2, t As Integer
+        Dim decRad, incRad, sumx, sumy, sumz, r, q, k, p, a, f As Object
 
 
         If tlen < 2 Then Exit Sub
@@ -647,16 +630,16 @@ Friend Class FrmStep
             ' With start 0, SLUTT 1 and spet 0.1 this runs 11 times, at 0, 0.1, … 1.0. The extra
             ' 0.05 stops rounding in the repeated 0.1 additions from pushing the last value just
             ' past 1.0 and dropping the 100% step.
-            For val2 = start To (SLUTT + 0.05) Step spet
+            For fraction = start To (SLUTT + 0.05) Step spet
                 If plungefall <> 0 Then
                     ' plunge_corr hands back the plunge-corrected direction in d and it. It also
                     ' hands back the corrected bedding strike and dip in ak and fak, so only fak
                     ' is scaled by the step fraction.
                     plunge_corr(d, it, ak, fak, laag)
-                    dipf = fak * val2
+                    dipf = fak * fraction
                 Else
                     ak = tcstrike(laag)
-                    dipf = tcdip(laag) * val2
+                    dipf = tcdip(laag) * fraction
                     d = tcdec(laag)
                     it = tcinc(laag)
                 End If
@@ -683,12 +666,11 @@ Friend Class FrmStep
                 If val1 = 9 Then drNewRow("80%") = Trim$(Str(CDbl(VB6.Format(dec1, "0.0")))) + "/" + Trim$(Str(CDbl(VB6.Format(inc1, "0.0"))))
                 If val1 = 10 Then drNewRow("90%") = Trim$(Str(CDbl(VB6.Format(dec1, "0.0")))) + "/" + Trim$(Str(CDbl(VB6.Format(inc1, "0.0"))))
                 If val1 = 11 Then drNewRow("100%") = Trim$(Str(CDbl(VB6.Format(dec1, "0.0")))) + "/" + Trim$(Str(CDbl(VB6.Format(inc1, "0.0"))))
-            Next val2
+            Next fraction
 
             .Rows.Add(drNewRow)
         Next laag
 
-        tlen = tlen
         If tlen = 1 Then Exit Sub
 
         Akk = 0
@@ -701,14 +683,14 @@ Friend Class FrmStep
             sumx = 0
             sumy = 0
             sumz = 0
-            For i99 = 1 To tlen ' loop to create and sum Cartesian widths
-                ii = XDEC(i99, i2) * PIE
-                i3 = YDEC(i99, i2) * PIE
+            For t = 1 To tlen ' loop to create and sum Cartesian vectors
+                decRad = XDEC(t, i2) * PIE
+                incRad = YDEC(t, i2) * PIE
                 'Genererer cartesiske vektorer av verdier
-                sumx = sumx + (Math.Cos(ii) * Math.Cos(i3))
-                sumy = sumy + (Math.Sin(ii) * Math.Cos(i3))
-                sumz = sumz + Math.Sin(i3)
-            Next i99
+                sumx = sumx + (Math.Cos(decRad) * Math.Cos(incRad))
+                sumy = sumy + (Math.Sin(decRad) * Math.Cos(incRad))
+                sumz = sumz + Math.Sin(incRad)
+            Next t
             ' R is the length of the sum of unit vectors. It ranges from 0 to tlen and reaches
             ' tlen only when all directions coincide.
             r = Math.Sqrt((sumx * sumx) + (sumy * sumy) + (sumz * sumz))
@@ -862,16 +844,16 @@ Friend Class FrmStep
         DataGridView1.DataSource = DV
         ' Degrees of freedom for the F table is 2N - 2, so 5 sites give 8. It is capped at 100 so
         ' it never indexes ftest past 100.
-        datlen = tlen * 2 - 2
-        If (datlen > 100) Then datlen = 100
+        dof = tlen * 2 - 2
+        If (dof > 100) Then dof = 100
         ' The McElhinny test compares the largest k over the steps with the smallest. The change
         ' in grouping counts as significant when their ratio exceeds the critical F value.
-        If kmax / kmin > ftest(datlen) Then
-            result = "McElhinny Test - SIGNIFICANT (p=0.05):CR=" & ftest(datlen)
+        If kmax / kmin > ftest(dof) Then
+            result = "McElhinny Test - SIGNIFICANT (p=0.05):CR=" & ftest(dof)
         Else
-            result = "McElhinny Test - NOT SIGNIFICANT (p=0.05):CR=" & ftest(datlen)
+            result = "McElhinny Test - NOT SIGNIFICANT (p=0.05):CR=" & ftest(dof)
         End If
-        CriticalValue = kmax / ftest(datlen)
+        CriticalValue = kmax / ftest(dof)
     End Sub
 
 
@@ -891,9 +873,7 @@ Friend Class FrmStep
     ''' ToolStripMenuItemN opens step N - 1, for the fraction (N - 2) * 10%.
     ''' </summary>
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
-        Dim ColSelected As Integer
-        ColSelected = 1
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(1)
 
     End Sub
     ''' <summary>
@@ -966,72 +946,52 @@ Friend Class FrmStep
     End Sub
 
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
-        Dim ColSelected As Integer
-        ColSelected = 2
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(2)
     End Sub
 
  
     Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
-        Dim ColSelected As Integer
-        ColSelected = 3
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(3)
     End Sub
 
    
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
-        Dim ColSelected As Integer
-        ColSelected = 4
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(4)
     End Sub
 
     
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
-        Dim ColSelected As Integer
-        ColSelected = 5
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(5)
     End Sub
 
  
     Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
-        Dim ColSelected As Integer
-        ColSelected = 6
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(6)
     End Sub
 
  
     Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
-        Dim ColSelected As Integer
-        ColSelected = 7
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(7)
     End Sub
 
    
     Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
-        Dim ColSelected As Integer
-        ColSelected = 8
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(8)
     End Sub
 
    
     Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
-        Dim ColSelected As Integer
-        ColSelected = 9
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(9)
     End Sub
 
   
     Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
-        Dim ColSelected As Integer
-        ColSelected = 10
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(10)
     End Sub
 
    
     Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem12.Click
-        Dim ColSelected As Integer
-        ColSelected = 11
-        Call stereo_unfolding(ColSelected)
+        Call stereo_unfolding(11)
     End Sub
 
     Private Sub mnuHP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHP.Click
