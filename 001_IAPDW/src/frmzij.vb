@@ -195,8 +195,7 @@ Friend Class frmZij
 			bed_dip = Val(Text6.Text)
             save_lines()
 		Else
-			Dim Msg As Object = "RUN LINEFIND or PCA first"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND or PCA first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -211,8 +210,7 @@ Friend Class frmZij
             bed_dip = Val(Text6.Text)
             save_planes()
         Else
-            Dim Msg As Object = "RUN LINEFIND"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND", MsgBoxStyle.Information, "Information")
         End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -235,8 +233,7 @@ Friend Class frmZij
 			bed_dip = Val(Text6.Text)
             save_lines()
 		Else
-			Dim Msg As Object = "RUN LINEFIND or PCA first"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND or PCA first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -251,8 +248,7 @@ Friend Class frmZij
             bed_dip = Val(Text6.Text)
             save_planes()
         Else
-            Dim Msg As Object = "RUN LINEFIND"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND", MsgBoxStyle.Information, "Information")
         End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -338,8 +334,7 @@ Friend Class frmZij
 
             Call load_comp()
 		Else
-			Dim ou As Object = "Select a line first"
-            MsgBox(ou, MsgBoxStyle.Information, "Information")
+            MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -402,8 +397,7 @@ Friend Class frmZij
             Call load_comp()
             Call Zijder_MD3(MDraw)
 		Else
-			Dim ou As Object = "Select a line first"
-            MsgBox(ou, MsgBoxStyle.Information, "Information")
+            MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
