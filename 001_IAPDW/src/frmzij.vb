@@ -228,7 +228,6 @@ Friend Class frmZij
             If linefind = 0 Then comm = "LINE(PCA)"
 
             comp = "?"
-			Dim a As Object = Text4.Text
 			bed_strike = Val(Text5.Text)
 			bed_dip = Val(Text6.Text)
             save_lines()
@@ -243,7 +242,6 @@ Friend Class frmZij
 		If cplanes > 1 Then
             comm = "PLANE"
             comp = "?"
-            Dim a As Object = Text4.Text
             bed_strike = Val(Text5.Text)
             bed_dip = Val(Text6.Text)
             save_planes()
@@ -422,7 +420,6 @@ Friend Class frmZij
         MDraw.Width = Frame3.Left - MDraw.Left
         MDraw.Height = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height * 0.95 - MDraw.Top
 
-        Dim a As Object
         Dim Max As Object
         Dim t As Object
         Text4.Text = IAPDW1.location
@@ -552,8 +549,7 @@ Friend Class frmZij
             Next t
         End With
         '   //////////////////////////////////////////////////////////////
-        Dim dtv As New DataView(dt)
-        grid1.DataSource = dtv
+        grid1.DataSource = New DataView(dt)
 
         grid1.Visible = True
         ' The planes table is built the same way from ctell (the pole of each plane).
@@ -691,8 +687,6 @@ Friend Class frmZij
 
     Private Sub Text4_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text4.TextChanged
         '        //////////////////////////////////////////////////////////////
-        Dim Val As Object
-        Val = Text4.Text
         '        //////////////////////////////////////////////////////////////
     End Sub
 
@@ -741,13 +735,12 @@ Friend Class frmZij
         PrintLine(1, 99999, TAB(8), 0, TAB(20), 0, TAB(26), 0, TAB(32), 0)
         FileClose(1)
         Dim File As String
-        Dim Dummy As Long
         File = Dir(Iapd_Start_Path & "\lnf.txt")
         ' The old lnf.txt is deleted first so that a stale result cannot be read after a failed
         ' run.
         If File <> "" Then Kill(Iapd_Start_Path & "\lnf.txt")
         ' Shell with Wait True blocks this window until iapdlnf32.exe exits.
-        Dummy = Shell(Iapd_Start_Path & "\iapdlnf32.exe", AppWinStyle.MinimizedFocus, True)
+        Shell(Iapd_Start_Path & "\iapdlnf32.exe", AppWinStyle.MinimizedFocus, True)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         '        ///////////////////////////////////////////////////////////
     End Sub
