@@ -61,11 +61,11 @@ Friend Class frmZij
             '     //////////////////////////////////////////////////
             Dim LIJN As String, BAND As Object
 			Dim B As Integer, PP As Object
-            Dim lf As Object
-            Dim HLP As Object, sup As Integer
-			Dim aLog As Object
-			aLog = False
-            HLP = FreeFile()
+            Dim inPlanes As Object
+            Dim fileNo As Object, sup As Integer
+			Dim inLines As Object
+			inLines = False
+            fileNo = FreeFile()
 			TELL = 1
 			cplanes = 1
             ' With suppress = 1 a fit needs at least three points, otherwise at least two;
@@ -75,24 +75,24 @@ Friend Class frmZij
             Else
                 sup = 1
             End If
-            FileOpen(HLP, Iapd_Start_Path & "\lnf.txt", OpenMode.Input)
-            Do Until EOF(HLP)
-                LIJN = LineInput(HLP)
+            FileOpen(fileNo, Iapd_Start_Path & "\lnf.txt", OpenMode.Input)
+            Do Until EOF(fileNo)
+                LIJN = LineInput(fileNo)
                 '                  ///////////////////////////////////////
                 BAND = InStr(LIJN, "LINE")
                 If BAND <> 0 Then
-                    aLog = True
+                    inLines = True
                     TELL = 1
                 End If
-                ' Once "PLANES" is seen, lf stays True for the rest of the file and every later
+                ' Once "PLANES" is seen, inPlanes stays True for the rest of the file and every later
                 ' "TO" row is read as a plane.
                 PP = InStr(LIJN, "PLANES")
                 If PP <> 0 Then
-                    aLog = False
-                    lf = True
+                    inLines = False
+                    inPlanes = True
                 End If
                 '                  ///////////////
-                If aLog = True Then
+                If inLines = True Then
                     BAND = InStr(LIJN, "TO")
                     If BAND <> 0 Then
                         ' Fixed-column layout of a result row: 1-4 first step index, 7-10 last
@@ -124,7 +124,7 @@ Friend Class frmZij
                     End If
                 End If
                 '                  ////////////////
-                If lf = True Then
+                If inPlanes = True Then
                     BAND = InStr(LIJN, "TO")
                     If BAND <> 0 Then
                         ctell(10, cplanes) = Val(Mid(LIJN, 1, 4))
@@ -141,7 +141,7 @@ Friend Class frmZij
                     End If
                 End If
             Loop 
-            FileClose(HLP)
+            FileClose(fileNo)
             auto_Renamed = True
             zmode = -1
 			' Setting the radio button fires its CheckedChanged handler, which also redraws, so
@@ -158,8 +158,6 @@ Friend Class frmZij
 			' The table header depends on linefind, so the grid has to be rebuilt after every run.
 			Call load_comp()
             '     //////////////////////////////////////////////////
-        Else
-
         End If
 
         '  ////////////////////////////////////////////////////////////////
