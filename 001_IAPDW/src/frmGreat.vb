@@ -385,13 +385,13 @@ Friend Class frmGreat
 
 
     Private Sub CopyToClipboardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToClipboardToolStripMenuItem.Click
-        Dim Itemp As Object = Nothing
-        ' Nothing acts as zero in this late-bound addition, so Itemp becomes 16.
-        Itemp = Itemp + CType(16, MetaDrawLib.C_ClipBoardMask)
+        Dim mask As Object = Nothing
+        ' Nothing acts as zero in this late-bound addition, so mask becomes 16.
+        mask = mask + CType(16, MetaDrawLib.C_ClipBoardMask)
 
         Dim myEmpty As Object = Nothing
         Dim myreturn As Short
-        myreturn = MDraw.CopyToClipboard(Itemp, myEmpty)
+        myreturn = MDraw.CopyToClipboard(mask, myEmpty)
 
         ' A return above zero only beeps. No message is shown.
         If myreturn > 0 Then

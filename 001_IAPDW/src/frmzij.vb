@@ -573,17 +573,17 @@ Friend Class frmZij
     End Sub
 
     Public Sub mnuCOPYC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCOPYC.Click
-        Dim X As Object
-        Dim Y As Object
+        Dim mask As Object
+        Dim status As Object
         Dim Dummy As Object
         '    ///////////////////////////////////////////
 
-        X = X + CType(16, MetaDrawLib.C_ClipBoardMask)
+        mask = mask + CType(16, MetaDrawLib.C_ClipBoardMask)
         ' A return value above zero is taken as success and confirmed with a beep; otherwise
         ' nothing is reported.
-        Y = MDraw.CopyToClipboard(X, Dummy)
+        status = MDraw.CopyToClipboard(mask, Dummy)
         '    ///////////////////////////////////////////
-        If (Y > 0) Then
+        If (status > 0) Then
             Call Beep()
         Else
             Exit Sub
