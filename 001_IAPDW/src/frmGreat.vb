@@ -60,38 +60,38 @@ Friend Class frmGreat
     Sub mnuCalc_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCalc.Click
 
 
-        Dim dip3, dip4 As Object
+        Dim poledec, poleinc As Object
         Try
             ' This is modal, so calc_great runs only after frmMan closes. The fit covers lines sa
             ' to sb.
             frmMan.ShowDialog()
-            PCA.calc_great(sa, sb, dip3, dip4, madp)
+            PCA.calc_great(sa, sb, poledec, poleinc, madp)
 
             Frame31.Text = "Best fitted Pole"
             ' Format rounds to one decimal, and CDbl turns it back into a number. Str always
             ' writes a period and a leading space for positive values, which Trim removes. For
             ' example, 123.456 becomes "123.5".
-            Text1.Text = Trim(Str(CDbl(VB6.Format(dip3, "0.0"))))
-            Text2.Text = Trim(Str(CDbl(VB6.Format(dip4, "0.0"))))
+            Text1.Text = Trim(Str(CDbl(VB6.Format(poledec, "0.0"))))
+            Text2.Text = Trim(Str(CDbl(VB6.Format(poleinc, "0.0"))))
             Text3.Text = Trim(Str(CDbl(VB6.Format(madp, "0.0"))))
             ' The plane's dec is the pole dec plus 90, wrapped once. For example, 300 gives 30.
             ' The plane's inc is 90 minus the pole inc, so 60 gives 30. A result of exactly 360 is
             ' not wrapped.
-            Dim dx As Object = dip3 + 90
+            Dim dx As Object = poledec + 90
             If dx > 360 Then dx = dx - 360
             Text4.Text = Trim(Str(CDbl(VB6.Format(dx, "0.0"))))
-            Text5.Text = Trim(Str(CDbl(VB6.Format(90 - dip4, "0.0"))))
+            Text5.Text = Trim(Str(CDbl(VB6.Format(90 - poleinc, "0.0"))))
 
-            gdec = dip3
-            ginc = dip4
+            gdec = poledec
+            ginc = poleinc
             mnuSave.Enabled = True
 
             ' Each great circle is drawn in two calls. The second call uses dec + 180, so 270
             ' becomes 90, and a last argument of 1.
-            Draw_Great_MD(MDraw, dip3, dip4, 0, 0)
-            dip3 = dip3 + 180
-            If dip3 > 360 Then dip3 = dip3 - 360
-            Draw_Great_MD(MDraw, dip3, dip4, 0, 1)
+            Draw_Great_MD(MDraw, poledec, poleinc, 0, 0)
+            poledec = poledec + 180
+            If poledec > 360 Then poledec = poledec - 360
+            Draw_Great_MD(MDraw, poledec, poleinc, 0, 1)
         Catch
             MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
         End Try
@@ -108,11 +108,11 @@ Friend Class frmGreat
 
         frmPlane.ShowDialog()
         ' greatdec and greatinc are read only after frmPlane has closed.
-        Dim dipx1 As Object = greatdec
-        Draw_Great_MD(MDraw, dipx1, greatinc, 1, 0)
-        dipx1 = dipx1 + 180
-        If dipx1 > 360 Then dipx1 = dipx1 - 360
-        Draw_Great_MD(MDraw, dipx1, greatinc, 1, 1)
+        Dim strike As Object = greatdec
+        Draw_Great_MD(MDraw, strike, greatinc, 1, 0)
+        strike = strike + 180
+        If strike > 360 Then strike = strike - 360
+        Draw_Great_MD(MDraw, strike, greatinc, 1, 1)
 
     End Sub
     Sub mnuGreat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGreat.Click
@@ -132,7 +132,7 @@ Friend Class frmGreat
     End Sub
     Sub mnuInter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuInter.Click
 
-        Dim c, greatinc, i, dec3, inc3 As Object
+        Dim poledec, poleinc, i, decrad, incrad As Object
         ' sa and sb are overwritten even when the method exits early below.
         sa = 1 'Intercept always between first and last great circle line
         sb = flen
@@ -140,50 +140,50 @@ Friend Class frmGreat
         ' Each plane becomes a unit vector in X5, Y5, Z5 at indexes 1 to flen: x = cos dec cos
         ' inc, y = sin dec cos inc, z = sin inc. The angles must be in radians for Math.Cos.
         For i = 1 To flen 'Need vector elements
-            dec3 = fDEC(i) * PIE
-            inc3 = fINC(i) * PIE
-            X5(i) = Math.Cos(dec3) * Math.Cos(inc3)  'Fill star vectors
-            Y5(i) = Math.Cos(inc3) * Math.Sin(dec3)
-            Z5(i) = Math.Sin(inc3)
+            decrad = fDEC(i) * PIE
+            incrad = fINC(i) * PIE
+            X5(i) = Math.Cos(decrad) * Math.Cos(incrad)  'Fill star vectors
+            Y5(i) = Math.Cos(incrad) * Math.Sin(decrad)
+            Z5(i) = Math.Sin(incrad)
         Next
         vect = 1 : anch = 1 'set Switches
 
-        PCA.calc_greatINTER(sa, sb, c, greatinc, madp)
+        PCA.calc_greatINTER(sa, sb, poledec, poleinc, madp)
 
-        Text1.Text = Trim(Str(CDbl(VB6.Format(c, "0.0"))))
-        Text2.Text = Trim(Str(CDbl(VB6.Format(greatinc, "0.0"))))
+        Text1.Text = Trim(Str(CDbl(VB6.Format(poledec, "0.0"))))
+        Text2.Text = Trim(Str(CDbl(VB6.Format(poleinc, "0.0"))))
         Text3.Text = Trim(Str(CDbl(VB6.Format(madp, "0.0"))))
-        Dim dx As Object = c + 90
+        Dim dx As Object = poledec + 90
         If dx > 360 Then dx = dx - 360
         Text4.Text = Trim(Str(CDbl(VB6.Format(dx, "0.0"))))
-        Text5.Text = Trim(Str(CDbl(VB6.Format(90 - greatinc, "0.0"))))
+        Text5.Text = Trim(Str(CDbl(VB6.Format(90 - poleinc, "0.0"))))
         ' The intersection does not update gdec and ginc, so saving is turned off to avoid writing
         ' the earlier fit under the new result.
         mnuSave.Enabled = False
 
-        Stereo_MD3(MDraw, c, greatinc, madp, 1)
+        Stereo_MD3(MDraw, poledec, poleinc, madp, 1)
 
 
 
         ' All planes are redrawn after Stereo_MD3 has drawn the intersection.
         For i = 1 To flen
-            c = fDEC(i)
-            greatinc = fINC(i)
-            Draw_Great_MD(MDraw, c, greatinc, 0, 0)
-            c = c + 180
-            If c > 360 Then c = c - 360
-            Draw_Great_MD(MDraw, c, greatinc, 0, 1)
+            poledec = fDEC(i)
+            poleinc = fINC(i)
+            Draw_Great_MD(MDraw, poledec, poleinc, 0, 0)
+            poledec = poledec + 180
+            If poledec > 360 Then poledec = poledec - 360
+            Draw_Great_MD(MDraw, poledec, poleinc, 0, 1)
 
         Next i
 
         ' This overwrites X5, Y5, Z5 with the data vectors scaled by itt(i). Only indexes 1 to
         ' datlen change, so if flen is larger, the higher entries keep the plane vectors.
         For i = 1 To datlen
-            dec3 = DEC(i) * PIE
-            inc3 = INC(i) * PIE
-            X5(i) = Math.Cos(dec3) * Math.Cos(inc3) * itt(i)  'Fill star vectors
-            Y5(i) = Math.Sin(dec3) * Math.Cos(inc3) * itt(i)
-            Z5(i) = Math.Sin(inc3) * itt(i)
+            decrad = DEC(i) * PIE
+            incrad = INC(i) * PIE
+            X5(i) = Math.Cos(decrad) * Math.Cos(incrad) * itt(i)  'Fill star vectors
+            Y5(i) = Math.Sin(decrad) * Math.Cos(incrad) * itt(i)
+            Z5(i) = Math.Sin(incrad) * itt(i)
 
         Next i
     End Sub
@@ -352,7 +352,7 @@ Friend Class frmGreat
         Mytable.Columns.Add("To", GetType(Integer))
 
 
-        Dim declast, inclast As Double
+        Dim poledec, poleinc As Double
         With Mytable
             For i As Integer = 1 To flen
                 Dim Myrow As DataRow = Mytable.NewRow()
@@ -364,12 +364,12 @@ Friend Class frmGreat
                 Myrow("From") = line_from(i)
                 Myrow("To") = line_to(i)
                 .Rows.Add(Myrow)
-                declast = fDEC(i) : inclast = fINC(i)
-                Call Draw_Great_MD(MDraw, declast, inclast, 0, 0)
-                declast = declast + 180
-                If declast > 360 Then declast = declast - 360
+                poledec = fDEC(i) : poleinc = fINC(i)
+                Call Draw_Great_MD(MDraw, poledec, poleinc, 0, 0)
+                poledec = poledec + 180
+                If poledec > 360 Then poledec = poledec - 360
 
-                Call Draw_Great_MD(MDraw, declast, inclast, 0, 1)
+                Call Draw_Great_MD(MDraw, poledec, poleinc, 0, 1)
             Next
         End With
 
