@@ -283,10 +283,7 @@ Friend Class frmGreat
 
             ' The appended record puts dec, inc and MAD at one decimal each.
             PrintLine(1, felt(sa), felt(sb), VB6.Format(gdec, "0.0"), VB6.Format(ginc, "0.0"), VB6.Format(madp, "0.0"), SAMPLE)
-            ' FileClose takes an array of file numbers.
-            Dim vFileName(0) As Integer
-            vFileName(0) = 1
-            FileClose(vFileName)
+            FileClose(1)
 
 
             ' The whole file is read back so that the table lists every plane, including the one
@@ -321,7 +318,7 @@ Friend Class frmGreat
             Loop
             flen = i - 1
 
-            FileClose(vFileName)
+            FileClose(1)
             show_data(filename_iap)
         Catch
             FileClose(1)
@@ -340,7 +337,6 @@ Friend Class frmGreat
         grid1.Visible = False
 
         Dim Mytable As New DataTable
-        grid1.Visible = False
 
         Mytable.Columns.Add("Sample", GetType(String))
         Mytable.Columns.Add("PoleDec", GetType(String))
@@ -373,11 +369,7 @@ Friend Class frmGreat
             Next
         End With
 
-
-        Dim dataV As New DataView(Mytable)
-
-
-        grid1.DataSource = dataV
+        grid1.DataSource = New DataView(Mytable)
 
 
         grid1.Visible = True
@@ -423,9 +415,7 @@ Friend Class frmGreat
         If sTmp = "" Then Exit Sub
 
 
-        Dim myEmpty As Object = sTmp
-        MDraw.SavePicture(myEmpty, 0)
-        sTmp = myEmpty
+        MDraw.SavePicture(sTmp, 0)
 
     End Sub
 
