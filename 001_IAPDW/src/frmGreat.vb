@@ -260,20 +260,20 @@ Friend Class frmGreat
         Dim i As Integer
         Try
             'Save Plane File
-            Dim fopen As System.Windows.Forms.SaveFileDialog
-            fopen = New System.Windows.Forms.SaveFileDialog
+            Dim saveDlg As System.Windows.Forms.SaveFileDialog
+            saveDlg = New System.Windows.Forms.SaveFileDialog
             Dim sTmp As String
-            fopen.Title = "Save Plane to File (Appended to existing File)"
-            fopen.Filter = "Supported Formats|*.dat|Plane File (*.chc)|*.chc"
-            fopen.CheckFileExists = False
-            fopen.OverwritePrompt = False
-            fopen.FileName = "*.chc"
-            If fopen.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-                sTmp = fopen.FileName
+            saveDlg.Title = "Save Plane to File (Appended to existing File)"
+            saveDlg.Filter = "Supported Formats|*.dat|Plane File (*.chc)|*.chc"
+            saveDlg.CheckFileExists = False
+            saveDlg.OverwritePrompt = False
+            saveDlg.FileName = "*.chc"
+            If saveDlg.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+                sTmp = saveDlg.FileName
             Else
                 sTmp = ""
             End If
-            fopen.Dispose()
+            saveDlg.Dispose()
             filename_iap = sTmp
 
             If filename_iap = "" Then Exit Sub
@@ -398,19 +398,19 @@ Friend Class frmGreat
 
     Private Sub WriteToWMFvectorFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteToWMFvectorFileToolStripMenuItem.Click
 
-        Dim fopen As System.Windows.Forms.SaveFileDialog
-        fopen = New System.Windows.Forms.SaveFileDialog
+        Dim saveDlg As System.Windows.Forms.SaveFileDialog
+        saveDlg = New System.Windows.Forms.SaveFileDialog
         Dim sTmp As String
-        fopen.Title = "Save Picture to Vector File"
-        fopen.Filter = "Supported Formats|*.wmf|Picture File (*.wmf)|*.wmf"
-        fopen.CheckFileExists = False
-        fopen.FileName = "*.wmf"
-        If fopen.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            sTmp = fopen.FileName
+        saveDlg.Title = "Save Picture to Vector File"
+        saveDlg.Filter = "Supported Formats|*.wmf|Picture File (*.wmf)|*.wmf"
+        saveDlg.CheckFileExists = False
+        saveDlg.FileName = "*.wmf"
+        If saveDlg.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+            sTmp = saveDlg.FileName
         Else
             sTmp = ""
         End If
-        fopen.Dispose()
+        saveDlg.Dispose()
 
         If sTmp = "" Then Exit Sub
 
