@@ -61,11 +61,11 @@ Friend Class frmZij
             '     //////////////////////////////////////////////////
             Dim LIJN As String, BAND As Object
 			Dim B As Integer, PP As Object
-            Dim lf As Object
-            Dim HLP As Object, sup As Integer
-			Dim aLog As Object
-			aLog = False
-            HLP = FreeFile()
+            Dim inPlanes As Object
+            Dim fileNo As Object, sup As Integer
+			Dim inLines As Object
+			inLines = False
+            fileNo = FreeFile()
 			TELL = 1
 			cplanes = 1
             ' With suppress = 1 a fit needs at least three points, otherwise at least two;
@@ -75,24 +75,24 @@ Friend Class frmZij
             Else
                 sup = 1
             End If
-            FileOpen(HLP, Iapd_Start_Path & "\lnf.txt", OpenMode.Input)
-            Do Until EOF(HLP)
-                LIJN = LineInput(HLP)
+            FileOpen(fileNo, Iapd_Start_Path & "\lnf.txt", OpenMode.Input)
+            Do Until EOF(fileNo)
+                LIJN = LineInput(fileNo)
                 '                  ///////////////////////////////////////
                 BAND = InStr(LIJN, "LINE")
                 If BAND <> 0 Then
-                    aLog = True
+                    inLines = True
                     TELL = 1
                 End If
-                ' Once "PLANES" is seen, lf stays True for the rest of the file and every later
+                ' Once "PLANES" is seen, inPlanes stays True for the rest of the file and every later
                 ' "TO" row is read as a plane.
                 PP = InStr(LIJN, "PLANES")
                 If PP <> 0 Then
-                    aLog = False
-                    lf = True
+                    inLines = False
+                    inPlanes = True
                 End If
                 '                  ///////////////
-                If aLog = True Then
+                If inLines = True Then
                     BAND = InStr(LIJN, "TO")
                     If BAND <> 0 Then
                         ' Fixed-column layout of a result row: 1-4 first step index, 7-10 last
@@ -124,7 +124,7 @@ Friend Class frmZij
                     End If
                 End If
                 '                  ////////////////
-                If lf = True Then
+                If inPlanes = True Then
                     BAND = InStr(LIJN, "TO")
                     If BAND <> 0 Then
                         ctell(10, cplanes) = Val(Mid(LIJN, 1, 4))
@@ -141,7 +141,7 @@ Friend Class frmZij
                     End If
                 End If
             Loop 
-            FileClose(HLP)
+            FileClose(fileNo)
             auto_Renamed = True
             zmode = -1
 			' Setting the radio button fires its CheckedChanged handler, which also redraws, so
@@ -158,8 +158,6 @@ Friend Class frmZij
 			' The table header depends on linefind, so the grid has to be rebuilt after every run.
 			Call load_comp()
             '     //////////////////////////////////////////////////
-        Else
-
         End If
 
         '  ////////////////////////////////////////////////////////////////
@@ -195,8 +193,7 @@ Friend Class frmZij
 			bed_dip = Val(Text6.Text)
             save_lines()
 		Else
-			Dim Msg As Object = "RUN LINEFIND or PCA first"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND or PCA first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -211,8 +208,7 @@ Friend Class frmZij
             bed_dip = Val(Text6.Text)
             save_planes()
         Else
-            Dim Msg As Object = "RUN LINEFIND"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND", MsgBoxStyle.Information, "Information")
         End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -230,13 +226,11 @@ Friend Class frmZij
             If linefind = 0 Then comm = "LINE(PCA)"
 
             comp = "?"
-			Dim a As Object = Text4.Text
 			bed_strike = Val(Text5.Text)
 			bed_dip = Val(Text6.Text)
             save_lines()
 		Else
-			Dim Msg As Object = "RUN LINEFIND or PCA first"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND or PCA first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -246,13 +240,11 @@ Friend Class frmZij
 		If cplanes > 1 Then
             comm = "PLANE"
             comp = "?"
-            Dim a As Object = Text4.Text
             bed_strike = Val(Text5.Text)
             bed_dip = Val(Text6.Text)
             save_planes()
         Else
-            Dim Msg As Object = "RUN LINEFIND"
-            MsgBox(Msg, MsgBoxStyle.Information, "Information")
+            MsgBox("RUN LINEFIND", MsgBoxStyle.Information, "Information")
         End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -338,8 +330,7 @@ Friend Class frmZij
 
             Call load_comp()
 		Else
-			Dim ou As Object = "Select a line first"
-            MsgBox(ou, MsgBoxStyle.Information, "Information")
+            MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -402,8 +393,7 @@ Friend Class frmZij
             Call load_comp()
             Call Zijder_MD3(MDraw)
 		Else
-			Dim ou As Object = "Select a line first"
-            MsgBox(ou, MsgBoxStyle.Information, "Information")
+            MsgBox("Select a line first", MsgBoxStyle.Information, "Information")
 		End If
 		'  ////////////////////////////////////////////////////////////////
 	End Sub
@@ -428,7 +418,6 @@ Friend Class frmZij
         MDraw.Width = Frame3.Left - MDraw.Left
         MDraw.Height = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height * 0.95 - MDraw.Top
 
-        Dim a As Object
         Dim Max As Object
         Dim t As Object
         Text4.Text = IAPDW1.location
@@ -558,8 +547,7 @@ Friend Class frmZij
             Next t
         End With
         '   //////////////////////////////////////////////////////////////
-        Dim dtv As New DataView(dt)
-        grid1.DataSource = dtv
+        grid1.DataSource = New DataView(dt)
 
         grid1.Visible = True
         ' The planes table is built the same way from ctell (the pole of each plane).
@@ -585,17 +573,17 @@ Friend Class frmZij
     End Sub
 
     Public Sub mnuCOPYC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCOPYC.Click
-        Dim X As Object
-        Dim Y As Object
+        Dim mask As Object
+        Dim status As Object
         Dim Dummy As Object
         '    ///////////////////////////////////////////
 
-        X = X + CType(16, MetaDrawLib.C_ClipBoardMask)
+        mask = mask + CType(16, MetaDrawLib.C_ClipBoardMask)
         ' A return value above zero is taken as success and confirmed with a beep; otherwise
         ' nothing is reported.
-        Y = MDraw.CopyToClipboard(X, Dummy)
+        status = MDraw.CopyToClipboard(mask, Dummy)
         '    ///////////////////////////////////////////
-        If (Y > 0) Then
+        If (status > 0) Then
             Call Beep()
         Else
             Exit Sub
@@ -697,8 +685,6 @@ Friend Class frmZij
 
     Private Sub Text4_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text4.TextChanged
         '        //////////////////////////////////////////////////////////////
-        Dim Val As Object
-        Val = Text4.Text
         '        //////////////////////////////////////////////////////////////
     End Sub
 
@@ -747,13 +733,12 @@ Friend Class frmZij
         PrintLine(1, 99999, TAB(8), 0, TAB(20), 0, TAB(26), 0, TAB(32), 0)
         FileClose(1)
         Dim File As String
-        Dim Dummy As Long
         File = Dir(Iapd_Start_Path & "\lnf.txt")
         ' The old lnf.txt is deleted first so that a stale result cannot be read after a failed
         ' run.
         If File <> "" Then Kill(Iapd_Start_Path & "\lnf.txt")
         ' Shell with Wait True blocks this window until iapdlnf32.exe exits.
-        Dummy = Shell(Iapd_Start_Path & "\iapdlnf32.exe", AppWinStyle.MinimizedFocus, True)
+        Shell(Iapd_Start_Path & "\iapdlnf32.exe", AppWinStyle.MinimizedFocus, True)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         '        ///////////////////////////////////////////////////////////
     End Sub
@@ -789,7 +774,7 @@ Friend Class frmZij
     Private Sub Check1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check1.CheckedChanged
         ' ////////////////////////////
 
-        If Check1.Checked = True Then
+        If Check1.Checked Then
             showtext = -1
             Call Zijder_MD3(MDraw)
         Else
@@ -965,7 +950,7 @@ Friend Class frmZij
     End Sub
 
     Private Sub Check33_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check33.CheckedChanged
-        If (Check33.Checked = True) Then
+        If Check33.Checked Then
             ' anch = 1 leaves the line free.
             anch = 2 'Force line through origin (spacial point 0,0,0) in lnf-txt-file
         Else
@@ -975,7 +960,7 @@ Friend Class frmZij
     End Sub
 
     Private Sub Check32_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check32.CheckedChanged
-        If (Check32.Checked = True) Then
+        If Check32.Checked Then
             origo = True 'Include spacial origo 0,0,0 as data point for PCA
         Else
             origo = False
