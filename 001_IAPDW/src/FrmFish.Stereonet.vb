@@ -18,12 +18,11 @@ Partial Friend Class FrmFish
 		Dim pdec, R, Rm, rradm, b1r, b2r As Double
 		Dim xmax, ymax, xmin, ymin As Object
 		Dim MeanDec_in, MeanInc_in, MeanAlfa_in As Double
-		Dim spx As Integer
-		Dim phi1, theta, Ro, r_r As Double
-		Dim prev_piota2, piota2 As Integer
+		Dim pic_size As Integer
+		Dim phi1, theta, tick_len As Double
+		Dim prev_state, angle As Integer
 		Dim rot_inc, rot_dec, pt_inc, pt_dec, cx, cy, cz, new_dec, new_inc_r, new_inc As Double
 		Dim polyline_2(4) As Short
-		Dim polyline(500) As Object
 
 		MDraw.Clear()
 
@@ -34,9 +33,9 @@ Partial Friend Class FrmFish
         ' Both sizes come from the width, so the 10000 by 10000 picture keeps a square aspect.
         MDraw.PicYSize = VB6.PixelsToTwipsX(MDraw.Width)
 
-		spx = 10000 '  plot aspect
-		MDraw.PicWidth = spx
-		MDraw.PicHeight = spx
+		pic_size = 10000 '  plot aspect
+		MDraw.PicWidth = pic_size
+		MDraw.PicHeight = pic_size
 
 		' The frame spans 1000 to 9000 by 500 to 8500, which bounds the circle of radius 4000
 		' around (5000, 4500), so the rim touches every side.
@@ -59,8 +58,7 @@ Partial Friend Class FrmFish
 			' the 30 tick to the other side.
 			theta = Int(IAPDW1.radius * (1 - 1 / (1 + Math.Sin(phi1)) * Math.Cos(phi1)) + 0.5) ' general eq of cosine law of small circles
 			
-			Ro = theta
-			xo = IAPDW1.xscenter + IAPDW1.radius - Ro : yo = IAPDW1.yscenter
+			xo = IAPDW1.xscenter + IAPDW1.radius - theta : yo = IAPDW1.yscenter
 			
 			MDraw.AddObject(4, xo - s_size, yo - s_size, xo + s_size, yo + s_size)
 			MDraw.FillColor = System.Drawing.Color.Black
@@ -75,11 +73,11 @@ Partial Friend Class FrmFish
 		Next jj
 		'  plotting grid (csn be calkled some thing else - clear out function !!
 		'  plot degree points only
-		r_r = IAPDW1.radius * 3 / 100
+		tick_len = IAPDW1.radius * 3 / 100
 		' Ticks every 30 degrees run from 97% of the radius (3880 units) out to the rim.
 		For iii = 0 To 360 Step 30
-			xo = (IAPDW1.radius - r_r) * Math.Cos(iii * IAPDW1.PIE) + IAPDW1.xscenter
-			yo = (IAPDW1.radius - r_r) * Math.Sin(iii * IAPDW1.PIE) + IAPDW1.yscenter
+			xo = (IAPDW1.radius - tick_len) * Math.Cos(iii * IAPDW1.PIE) + IAPDW1.xscenter
+			yo = (IAPDW1.radius - tick_len) * Math.Sin(iii * IAPDW1.PIE) + IAPDW1.yscenter
 			xo1 = IAPDW1.radius * Math.Cos(iii * IAPDW1.PIE) + IAPDW1.xscenter
 			yo1 = IAPDW1.radius * Math.Sin(iii * IAPDW1.PIE) + IAPDW1.yscenter
 			
@@ -140,20 +138,20 @@ Partial Friend Class FrmFish
 			' rradm always equals the radius, so the test below drops points outside the primitive
 			' circle.
 			rradm = Math.Sqrt(xo1 * xo1 + yo1 * yo1)
-			prev_piota2 = -1
+			prev_state = -1
 			' 181 points at 2 degree steps; the last repeats the first and closes the circle.
-			For piota2 = 0 To 360 Step 2
-				xx = xo + b1r * Math.Cos(piota2 * IAPDW1.PIE)
-				yy = yo + b2r * Math.Sin(piota2 * IAPDW1.PIE)
-				If piota2 = 0 Or prev_piota2 = -1 Then
-					prev_piota2 = 0
+			For angle = 0 To 360 Step 2
+				xx = xo + b1r * Math.Cos(angle * IAPDW1.PIE)
+				yy = yo + b2r * Math.Sin(angle * IAPDW1.PIE)
+				If angle = 0 Or prev_state = -1 Then
+					prev_state = 0
 					prev_x = xx
 					prev_y = yy
 				Else
                     If ((xx - IAPDW1.xscenter) ^ 2 + (yy - IAPDW1.yscenter) ^ 2) > (rradm ^ 2) Then
 						' Setting -1 breaks the line, so the next inside point starts a new
 						' segment instead of joining across the clipped part.
-						prev_piota2 = -1
+						prev_state = -1
 					Else
 						' Inside base
 						polyline_2(0) = Int(prev_x)
@@ -168,7 +166,7 @@ Partial Friend Class FrmFish
                         prev_y = yy
 					End If
 				End If
-			Next piota2
+			Next angle
 			' In the F test MeanInc is 90 here, so the centred mean is always blue.
 			If MeanInc > 0 Then
 				Call Add_Object_Square(xo, yo, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Blue))
@@ -232,7 +230,7 @@ Partial Friend Class FrmFish
 			If IAPDW1.alfa_show = 2 Then
 				For flen2 = 1 To IAPDW1.flen
 					Call IAPDW1.Filter_Renamed(fish_line_on, flen2)
-					If fish_line_on = True Then
+					If fish_line_on Then
 						pdec = IAPDW1.fDEC(flen2) - 90
 						If pdec < 0 Then pdec = pdec + 360
 						R = 1 / (1 + Math.Abs(Math.Sin(IAPDW1.fINC(flen2) * IAPDW1.PIE))) * Math.Cos(IAPDW1.fINC(flen2) * IAPDW1.PIE)
@@ -260,17 +258,17 @@ Partial Friend Class FrmFish
 						' Circles are drawn only when line_mad is strictly between 1 and
 						' MaxPlotAlfa.
 						If IAPDW1.line_mad(flen2) > 1 And IAPDW1.line_mad(flen2) < MaxPlotAlfa Then
-							prev_piota2 = -1
-							For piota2 = 0 To 360 Step 2
-								xx = xo + b1r * Math.Cos(piota2 * IAPDW1.PIE)
-								yy = yo + b2r * Math.Sin(piota2 * IAPDW1.PIE)
-								If piota2 = 0 Or prev_piota2 = -1 Then
-									prev_piota2 = 0
+							prev_state = -1
+							For angle = 0 To 360 Step 2
+								xx = xo + b1r * Math.Cos(angle * IAPDW1.PIE)
+								yy = yo + b2r * Math.Sin(angle * IAPDW1.PIE)
+								If angle = 0 Or prev_state = -1 Then
+									prev_state = 0
 									prev_x = xx
 									prev_y = yy
 								Else
 	                                If ((xx - IAPDW1.xscenter) ^ 2 + (yy - IAPDW1.yscenter) ^ 2) > (rradm ^ 2) Then
-										prev_piota2 = -1
+										prev_state = -1
 									Else
 										' Inside base
 										polyline_2(0) = Int(prev_x)
@@ -285,7 +283,7 @@ Partial Friend Class FrmFish
 	                                    prev_y = yy
 									End If
 								End If
-							Next piota2
+							Next angle
 	                    End If
 					End If
 				Next flen2
@@ -296,7 +294,7 @@ Partial Friend Class FrmFish
 				
 				Call IAPDW1.Filter_Renamed(fish_line_on, flen2)
 				
-				If fish_line_on = True Then
+				If fish_line_on Then
 					pdec = IAPDW1.fDEC(flen2) - 90
 					If pdec < 0 Then pdec = pdec + 360
 					R = 1 / (1 + Math.Abs(Math.Sin(IAPDW1.fINC(flen2) * IAPDW1.PIE))) * Math.Cos(IAPDW1.fINC(flen2) * IAPDW1.PIE)
