@@ -20,27 +20,27 @@ Partial Friend Class FrmFish
 	Public WithEvents Text1 As System.Windows.Forms.TextBox
 
 	Private Sub calc_draw()
-		Dim physmax, physdec, physmin As Object
+		Dim kappa, pal_lat, r_len As Object
 		
 		
 		' With no samples the method returns at once, so the text boxes keep whatever they held
 		' before; after Load they stay blank.
 		If flen < 1 Then Exit Sub
-		' fisher fills mdec, minc, alfa, physmax, physmin, physdec and temp through its arguments;
-		' rhusk and kappahusk keep physmin and physmax for later use.
-		fisher(flen, mdec, minc, alfa, physmax, physmin, physdec, temp)
-		rhusk = physmin
-		kappahusk = physmax
+		' fisher fills mdec, minc, alfa, kappa, r_len, pal_lat and temp through its arguments;
+		' rhusk and kappahusk keep r_len and kappa for later use.
+		fisher(flen, mdec, minc, alfa, kappa, r_len, pal_lat, temp)
+		rhusk = r_len
+		kappahusk = kappa
 		
 		' Rounds for display: Format gives 123.456 as "123.5", CDbl and Str turn that back into
 		' text with a period, and Trim strips the leading space Str adds.
 		Text1.Text = Trim(Str(CDbl(VB6.Format(mdec, "0.0"))))
 		Text2.Text = Trim(Str(CDbl(VB6.Format(minc, "0.0"))))
 		Text3.Text = Trim(Str(temp))
-		Text4.Text = Trim(Str(CDbl(VB6.Format(physmin, "0.00"))))
-		Text5.Text = Trim(Str(CDbl(VB6.Format(physmax, "0.00"))))
+		Text4.Text = Trim(Str(CDbl(VB6.Format(r_len, "0.00"))))
+		Text5.Text = Trim(Str(CDbl(VB6.Format(kappa, "0.00"))))
 		Text6.Text = Trim(Str(CDbl(VB6.Format(alfa, "0.0"))))
-		Text7.Text = Trim(Str(CDbl(VB6.Format(physdec, "0.0"))))
+		Text7.Text = Trim(Str(CDbl(VB6.Format(pal_lat, "0.0"))))
 		
 		'find stereo net using fisher means with ellipse
 		Call Stereo_Fisher_MD3(mdec, minc, alfa, TextBox2.Text)
@@ -183,7 +183,7 @@ Partial Friend Class FrmFish
 	End Sub
 	
 	Public Sub frmDEviation_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles frmDEviation.Click
-		Dim VALUE As Object
+		Dim j As Object
 		
 		Try
 			Dim myPrompt, myDefault, MyInput As Object
@@ -200,14 +200,14 @@ Partial Friend Class FrmFish
 			MyInput = InputBox(myPrompt, TITLE, myDefault) 
 			
 			'out the field samples 
-			For VALUE = 1 To flen
+			For j = 1 To flen
 				' MyInput is the InputBox string and is converted here, so empty (cancelled) or
 				' non-numeric input fails on the first sample and no declination changes.
-				fDEC(VALUE) = fDEC(VALUE) + MyInput
+				fDEC(j) = fDEC(j) + MyInput
 				'insure that all direction are positiv
-				If fDEC(VALUE) > 360 Then fDEC(VALUE) = fDEC(VALUE) - 360
-				If fDEC(VALUE) < 0 Then fDEC(VALUE) = fDEC(VALUE) + 360
-			Next VALUE
+				If fDEC(j) > 360 Then fDEC(j) = fDEC(j) - 360
+				If fDEC(j) < 0 Then fDEC(j) = fDEC(j) + 360
+			Next j
 			
             reload_grid()
             calc_draw()
@@ -224,16 +224,16 @@ Partial Friend Class FrmFish
 	
 	Public Sub mnuBedI_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuBedI.Click
         Dim i
-        Dim Total_dip_correction As Object
-        Dim Total_strike_correction As Object
+        Dim tect_inc As Object
+        Dim tect_dec As Object
 		
 		For i = 1 To flen
 			
 			' Each sample is corrected with its own strike and dip, and the result overwrites fDEC
 			' and fINC, so a second run corrects the already corrected values.
-			Call TECTONIC(fDEC(i), fINC(i), line_strike(i), line_dip(i), Total_strike_correction, Total_dip_correction)
-			fDEC(i) = Total_strike_correction
-			fINC(i) = Total_dip_correction
+			Call TECTONIC(fDEC(i), fINC(i), line_strike(i), line_dip(i), tect_dec, tect_inc)
+			fDEC(i) = tect_dec
+			fINC(i) = tect_inc
 			
 		Next i
 		'reload grid
@@ -243,16 +243,16 @@ Partial Friend Class FrmFish
 	End Sub
 	
 	Public Sub mnuclip_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuclip.Click
-		Dim dx As Short
+		Dim retval As Short
 		
 		Dim tst As Object
-        Dim iEnabledButtons As Object
+        Dim clip_mask As Object
 		
-		iEnabledButtons = iEnabledButtons + CType(16, MetaDrawLib.C_ClipBoardMask)
+		clip_mask = clip_mask + MetaDrawLib.C_ClipBoardMask.Picture
 		
 		
-		dx = MDraw.CopyToClipboard(iEnabledButtons, tst)
-		If dx > 0 Then
+		retval = MDraw.CopyToClipboard(clip_mask, tst)
+		If retval > 0 Then
 			Call Beep()
 			
 		End If
@@ -260,10 +260,10 @@ Partial Friend Class FrmFish
 	End Sub
 	
     Public Sub mnuDev_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
-        Dim VALUE As Object
+        Dim j As Object
 
         Try
-            Dim myTitle, myDefault As String
+            Dim myInput, myDefault As String
             Dim myPrompt As Object
             ' Define the message you want to display. 
             myPrompt = "Enter local field deviation"
@@ -275,14 +275,14 @@ Partial Friend Class FrmFish
             myDefault = "0"
 
             ' Display the InputBox and store the value entered. 
-            myTitle = InputBox(myPrompt, TITLE, myDefault)
+            myInput = InputBox(myPrompt, TITLE, myDefault)
 
             'out the field samples 
-            For VALUE = 1 To flen
+            For j = 1 To flen
                 ' Val turns cancelled or non-numeric input into 0, and no wrap is applied, so
                 ' declinations can leave the 0–360 range.
-                fDEC(VALUE) = fDEC(VALUE) + Val(myTitle)
-            Next VALUE
+                fDEC(j) = fDEC(j) + Val(myInput)
+            Next j
 
             reload_grid()
             calc_draw()
@@ -300,7 +300,7 @@ Partial Friend Class FrmFish
     End Sub
 	
 	Public Sub mnufold_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnufold.Click
-		Dim FF As Integer
+		Dim j As Integer
 		Try
 			Dim SaveFileDialog As System.Windows.Forms.SaveFileDialog = New System.Windows.Forms.SaveFileDialog()
 			SaveFileDialog.Title = "Save Tectonic File"
@@ -318,11 +318,11 @@ Partial Friend Class FrmFish
 			FileOpen(1, filename_sbc, OpenMode.Output)
 			
 			'WRITE the response line to file
-			For FF = 1 To flen
+			For j = 1 To flen
 				' One line per sample, with the six values in print zones.
-				PrintLine(1, line_strike(FF), line_dip(FF), fDEC(FF), fINC(FF), line_mad(FF), samp(FF))
+				PrintLine(1, line_strike(j), line_dip(j), fDEC(j), fINC(j), line_mad(j), samp(j))
 				
-			Next FF
+			Next j
 			FileClose(1)
 		Catch 
 			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
