@@ -103,7 +103,7 @@ Partial Friend Class FrmFish
         Dim D As Single
         Dim Flag As Object
         Dim i As Short
-        Dim sqnum As Single
+        Dim stdev As Single
         Dim delta As Single
         Dim meanD As Single = 0
         Dim M2 As Single = 0
@@ -135,9 +135,9 @@ Partial Friend Class FrmFish
             End If
         Next i
         ' This is the sample spread, dividing by C - 1; a single counted record has no spread.
-        If C > 1 Then sqnum = System.Math.Sqrt(M2 / (C - 1))
+        If C > 1 Then stdev = System.Math.Sqrt(M2 / (C - 1))
         Text10.Text = Trim$(Str$(CDbl(VB6.Format(meanD, "0.0"))))
-        Text11.Text = Trim$(Str$(CDbl(VB6.Format(sqnum, "0.0"))))
+        Text11.Text = Trim$(Str$(CDbl(VB6.Format(stdev, "0.0"))))
         Text12.Text = Trim$(Str$(C))
     End Sub
 
@@ -201,7 +201,7 @@ Partial Friend Class FrmFish
         Dim M2 As Single = 0
         Dim KMEANI As Single = 0
         Dim c As Short = 0
-        Dim N As Single
+        Dim stdev As Single
 
         For i = 1 To flen
             ' Same running mean and spread as mnuQ_Click, but taken directly on the comment value.
@@ -217,26 +217,26 @@ Partial Friend Class FrmFish
         Next i
 
         ' Needs at least two counted records, as in mnuQ_Click; one record has no spread.
-        If c > 1 Then N = System.Math.Sqrt(M2 / (c - 1))
+        If c > 1 Then stdev = System.Math.Sqrt(M2 / (c - 1))
         Text10.Text = Trim$(Str$(CDbl(VB6.Format(KMEANI, "0.0"))))
-        Text11.Text = Trim$(Str$(CDbl(VB6.Format(N, "0.0"))))
+        Text11.Text = Trim$(Str$(CDbl(VB6.Format(stdev, "0.0"))))
         Text12.Text = Trim$(Str$(c))
     End Sub
 
     Public Sub mnuTec_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTec.Click
         ' greatdec and greatinc are read only after the plane dialog has closed.
         frmPlane.ShowDialog()
-        Dim ma, mb As Object
-        Dim p, i As Object
-        Dim tectincs As Object
-        ma = greatdec
-        mb = greatinc
+        Dim plane_strike, plane_dip As Object
+        Dim tect_dec, i As Object
+        Dim tect_inc As Object
+        plane_strike = greatdec
+        plane_dip = greatinc
         ' The corrected directions overwrite fDEC and fINC in place. Running this again rotates
         ' the already corrected values a second time.
         For i = 1 To flen
-            TECTONIC(fDEC(i), fINC(i), ma, mb, p, tectincs)
-            fDEC(i) = p
-            fINC(i) = tectincs
+            TECTONIC(fDEC(i), fINC(i), plane_strike, plane_dip, tect_dec, tect_inc)
+            fDEC(i) = tect_dec
+            fINC(i) = tect_inc
         Next i
         reload_grid()
         calc_draw()
@@ -257,9 +257,7 @@ Partial Friend Class FrmFish
         dlgSave.Dispose()
 
         If VectorFile = "" Then Exit Sub
-        Dim Tmp As Object = VectorFile
-        MDraw.SavePicture(Tmp, 0)
-        VectorFile = Tmp
+        MDraw.SavePicture(VectorFile, 0)
     End Sub
 
     Public Sub mnuVGP_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuVGP.Click
