@@ -17,12 +17,9 @@ Partial Friend Class FrmFish
 Dim DUMMY_PI As Double = 57.295780490442965
 Dim INTER_1 As Integer
 Dim i As Integer
-Dim D_1 As Double
 Dim ARRAY_Renamed(,) As Double
 Dim ARRAY2(50, 15) As Double
-Dim DCR As Double
 Dim INCR(500) As Double
-Dim ARG As Double
 Dim INC_QQ As Double
 Dim DEC_QQ As Double
 Dim DEC_QQO(500) As Double
@@ -50,29 +47,25 @@ Dim AA(500) As Double
 Dim X_PLOT(500) As Double
 Dim Y_PLOT(500) As Double
 Dim EDDR(500) As Double
-Dim UPG(3) As Double
-Dim rr(3) As Double
+Dim SLOPE(3) As Double
+Dim INTERCEPT(3) As Double
 Dim k_kqq As Integer
 Dim pline As String
 Dim BUFFER As String
 Dim THETA_NP As Double
-Dim text_temp As String
-Dim temp_qq As String
-Dim AnnotatOB(3) As Double
+Dim me_line As String
+Dim mu_line As String
+Dim CORREL(3) As Double
 Dim MU(370) As Double
 ReDim ARRAY_Renamed(50, 15)
 INTER_1 = FLEN
 For i = 1 To INTER_1
-D_1 = (fINC(i) + 90) * PIE
-       INCR(i) = D_1
-DCR = (360 - fDEC(i)) * PIE
-       DECR(i) = DCR
+INCR(i) = (fINC(i) + 90) * PIE
+DECR(i) = (360 - fDEC(i)) * PIE
 Next i
 
-ARG = (INCM + 90) * PIE
-   INC_QQ = ARG
-ARG = (360 - DECM) * PIE
-   DEC_QQ = ARG
+INC_QQ = (INCM + 90) * PIE
+DEC_QQ = (360 - DECM) * PIE
 
 For i = 1 To INTER_1
 ' ALPHA, BETA and JV are each direction's components in a frame whose pole is the mean direction,
@@ -201,13 +194,13 @@ Dim JOBB As Long
     JOBB = Shell(Iapd_Start_Path & "\QQ.exe", AppWinStyle.MinimizedFocus, True)
 
 FileOpen(1, Iapd_Start_Path & "\QQ.dat", OpenMode.Input)
- text_temp = LineInput(1)
-temp_qq = LineInput(1)
+ me_line = LineInput(1)
+mu_line = LineInput(1)
 
 FileClose(1)
 
-             BUFFER = temp_qq
-    linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, AnnotatOB(1), UPG(1), rr(1))
+             BUFFER = mu_line
+    linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, CORREL(1), SLOPE(1), INTERCEPT(1))
     Call FisherQQPlots(Chart1, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Uniform quantile", "Data quantile")
 For i = 1 To INTER_1
 IA = FIND(i)
@@ -218,15 +211,15 @@ Y_PLOT(i) = QD(IA)
 line_from(IA) = i
 Next i
 
-pline = text_temp
+pline = me_line
 
     Call FisherQQPlots(Chart2, INTER_1, X_PLOT, Y_PLOT, pline, "Exponential quantile", "Data quantile")
-Dim temp_kqq As Double, temp_kqq2 As Double
+Dim mu_stat As Double, me_stat As Double
 ' The statistic is read from characters 5 to 14 of each QQ.dat line. Both must be below their
 ' limits for the set to count as Fisherian.
-temp_kqq = Val(Mid(temp_qq, 5, 10))
-temp_kqq2 = Val(Mid(text_temp, 5, 10))
-If (temp_kqq < 1.207) And (temp_kqq2 < 1.094) Then
+mu_stat = Val(Mid(mu_line, 5, 10))
+me_stat = Val(Mid(me_line, 5, 10))
+If (mu_stat < 1.207) And (me_stat < 1.094) Then
 FisherResult.Text = BUFFER & "  " & pline & "   *FISHERIAN*"
 Else
 FisherResult.Text = BUFFER & "  " & pline & "   *NOT Fisherian*"
@@ -239,9 +232,9 @@ Y_PLOT(i) = THETA_NP
 line_to(III) = i
 Next i
 
-linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, AnnotatOB(3), UPG(3), rr(3))
+linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, CORREL(3), SLOPE(3), INTERCEPT(3))
  ' k is the squared reciprocal of the fitted slope, truncated; a slope of 0.2 gives k = 25.
- k_kqq = Int(((1 / UPG(3)) ^ 2))
+ k_kqq = Int(((1 / SLOPE(3)) ^ 2))
 BUFFER = "Two-variable plot (k=" + k_kqq.ToString() + ")"
 
 Call FisherQQPlots(Chart3, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Theoretical ND quantile (Q(i))", "Sample quantile (t(i))")
