@@ -40,7 +40,7 @@ Dim IA As Integer
 Dim IB As Integer
 Dim FIND(500) As Integer
 Dim E(500) As Double
-Dim DUMMY(500) As Double
+Dim ALPHA_ORDER(500) As Double
 Dim inc_Renamed(500) As Double
 Dim inct(500) As Double
 Dim AA(500) As Double
@@ -154,16 +154,16 @@ If inc_Renamed(i) > 180 Then ALPHA(i) = inc_Renamed(i) - 360 Else ALPHA(i) = inc
 Next i
 
 For III1 = 1 To INTER_1
-DUMMY(III1) = III1
+ALPHA_ORDER(III1) = III1
 Next III1
 
 For III = 1 To INTER_1
 For III2 = 1 To INTER_1 - 1
-IA = DUMMY(III2 + 1)
-IB = DUMMY(III2)
+IA = ALPHA_ORDER(III2 + 1)
+IB = ALPHA_ORDER(III2)
 If (ALPHA(IB) < ALPHA(IA)) Then GoTo line1
-DUMMY(III2 + 1) = IB
-DUMMY(III2) = IA
+ALPHA_ORDER(III2 + 1) = IB
+ALPHA_ORDER(III2) = IA
 line1:
 Next III2
 Next III
@@ -225,7 +225,7 @@ Else
 FisherResult.Text = BUFFER & "  " & pline & "   *NOT Fisherian*"
 End If
 For i = 1 To INTER_1
-III = DUMMY(i)
+III = ALPHA_ORDER(i)
 THETA_NP = ALPHA(III)
 X_PLOT(i) = AA(i)
 Y_PLOT(i) = THETA_NP
@@ -270,16 +270,16 @@ End Sub
 	
 	Sub mnuINT_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuINT.Click
 		
-		Dim flip As Object
-		Dim inp As Single
+		Dim Flag As Object
+		Dim delta As Single
 		Dim n As Short
 		Dim i As Short
-		Dim M As Single
-		Dim mud As Single
-		Dim sd As Single
+		Dim stdev As Single
+		Dim mean As Single
+		Dim M2 As Single
 		
-		mud = 0
-		sd = 0
+		mean = 0
+		M2 = 0
 		
 		TELL = erow - frow + 1
 		
@@ -288,20 +288,20 @@ End Sub
 		' that pass the filter count, and fewer than two such rows leave the spread undefined.
 		For i = 1 To FLEN
 			If line_mad(i) > 0 Then
-				Call Filter_Renamed(flip, i)
-				If flip = True Then
+				Call Filter_Renamed(Flag, i)
+				If Flag = True Then
 					n = n + 1
-					inp = line_mad(i) - mud
-					mud = mud + inp / n
-					sd = sd + inp * (line_mad(i) - mud)
+					delta = line_mad(i) - mean
+					mean = mean + delta / n
+					M2 = M2 + delta * (line_mad(i) - mean)
 				End If
 			End If
 		Next i
 		
 		
-		M = System.Math.Sqrt(sd / (n - 1))
-		Text10.Text = Trim(Str(CDbl(VB6.Format(mud, "0.0"))))
-		Text11.Text = Trim(Str(CDbl(VB6.Format(M, "0.0"))))
+		stdev = System.Math.Sqrt(M2 / (n - 1))
+		Text10.Text = Trim(Str(CDbl(VB6.Format(mean, "0.0"))))
+		Text11.Text = Trim(Str(CDbl(VB6.Format(stdev, "0.0"))))
 		Text12.Text = Trim(Str(n))
 		
 	End Sub
@@ -373,7 +373,7 @@ End Sub
 	
 	Sub mnuMerge_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMerge.Click
 		
-		Dim flip As String
+		Dim msg As String
 		Dim i_fish As Object
 		Dim c As Object
 		Dim p As Object
@@ -429,7 +429,7 @@ End Sub
 					Exit For
 				End If
 			Next p
-			Label11.Text = flip
+			Label11.Text = msg
 		Catch 
 			FileClose(1)
 			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
