@@ -11,13 +11,13 @@ Partial Friend Class FrmFish
     ''' coordinate units.
     ''' </summary>
     Public Sub Add_Object_Square(ByRef X As Object, ByRef Y As Object, ByRef FillColor As Object)
-        Dim nverts As Object
+        Dim ncoords As Object
         Dim xyList(10) As Object
         ' Half the side length, so every square is 150 units wide; for X=1000, Y=500 the corners
         ' span 925 to 1075 and 425 to 575.
         Dim Binsize As Object = 75
         ' Ten coordinates, which are five X/Y pairs.
-        nverts = 10
+        ncoords = 10
         xyList(0) = X - Binsize
         xyList(1) = Y - Binsize
         xyList(2) = X + Binsize
@@ -32,7 +32,7 @@ Partial Friend Class FrmFish
 
         MDraw.AddObject(9, 0, 0, 0, 0)
         ' Passes the vertex count rather than the coordinate count, so 10 / 2 gives 5.
-        MDraw.SetParams(0, CInt(nverts / 2), xyList, 0)
+        MDraw.SetParams(0, CInt(ncoords / 2), xyList, 0)
         ' FillColor must be an OLE colour integer, since it is converted with FromOle.
         MDraw.FillColor = System.Drawing.ColorTranslator.FromOle(CInt(FillColor))
         MDraw.LineWidth = 0.25
