@@ -38,8 +38,8 @@ Dim III1 As Integer
 Dim III2 As Integer
 Dim IA As Integer
 Dim IB As Integer
-Dim FIND(500) As Integer
-Dim E(500) As Double
+Dim QD_ORDER(500) As Integer
+Dim THETA_ORDER(500) As Double
 Dim ALPHA_ORDER(500) As Double
 Dim inc_Renamed(500) As Double
 Dim inct(500) As Double
@@ -95,18 +95,18 @@ QD(i) = (1 - System.Math.Cos(PHI(i)))
 Next i
 
 For III1 = 1 To INTER_1
-FIND(III1) = III1
+QD_ORDER(III1) = III1
 Next III1
 
-' Only the indices are sorted. QD keeps its order, and FIND(k) is the row with the k-th smallest
+' Only the indices are sorted. QD keeps its order, and QD_ORDER(k) is the row with the k-th smallest
 ' value.
 For III = 1 To INTER_1
 For III2 = 1 To INTER_1 - 1
-IA = FIND(III2 + 1)
-IB = FIND(III2)
+IA = QD_ORDER(III2 + 1)
+IB = QD_ORDER(III2)
 If (QD(IB) < QD(IA)) Then GoTo line6
-FIND(III2 + 1) = IB
-FIND(III2) = IA
+QD_ORDER(III2 + 1) = IB
+QD_ORDER(III2) = IA
 line6:
 Next III2
 Next III
@@ -118,17 +118,17 @@ R_Renamed(i) = System.Math.Log(INTER_1 / (INTER_1 - i + 0.5))
 Next i
 
 For III1 = 1 To INTER_1
-E(III1) = III1
+THETA_ORDER(III1) = III1
 Next III1
 
 For III = 1 To INTER_1
 For III2 = 1 To INTER_1 - 1
-IA = E(III2 + 1)
-IB = E(III2)
+IA = THETA_ORDER(III2 + 1)
+IB = THETA_ORDER(III2)
 If (THETA(IB) < THETA(IA)) Then GoTo line11
 
-E(III2 + 1) = IB
-E(III2) = IA
+THETA_ORDER(III2 + 1) = IB
+THETA_ORDER(III2) = IA
 
 line11:
 Next III2
@@ -174,7 +174,7 @@ Next III
 
 Dim theta_iq As Double
 For III = 1 To INTER_1
-theta_iq = E(III)
+theta_iq = THETA_ORDER(III)
 THETA_NP = THETA(CInt(theta_iq)) / 360
 X_PLOT(III) = BETAEX(III)
 Y_PLOT(III) = THETA_NP
@@ -203,7 +203,7 @@ FileClose(1)
     linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, CORREL(1), SLOPE(1), INTERCEPT(1))
     Call FisherQQPlots(Chart1, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Uniform quantile", "Data quantile")
 For i = 1 To INTER_1
-IA = FIND(i)
+IA = QD_ORDER(i)
 X_PLOT(i) = R_Renamed(i)
 Y_PLOT(i) = QD(IA)
 ' This overwrites the grid's line_from with each row's rank on the exponential plot; line_to below
