@@ -17,12 +17,9 @@ Partial Friend Class FrmFish
 Dim DUMMY_PI As Double = 57.295780490442965
 Dim INTER_1 As Integer
 Dim i As Integer
-Dim D_1 As Double
 Dim ARRAY_Renamed(,) As Double
 Dim ARRAY2(50, 15) As Double
-Dim DCR As Double
 Dim INCR(500) As Double
-Dim ARG As Double
 Dim INC_QQ As Double
 Dim DEC_QQ As Double
 Dim DEC_QQO(500) As Double
@@ -41,38 +38,34 @@ Dim III1 As Integer
 Dim III2 As Integer
 Dim IA As Integer
 Dim IB As Integer
-Dim FIND(500) As Integer
-Dim E(500) As Double
-Dim DUMMY(500) As Double
+Dim QD_ORDER(500) As Integer
+Dim THETA_ORDER(500) As Double
+Dim ALPHA_ORDER(500) As Double
 Dim inc_Renamed(500) As Double
 Dim inct(500) As Double
 Dim AA(500) As Double
 Dim X_PLOT(500) As Double
 Dim Y_PLOT(500) As Double
 Dim EDDR(500) As Double
-Dim UPG(3) As Double
-Dim rr(3) As Double
+Dim SLOPE(3) As Double
+Dim INTERCEPT(3) As Double
 Dim k_kqq As Integer
 Dim pline As String
 Dim BUFFER As String
 Dim THETA_NP As Double
-Dim text_temp As String
-Dim temp_qq As String
-Dim AnnotatOB(3) As Double
+Dim me_line As String
+Dim mu_line As String
+Dim CORREL(3) As Double
 Dim MU(370) As Double
 ReDim ARRAY_Renamed(50, 15)
 INTER_1 = FLEN
 For i = 1 To INTER_1
-D_1 = (fINC(i) + 90) * PIE
-       INCR(i) = D_1
-DCR = (360 - fDEC(i)) * PIE
-       DECR(i) = DCR
+INCR(i) = (fINC(i) + 90) * PIE
+DECR(i) = (360 - fDEC(i)) * PIE
 Next i
 
-ARG = (INCM + 90) * PIE
-   INC_QQ = ARG
-ARG = (360 - DECM) * PIE
-   DEC_QQ = ARG
+INC_QQ = (INCM + 90) * PIE
+DEC_QQ = (360 - DECM) * PIE
 
 For i = 1 To INTER_1
 ' ALPHA, BETA and JV are each direction's components in a frame whose pole is the mean direction,
@@ -102,18 +95,18 @@ QD(i) = (1 - System.Math.Cos(PHI(i)))
 Next i
 
 For III1 = 1 To INTER_1
-FIND(III1) = III1
+QD_ORDER(III1) = III1
 Next III1
 
-' Only the indices are sorted. QD keeps its order, and FIND(k) is the row with the k-th smallest
+' Only the indices are sorted. QD keeps its order, and QD_ORDER(k) is the row with the k-th smallest
 ' value.
 For III = 1 To INTER_1
 For III2 = 1 To INTER_1 - 1
-IA = FIND(III2 + 1)
-IB = FIND(III2)
+IA = QD_ORDER(III2 + 1)
+IB = QD_ORDER(III2)
 If (QD(IB) < QD(IA)) Then GoTo line6
-FIND(III2 + 1) = IB
-FIND(III2) = IA
+QD_ORDER(III2 + 1) = IB
+QD_ORDER(III2) = IA
 line6:
 Next III2
 Next III
@@ -125,17 +118,17 @@ R_Renamed(i) = System.Math.Log(INTER_1 / (INTER_1 - i + 0.5))
 Next i
 
 For III1 = 1 To INTER_1
-E(III1) = III1
+THETA_ORDER(III1) = III1
 Next III1
 
 For III = 1 To INTER_1
 For III2 = 1 To INTER_1 - 1
-IA = E(III2 + 1)
-IB = E(III2)
+IA = THETA_ORDER(III2 + 1)
+IB = THETA_ORDER(III2)
 If (THETA(IB) < THETA(IA)) Then GoTo line11
 
-E(III2 + 1) = IB
-E(III2) = IA
+THETA_ORDER(III2 + 1) = IB
+THETA_ORDER(III2) = IA
 
 line11:
 Next III2
@@ -161,16 +154,16 @@ If inc_Renamed(i) > 180 Then ALPHA(i) = inc_Renamed(i) - 360 Else ALPHA(i) = inc
 Next i
 
 For III1 = 1 To INTER_1
-DUMMY(III1) = III1
+ALPHA_ORDER(III1) = III1
 Next III1
 
 For III = 1 To INTER_1
 For III2 = 1 To INTER_1 - 1
-IA = DUMMY(III2 + 1)
-IB = DUMMY(III2)
+IA = ALPHA_ORDER(III2 + 1)
+IB = ALPHA_ORDER(III2)
 If (ALPHA(IB) < ALPHA(IA)) Then GoTo line1
-DUMMY(III2 + 1) = IB
-DUMMY(III2) = IA
+ALPHA_ORDER(III2 + 1) = IB
+ALPHA_ORDER(III2) = IA
 line1:
 Next III2
 Next III
@@ -181,7 +174,7 @@ Next III
 
 Dim theta_iq As Double
 For III = 1 To INTER_1
-theta_iq = E(III)
+theta_iq = THETA_ORDER(III)
 THETA_NP = THETA(CInt(theta_iq)) / 360
 X_PLOT(III) = BETAEX(III)
 Y_PLOT(III) = THETA_NP
@@ -201,16 +194,16 @@ Dim JOBB As Long
     JOBB = Shell(Iapd_Start_Path & "\QQ.exe", AppWinStyle.MinimizedFocus, True)
 
 FileOpen(1, Iapd_Start_Path & "\QQ.dat", OpenMode.Input)
- text_temp = LineInput(1)
-temp_qq = LineInput(1)
+ me_line = LineInput(1)
+mu_line = LineInput(1)
 
 FileClose(1)
 
-             BUFFER = temp_qq
-    linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, AnnotatOB(1), UPG(1), rr(1))
+             BUFFER = mu_line
+    linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, CORREL(1), SLOPE(1), INTERCEPT(1))
     Call FisherQQPlots(Chart1, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Uniform quantile", "Data quantile")
 For i = 1 To INTER_1
-IA = FIND(i)
+IA = QD_ORDER(i)
 X_PLOT(i) = R_Renamed(i)
 Y_PLOT(i) = QD(IA)
 ' This overwrites the grid's line_from with each row's rank on the exponential plot; line_to below
@@ -218,30 +211,30 @@ Y_PLOT(i) = QD(IA)
 line_from(IA) = i
 Next i
 
-pline = text_temp
+pline = me_line
 
     Call FisherQQPlots(Chart2, INTER_1, X_PLOT, Y_PLOT, pline, "Exponential quantile", "Data quantile")
-Dim temp_kqq As Double, temp_kqq2 As Double
+Dim mu_stat As Double, me_stat As Double
 ' The statistic is read from characters 5 to 14 of each QQ.dat line. Both must be below their
 ' limits for the set to count as Fisherian.
-temp_kqq = Val(Mid(temp_qq, 5, 10))
-temp_kqq2 = Val(Mid(text_temp, 5, 10))
-If (temp_kqq < 1.207) And (temp_kqq2 < 1.094) Then
+mu_stat = Val(Mid(mu_line, 5, 10))
+me_stat = Val(Mid(me_line, 5, 10))
+If (mu_stat < 1.207) And (me_stat < 1.094) Then
 FisherResult.Text = BUFFER & "  " & pline & "   *FISHERIAN*"
 Else
 FisherResult.Text = BUFFER & "  " & pline & "   *NOT Fisherian*"
 End If
 For i = 1 To INTER_1
-III = DUMMY(i)
+III = ALPHA_ORDER(i)
 THETA_NP = ALPHA(III)
 X_PLOT(i) = AA(i)
 Y_PLOT(i) = THETA_NP
 line_to(III) = i
 Next i
 
-linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, AnnotatOB(3), UPG(3), rr(3))
+linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, CORREL(3), SLOPE(3), INTERCEPT(3))
  ' k is the squared reciprocal of the fitted slope, truncated; a slope of 0.2 gives k = 25.
- k_kqq = Int(((1 / UPG(3)) ^ 2))
+ k_kqq = Int(((1 / SLOPE(3)) ^ 2))
 BUFFER = "Two-variable plot (k=" + k_kqq.ToString() + ")"
 
 Call FisherQQPlots(Chart3, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Theoretical ND quantile (Q(i))", "Sample quantile (t(i))")
@@ -277,16 +270,16 @@ End Sub
 	
 	Sub mnuINT_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuINT.Click
 		
-		Dim flip As Object
-		Dim inp As Single
+		Dim Flag As Object
+		Dim delta As Single
 		Dim n As Short
 		Dim i As Short
-		Dim M As Single
-		Dim mud As Single
-		Dim sd As Single
+		Dim stdev As Single
+		Dim mean As Single
+		Dim M2 As Single
 		
-		mud = 0
-		sd = 0
+		mean = 0
+		M2 = 0
 		
 		TELL = erow - frow + 1
 		
@@ -295,20 +288,20 @@ End Sub
 		' that pass the filter count, and fewer than two such rows leave the spread undefined.
 		For i = 1 To FLEN
 			If line_mad(i) > 0 Then
-				Call Filter_Renamed(flip, i)
-				If flip = True Then
+				Call Filter_Renamed(Flag, i)
+				If Flag = True Then
 					n = n + 1
-					inp = line_mad(i) - mud
-					mud = mud + inp / n
-					sd = sd + inp * (line_mad(i) - mud)
+					delta = line_mad(i) - mean
+					mean = mean + delta / n
+					M2 = M2 + delta * (line_mad(i) - mean)
 				End If
 			End If
 		Next i
 		
 		
-		M = System.Math.Sqrt(sd / (n - 1))
-		Text10.Text = Trim(Str(CDbl(VB6.Format(mud, "0.0"))))
-		Text11.Text = Trim(Str(CDbl(VB6.Format(M, "0.0"))))
+		stdev = System.Math.Sqrt(M2 / (n - 1))
+		Text10.Text = Trim(Str(CDbl(VB6.Format(mean, "0.0"))))
+		Text11.Text = Trim(Str(CDbl(VB6.Format(stdev, "0.0"))))
 		Text12.Text = Trim(Str(n))
 		
 	End Sub
@@ -380,7 +373,7 @@ End Sub
 	
 	Sub mnuMerge_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMerge.Click
 		
-		Dim flip As String
+		Dim msg As String
 		Dim i_fish As Object
 		Dim c As Object
 		Dim p As Object
@@ -436,7 +429,7 @@ End Sub
 					Exit For
 				End If
 			Next p
-			Label11.Text = flip
+			Label11.Text = msg
 		Catch 
 			FileClose(1)
 			MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")
