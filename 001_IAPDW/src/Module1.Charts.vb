@@ -1,12 +1,8 @@
-#Region " Imports "
-
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports dotnetCHARTING.WinForms
-
-#End Region
 
 Partial Module Module1
     Sub SaveDotNetcharting(ByRef chart As Object, ByVal dialogname As String)
