@@ -222,7 +222,7 @@ Partial Module Module1
         ' units wide. For X=200 and Y=300 it runs from (150,250) to (250,350) and returns to
         ' (150,250). Only indices 0 to 9 of pt_arr are filled.
         mdraw.SetParams(0, (Y1 / 2), pt_arr, 0)
-        mdraw.FillColor = System.Drawing.ColorTranslator.FromOle(CInt(FillColor))
+        mdraw.FillColor = System.Drawing.ColorTranslator.FromOle(FillColor)
 
     End Sub
 
