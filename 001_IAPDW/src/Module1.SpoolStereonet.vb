@@ -18,50 +18,50 @@ Partial Module Module1
         Dim tI As Object
         Dim obl As Object
         Dim MFD As String
-        Dim ajau As Object
-        Dim PM2 As Object
-        Dim Resul As Object
+        Dim az As Object
+        Dim dotr As Object
+        Dim n1 As Object
         Dim frameX1 As Object
         Dim frameY1 As Object
         Dim frameX2 As Object
         Dim frameY2 As Object
         Dim minor As Object
         Dim FV4 As Object
-        Dim At9 As Double
-        Dim BW6 As Double
-        Dim ach As Integer
+        Dim x1 As Double
+        Dim x2 As Double
+        Dim feltstep As Integer
         Dim m As Integer
         Dim zeroInc As Object
-        Dim THE As Object
+        Dim ts As Object
         Dim Increm As Object
-        Dim for2 As Integer
+        Dim maxfelt As Integer
         Dim topY As Object
         Dim bottomY As Object
         Dim AK6 As Object
         Dim AL8 As Object
-        Dim for1 As Object
+        Dim firstlen As Object
         Dim forBase As Object
         Dim PolToCarAF As Object
         Dim ScaleMX As Double
         Dim Lbl As String
-        Dim HER As Integer
-        Dim LX6 As Double
-        Dim Bu4 As Double
-        Dim inten As Object
+        Dim inttick As Integer
+        Dim y1 As Double
+        Dim y2 As Double
+        Dim ittval As Object
         Dim EqualradiusIP As Integer
         Dim anew As Object
         Dim ptX As Object
         Dim ptX2 As Object
         Dim AK6data As Object
-        Dim halfcir(100) As Double
+        Dim netx(100) As Double
         Dim ScaleZ As Object
         Dim ScaleX As Object
-        Dim ajuy As Object
+        Dim tl As Object
         Dim AL6 As Object
         Dim ptY As Object
         Dim ptY2 As Object
         Dim Ay As Object
-        Dim halfcir2(100) As Double
+        Dim nety(100) As Double
         Dim ScaleF1 As Object
         Dim ScaleF2 As Object
         Dim bo9 As Object
@@ -88,7 +88,7 @@ Partial Module Module1
         IAPDW1.yscenter = 4500
         IAPDW1.radius = 4000
         ' Dot radius is 1% of the net radius, 40 units.
-        PM2 = IAPDW1.radius / 100
+        dotr = IAPDW1.radius / 100
         For b = 30 To 150 Step 30 'minor circles NS and EW
             FV4 = b * IAPDW1.PIE
             ' Distance of the minor-circle crossing from the rim: radius*(1 - cos b/(1+sin b)).
@@ -98,14 +98,14 @@ Partial Module Module1
 
             anew = IAPDW1.xscenter + IAPDW1.radius - minor
             AL6 = IAPDW1.yscenter
-            mdraw.AddObject(MetaDrawLib.C_ObjectType.Ellipse, anew - PM2, AL6 - PM2, anew + PM2, AL6 + PM2)
+            mdraw.AddObject(MetaDrawLib.C_ObjectType.Ellipse, anew - dotr, AL6 - dotr, anew + dotr, AL6 + dotr)
             mdraw.FillColor = System.Drawing.Color.Black
             mdraw.LineColor = System.Drawing.Color.Black
             mdraw.LineWidth = 0.25
 
             anew = IAPDW1.xscenter
             AL6 = (IAPDW1.yscenter + IAPDW1.radius) - FV4
-            mdraw.AddObject(MetaDrawLib.C_ObjectType.Ellipse, anew - PM2, AL6 - PM2, anew + PM2, AL6 + PM2)
+            mdraw.AddObject(MetaDrawLib.C_ObjectType.Ellipse, anew - dotr, AL6 - dotr, anew + dotr, AL6 + dotr)
             mdraw.FillColor = System.Drawing.Color.Black
             mdraw.LineColor = System.Drawing.Color.Black
             mdraw.LineWidth = 0.25
@@ -152,9 +152,9 @@ Partial Module Module1
             ptY = Int(ptX2 * IAPDW1.radius * System.Math.Sin(tI * IAPDW1.PIE) + 0.5)
             anew = IAPDW1.xscenter + ptX
             AL6 = IAPDW1.yscenter + ptY
-            ' halfcir and halfcir2 hold indices 0 to 100, so datlen must not exceed 100.
-            halfcir(b) = anew
-            halfcir2(b) = AL6
+            ' netx and nety hold indices 0 to 100, so datlen must not exceed 100.
+            netx(b) = anew
+            nety(b) = AL6
         Next b
 
         For b = 1 To IAPDW1.datlen - 1
@@ -186,14 +186,14 @@ Partial Module Module1
                 anew = IAPDW1.xscenter + ptX
                 AL6 = IAPDW1.yscenter + ptY
 
-                mdraw.AddObject(1, Int(halfcir(b)), Int(halfcir2(b)), Int(CDbl(anew)), Int(CDbl(AL6)))
+                mdraw.AddObject(1, Int(netx(b)), Int(nety(b)), Int(CDbl(anew)), Int(CDbl(AL6)))
                 mdraw.LineWidth = 0.15
-                mdraw.AddObject(1, Int(CDbl(anew)), Int(CDbl(AL6)), Int(halfcir(b + 1)), Int(halfcir2(b + 1)))
+                mdraw.AddObject(1, Int(CDbl(anew)), Int(CDbl(AL6)), Int(netx(b + 1)), Int(nety(b + 1)))
                 mdraw.LineWidth = 0.15
 
             Else
 
-                mdraw.AddObject(1, Int(halfcir(b)), Int(halfcir2(b)), Int(halfcir(b + 1)), Int(halfcir2(b + 1)))
+                mdraw.AddObject(1, Int(netx(b)), Int(nety(b)), Int(netx(b + 1)), Int(nety(b + 1)))
                 mdraw.LineWidth = 0.15
 
             End If
@@ -204,8 +204,8 @@ Partial Module Module1
         ' symbols mean positive inclination, open ones zero or negative.
         For b = IAPDW1.datlen To 1 Step -1
 
-            anew = halfcir(b)
-            AL6 = halfcir2(b)
+            anew = netx(b)
+            AL6 = nety(b)
 
             If IAPDW1.INC(b) > 0 Then
                 If b = 1 Then
@@ -270,7 +270,7 @@ Partial Module Module1
             IAPDW1.yTT(k) = Math.Sin(obl * IAPDW1.PIE) * System.Math.Cos(IAPDW1.INC(k) * IAPDW1.PIE)
         Next k
 
-        for1 = forBase * IAPDW1.fac * 1.5
+        firstlen = forBase * IAPDW1.fac * 1.5
 
         AK6 = IAPDW1.MX
         AL8 = IAPDW1.my_Renamed
@@ -283,8 +283,8 @@ Partial Module Module1
         mdraw.LineWidth = 0.15
 
         For k = 1 To IAPDW1.datlen
-            ' Step 1 is drawn with length for1; the other steps are scaled by itt(k)/itt(1).
-            PolToCarAF = for1 / IAPDW1.itt(1) * IAPDW1.itt(k)
+            ' Step 1 is drawn with length firstlen; the other steps are scaled by itt(k)/itt(1).
+            PolToCarAF = firstlen / IAPDW1.itt(1) * IAPDW1.itt(k)
             IAPDW1.Xx(k) = PolToCarAF * IAPDW1.XTT(k)
             IAPDW1.Yy(k) = PolToCarAF * IAPDW1.yTT(k)
             IAPDW1.zz(k) = PolToCarAF * IAPDW1.ZtT(k)
@@ -319,24 +319,24 @@ Partial Module Module1
             End If
         Next k
 
-        ' Canvas units per unit of intensity. Since Xx = for1/itt(1)*itt*XTT, this reduces to
-        ' for1/itt(1). It needs XTT(J) to be nonzero.
+        ' Canvas units per unit of intensity. Since Xx = firstlen/itt(1)*itt*XTT, this reduces to
+        ' firstlen/itt(1). It needs XTT(J) to be nonzero.
         ScaleMX = IAPDW1.Xx(J) / (IAPDW1.XTT(J) * IAPDW1.itt(J))
-        inten = IAPDW1.itt(J)
+        ittval = IAPDW1.itt(J)
         ' Round the axis tick to one significant digit. Str puts a leading space before a
-        ' non-negative number, so Len - 2 is the digit count minus one. Example: 347 gives ajuy 2,
-        ' THE 34.7 then 0.347, which rounds to 0 and falls back to 100; 347/100 > 2, so ticks stay
+        ' non-negative number, so Len - 2 is the digit count minus one. Example: 347 gives tl 2,
+        ' ts 34.7 then 0.347, which rounds to 0 and falls back to 100; 347/100 > 2, so ticks stay
         ' at 100. For 1200 the tick comes out at 1000, then 1200/1000 <= 2 halves it to 500.
-        HER = Int(inten + 0.4)
-        ajuy = Len(Str(HER)) - 2
-        THE = inten / 10
-        Resul = 10 ^ ajuy
-        THE = THE / Resul
-        THE = Int(THE + 0.5) * Resul
-        If THE = 0 Then THE = Resul
-        If THE >= inten Then THE = THE / 10
-        If HER / THE <= 2 Then THE = THE / 2
-        Increm = THE * ScaleMX
+        inttick = Int(ittval + 0.4)
+        tl = Len(Str(inttick)) - 2
+        ts = ittval / 10
+        n1 = 10 ^ tl
+        ts = ts / n1
+        ts = Int(ts + 0.5) * n1
+        If ts = 0 Then ts = n1
+        If ts >= ittval Then ts = ts / 10
+        If inttick / ts <= 2 Then ts = ts / 2
+        Increm = ts * ScaleMX
 
         ' These loops only end if Increm is nonzero. Ticks start at the centre and run outward to
         ' each axis end.
@@ -363,7 +363,7 @@ Partial Module Module1
         Next b
 
         mdraw.AddObject(MetaDrawLib.C_ObjectType.Text, ScaleX, 50, ScaleX, 50)
-        MFD = "Ticks:" & Trim(Str(CDbl(VB6.Format(THE, "0.0")))) & " mA/M"
+        MFD = "Ticks:" & Trim(Str(CDbl(VB6.Format(ts, "0.0")))) & " mA/M"
         mdraw.CtlText = MFD
         mdraw.FontSize = 3
         If IAPDW1.proj = 180 Then
@@ -382,9 +382,9 @@ Partial Module Module1
             Lbl = "N,Up"
         Else
             ' Wrap the perpendicular azimuth: proj 300 gives 30.
-            ajau = IAPDW1.proj + 90
-            If ajau > 360 Then ajau = ajau - 360
-            Lbl = Str(ajau)
+            az = IAPDW1.proj + 90
+            If az > 360 Then az = az - 360
+            Lbl = Str(az)
         End If
         mdraw.AddObject(MetaDrawLib.C_ObjectType.Text, Int(CDbl(IAPDW1.xcenter - maxr * 2)), Int(CDbl(ScaleF2 - maxr * 3)), Int(CDbl(IAPDW1.xcenter)), Int(CDbl(ScaleF2 - maxr)))
         mdraw.CtlText = Trim(Lbl)
@@ -419,42 +419,42 @@ Partial Module Module1
         mdraw.AddObject(1, Int(500.0), Int(9000.0), Int(500.0), Int(13500.0))
         mdraw.LineWidth = 0.15
 
-        ' Full scale of the treatment axis depends on the last step. Points beyond for2 plot past
+        ' Full scale of the treatment axis depends on the last step. Points beyond maxfelt plot past
         ' the axis end.
         If IAPDW1.felt(IAPDW1.datlen) > 250 Then
-            for2 = 700
-            ach = 100
+            maxfelt = 700
+            feltstep = 100
         Else
-            for2 = 200
-            ach = 10
+            maxfelt = 200
+            feltstep = 10
         End If
 
         For m = 1 To IAPDW1.datlen - 1
 
             ' 100% maps to y 9000 and 0% to y 13500, so 4500 units equal 100%. The ticks every 450
             ' below are 10% steps.
-            LX6 = 13500 - CSng(IAPDW1.itt(m) / IAPDW1.itt(1)) * 4500
-            ' Example: felt 100 with for2 200 lands at 500 + 0.5*8500 = 4750.
-            At9 = 500 + ((IAPDW1.felt(m) / for2) * 8500)
-            Bu4 = 13500 - (IAPDW1.itt(m + 1) / IAPDW1.itt(1)) * 4500
-            BW6 = 500 + ((IAPDW1.felt(m + 1) / for2) * 8500)
+            y1 = 13500 - CSng(IAPDW1.itt(m) / IAPDW1.itt(1)) * 4500
+            ' Example: felt 100 with maxfelt 200 lands at 500 + 0.5*8500 = 4750.
+            x1 = 500 + ((IAPDW1.felt(m) / maxfelt) * 8500)
+            y2 = 13500 - (IAPDW1.itt(m + 1) / IAPDW1.itt(1)) * 4500
+            x2 = 500 + ((IAPDW1.felt(m + 1) / maxfelt) * 8500)
 
-            mdraw.AddObject(1, Int(At9), Int(LX6), Int(BW6), Int(Bu4))
+            mdraw.AddObject(1, Int(x1), Int(y1), Int(x2), Int(y2))
             mdraw.LineWidth = 0.15
         Next m
 
         For m = 1 To IAPDW1.datlen
 
-            LX6 = 13500 - CSng(IAPDW1.itt(m) / IAPDW1.itt(1)) * 4500
-            At9 = 500 + ((IAPDW1.felt(m) / for2) * 8500)
-            Add_Object_SquareZIJ(mdraw, At9, LX6, ColorTranslator.ToOle(Color.Black))
+            y1 = 13500 - CSng(IAPDW1.itt(m) / IAPDW1.itt(1)) * 4500
+            x1 = 500 + ((IAPDW1.felt(m) / maxfelt) * 8500)
+            Add_Object_SquareZIJ(mdraw, x1, y1, ColorTranslator.ToOle(Color.Black))
             mdraw.LineWidth = 0.15
 
         Next m
 
-        For b = 0 To for2 Step ach
-            At9 = 500 + b / for2 * 8500
-            mdraw.AddObject(1, Int(At9), Int(CDbl(13500 - maxr * 0.5)), Int(At9), Int(13500 + maxr * 0.5))
+        For b = 0 To maxfelt Step feltstep
+            x1 = 500 + b / maxfelt * 8500
+            mdraw.AddObject(1, Int(x1), Int(CDbl(13500 - maxr * 0.5)), Int(x1), Int(13500 + maxr * 0.5))
             mdraw.LineWidth = 0.15
         Next b
 
@@ -468,7 +468,7 @@ Partial Module Module1
         mdraw.FontSize = 3
         mdraw.AddObject(MetaDrawLib.C_ObjectType.Text, 9100, 13400, 9100, 13400)
         ' Option Strict Off converts the number to text.
-        mdraw.CtlText = for2
+        mdraw.CtlText = maxfelt
         mdraw.FontSize = 3
 
     End Sub
