@@ -41,7 +41,7 @@ Partial Module Module1
             Dim picy As Object
             Dim deltax As Object 'for dec-lines and r-vectors
             Dim deltay As Object
-            Dim ghfg2 As Object
+            Dim firstlen As Object
 
 
             picx = textsize * 5
@@ -66,7 +66,7 @@ Partial Module Module1
             Next b
 
 
-            ghfg2 = firstds * fac
+            firstlen = firstds * fac
             a = picy
             e = deltay
             c = ycenter
@@ -76,8 +76,8 @@ Partial Module Module1
 
             For b = 1 To datlen
                 ' Each step is scaled by its intensity relative to step 1, so step 1 always lands
-                ' ghfg2 from the centre; with fac = 20, itt(1) = 50 and itt(b) = 25, ca = 1000.
-                ca = (ghfg2 / itt(1)) * itt(b)
+                ' firstlen from the centre; with fac = 20, itt(1) = 50 and itt(b) = 25, ca = 1000.
+                ca = (firstlen / itt(1)) * itt(b)
                 Xx(b) = ca * XTT(b)
                 Yy(b) = ca * yTT(b)
                 zz(b) = ca * ZtT(b)
@@ -139,14 +139,14 @@ Partial Module Module1
                     b = datlen
                 End If
             Next b
-            ' Since Xx = XTT * itt * ghfg2 / itt(1), this ratio gives drawing units per unit of
+            ' Since Xx = XTT * itt * firstlen / itt(1), this ratio gives drawing units per unit of
             ' intensity, used to space the ticks.
             scaleds = Xx(a1) / (XTT(a1) * itt(a1))
             '*** all above added 10/15/90  ***
             'labels on x-axis
 
             Dim ittval As Object
-            Dim dfzi As Integer
+            Dim inttick As Integer
             Dim ts As Object
             Dim tl As Object
             Dim n1 As Object
@@ -157,10 +157,10 @@ Partial Module Module1
 
             ittval = itt(a1)
             ' Adding 0.4 rounds up only when the fraction is at least 0.6.
-            dfzi = Int(ittval + 0.4)
+            inttick = Int(ittval + 0.4)
             ' Str puts a leading space before a non-negative number, so tl is the digit count
             ' minus one; for 347, tl = 2 and n1 = 100.
-            tl = Len(Str(dfzi)) - 2
+            tl = Len(Str(inttick)) - 2
             ts = ittval / 10
             n1 = 10 ^ tl
             ts = ts / n1
@@ -170,7 +170,7 @@ Partial Module Module1
             If ts = 0 Then ts = n1
             If ts >= ittval Then ts = ts / 10
             ' Halves the spacing when no more than two ticks would fit within the intensity.
-            If dfzi / ts <= 2 Then ts = ts / 2
+            If inttick / ts <= 2 Then ts = ts / 2
 
             startp = ts * scaleds
             For tickpos = xcenter To deltax Step startp
@@ -220,11 +220,11 @@ Partial Module Module1
             Dim b1 As Object
             Dim b2 As Object
             For b = 1 To datlen
-                ' Uses the same ghfg2 / itt(1) scale as the points, so ex(b) is the error radius
+                ' Uses the same firstlen / itt(1) scale as the points, so ex(b) is the error radius
                 ' in drawing units; the net factor 1.131 / 1.459 is about 0.775.
                 b1 = Tan(a95(b) * PIE) * itt(b) / 1.459
                 b2 = b1 * 1.131
-                e = b2 * ghfg2 / itt(1)
+                e = b2 * firstlen / itt(1)
                 ex(b) = e
                 a2 = Xx(b) + xcenter
                 a4 = Yy(b) + ycenter
