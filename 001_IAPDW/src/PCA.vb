@@ -68,9 +68,9 @@ Module PCA
         Dim x(3) As Object
         Dim x0(3) As Object
         ' These arrays are indexed by step number, so stopp must not exceed 50.
-        Dim dexp(50) As Object
-        Dim meanx(50) As Object
-        Dim meany(50) As Object
+        Dim xdev(50) As Object
+        Dim ydev(50) As Object
+        Dim zdev(50) As Object
         Dim y0(3) As Object
         Dim z0(3) As Object
         Dim e(3, 3) As Object
@@ -134,21 +134,21 @@ Module PCA
                 l2 = Y5(j) / s3
                 l3 = Z5(j) / s3
             End If
-            dexp(j) = l1 - mean1
-            meanx(j) = l2 - mean2
-            meany(j) = l3 - mean3
+            xdev(j) = l1 - mean1
+            ydev(j) = l2 - mean2
+            zdev(j) = l3 - mean3
         Next
         For j = 1 To 6
             c(j) = 0
         Next j
         For j = start To stopp
 
-            c(1) = c(1) + dexp(j) * dexp(j)
-            c(2) = c(2) + dexp(j) * meanx(j)
-            c(3) = c(3) + dexp(j) * meany(j)
-            c(4) = c(4) + meanx(j) * meanx(j)
-            c(5) = c(5) + meanx(j) * meany(j)
-            c(6) = c(6) + meany(j) * meany(j)
+            c(1) = c(1) + xdev(j) * xdev(j)
+            c(2) = c(2) + xdev(j) * ydev(j)
+            c(3) = c(3) + xdev(j) * zdev(j)
+            c(4) = c(4) + ydev(j) * ydev(j)
+            c(5) = c(5) + ydev(j) * zdev(j)
+            c(6) = c(6) + zdev(j) * zdev(j)
         Next
 
         ' c holds the centred sums xx, xy, xz, yy, yz, zz. r, dbdl and cmaad are the coefficients
