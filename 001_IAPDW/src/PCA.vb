@@ -55,7 +55,7 @@ Module PCA
         Dim h, dec1, sper1, sper2, ala As Object
         Dim xcom, ycom, zcom As Object
         Dim lsum, s3, demag, n1, r, paa1, dbdl, cmaad, rad, tal As Object
-        Dim ma, mi, inc1, dec, gc, absv, bb, tt3, l1, d1, rgc As Object
+        Dim ma, mi, th1, th2, th3, absv, bb, tt3, l1, d1, rgc As Object
         Dim mean1, l2, mean2, l3, mean3 As Object
 
         ' For an empty range, all outputs stay unchanged.
@@ -168,15 +168,15 @@ Module PCA
         yy = bb
         ' Avoids division by zero. atan then gives about ±90°.
         If xx = 0 Then xx = 0.00001
-        inc1 = System.Math.Atan(yy / xx)
-        ' atan(bb / sqrt(1 - bb²)) is asin(bb), so inc1 becomes acos(bb) / 3. The three roots
+        th1 = System.Math.Atan(yy / xx)
+        ' atan(bb / sqrt(1 - bb²)) is asin(bb), so th1 becomes acos(bb) / 3. The three roots
         ' follow at 120° steps.
-        inc1 = -inc1 / 3 + 30 / deg
-        dec = inc1 + 120 / deg
-        gc = inc1 + 240 / deg
-        l(1) = rgc * System.Math.Cos(inc1) - r / 3
-        l(2) = rgc * System.Math.Cos(dec) - r / 3
-        l(3) = rgc * System.Math.Cos(gc) - r / 3
+        th1 = -th1 / 3 + 30 / deg
+        th2 = th1 + 120 / deg
+        th3 = th1 + 240 / deg
+        l(1) = rgc * System.Math.Cos(th1) - r / 3
+        l(2) = rgc * System.Math.Cos(th2) - r / 3
+        l(3) = rgc * System.Math.Cos(th3) - r / 3
         lsum = l(1) + l(2) + l(3)
         ' Ascending bubble sort, so l(1) is the smallest and l(3) the largest. Eigenvector column
         ' k follows l(k).
