@@ -3,9 +3,9 @@ Option Explicit On
 Imports System.Math
 Partial Module Module1
     Public Sub Stereo_MD3(ByRef mdraw As Object, ByRef MeanDec As Double, ByRef MeanInc As Double, ByRef MeanAlfa As Double, ByVal intersect As Integer)
-        Dim step1, dec_cir, inc_cir, ii, DayC, vi, vj, ti, tj, gi As Object
+        Dim step1, dec_cir, inc_cir, ii, penup, vi, vj, ti, tj, gi As Object
         Dim pc(4) As Short
-        Dim decl, x1, y1, incl, alfa, r, xplus, yplus, d, radius_min, Yspacing, Xspacing As Object
+        Dim decl, x1, y1, incl, alfa, r, xplus, yplus, boxbottom, radius_min, boxright, boxtop, boxleft As Object
         Dim mayor(500) As Object
         Dim kn, minor As Object
         Dim fa, fb, fin As Object
@@ -19,12 +19,12 @@ Partial Module Module1
 
 
         'Proyeccion estereografica MD
-        Xspacing = 1000
+        boxleft = 1000
         ' The box from (1000,500) to (9000,8500) is the equator circle of radius 4000 around
         ' (5000,4500).
-        Yspacing = 500
-        radius_min = 9000
-        d = 8500
+        boxtop = 500
+        boxright = 9000
+        boxbottom = 8500
 
         ' The net is drawn anew, so the sample opened before does not stay under it.
         mdraw.Clear()
@@ -33,7 +33,7 @@ Partial Module Module1
         mdraw.PicHeight = 10000
 
         'Draws the circumferences
-        mdraw.AddObject(4, Xspacing, Yspacing, radius_min, d)
+        mdraw.AddObject(4, boxleft, boxtop, boxright, boxbottom)
 
         'Draws the principal axis
         mdraw.LineWidth = 0.25
@@ -142,23 +142,23 @@ Partial Module Module1
 
             r = Sqrt(kn * kn + minor * minor)
 
-            DayC = -1
+            penup = -1
 
             For ii = 0 To 360 Step 2
 
                 x1 = vi + fa * Cos(ii * PIE)
                 y1 = vj + fb * Sin(ii * PIE)
 
-                If ii = 0 Or DayC = -1 Then
-                    DayC = 0
+                If ii = 0 Or penup = -1 Then
+                    penup = 0
                     ti = x1
                     tj = y1
                 Else
-                    ' Points outside the equator circle are skipped. DayC=-1 makes the next inside
+                    ' Points outside the equator circle are skipped. penup=-1 makes the next inside
                     ' point start a new segment, so no chord is drawn across the outside. r always
                     ' equals radius.
                     If (((x1 - xscenter) ^ 2 + ((y1 - yscenter) ^ 2)) > (r ^ 2)) Then
-                        DayC = -1
+                        penup = -1
                     Else
 
                         pc(0) = Int(ti)
@@ -225,18 +225,18 @@ Partial Module Module1
                     ' Per-sample circles are drawn only for filtered samples whose line_mad lies
                     ' strictly between 1 and 30.
                     If (line_mad(i) > 1 And line_mad(i) < 30) Then
-                        DayC = -1
+                        penup = -1
                         For ii = 0 To 360 Step 2
                             x1 = vi + fa * Cos(ii * PIE)
                             y1 = vj + fb * Sin(ii * PIE)
 
-                            If ii = 0 Or DayC = -1 Then
-                                DayC = 0
+                            If ii = 0 Or penup = -1 Then
+                                penup = 0
                                 ti = x1
                                 tj = y1
                             Else
                                 If (((x1 - xscenter) ^ 2 + ((y1 - yscenter) ^ 2)) > (r ^ 2)) Then
-                                    DayC = -1
+                                    penup = -1
                                 Else
                                     pc(0) = Int(ti)
                                     pc(1) = Int(tj)
