@@ -3,10 +3,9 @@ Option Explicit On
 Imports System.Math
 Partial Module Module1
     Public Sub Stereo_MD3(ByRef mdraw As Object, ByRef MeanDec As Double, ByRef MeanInc As Double, ByRef MeanAlfa As Double, ByVal intersect As Integer)
-        Dim step1, dec_cir, inc_cir, ii, penup, vi, vj, ti, tj, gi As Object
+        Dim zeroinc, dec_cir, inc_cir, ii, penup, vi, vj, ti, tj, gi As Object
         Dim pc(4) As Short
         Dim decl, x1, y1, incl, alfa, r, xplus, yplus, boxbottom, radius_min, boxright, boxtop, boxleft As Object
-        Dim mayor(500) As Object
         Dim kn, minor As Object
         Dim fa, fb, fin As Object
 
@@ -304,9 +303,9 @@ Partial Module Module1
                 decl = decl - 90
                 If decl < 0 Then decl = decl + 360
 
-                step1 = 0
+                zeroinc = 0
 
-                incl = 1 / (1 + Abs(Sin(step1 * PIE))) * Cos(step1 * PIE)
+                incl = 1 / (1 + Abs(Sin(zeroinc * PIE))) * Cos(zeroinc * PIE)
                 xplus = Int(incl * radius * Cos(decl * PIE) + 0.5)
                 yplus = Int(incl * radius * Sin(decl * PIE) + 0.5)
 
