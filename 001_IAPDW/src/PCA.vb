@@ -3,7 +3,6 @@ Module PCA
     ''' Same as calc_great, but stopp is not clamped to datlen.
     ''' </summary>
     Sub calc_greatINTER(ByRef start, ByRef stopp, ByRef dc, ByRef ic, ByRef madp)
-        Dim madv As Object
         Dim cc As Object
         Dim nns As Object
         Dim dcgc As Object
@@ -16,7 +15,6 @@ Module PCA
         Call pca(start, stopp, cc, ii, mads, nns, dcgc, icgc, madp)
         dc = dcgc
         ic = icgc
-        madv = madp
         ' Takes the antipode so the inclination is non-negative. Example: 30/-40 becomes 210/40.
         If ic < 0 Then
             ic = ic * -1
@@ -25,7 +23,6 @@ Module PCA
         End If
     End Sub
     Sub calc_great(ByRef start, ByRef stopp, ByRef dc, ByRef ic, ByRef madp)
-        Dim madv As Object
         Dim cc As Object
         Dim nns As Object
         Dim dcgc As Object
@@ -39,7 +36,6 @@ Module PCA
         Call pca(start, stopp, cc, ii, mads, nns, dcgc, icgc, madp)
         dc = dcgc
         ic = icgc
-        madv = madp
         If ic < 0 Then
             ic = ic * -1
             dc = dc + 180
