@@ -12,9 +12,9 @@ Partial Module Module1
         Dim b As Integer
         Dim R As Single
         Dim Phi As Single
-        Dim utm0, utm1, t, ppt, timutm0, timutm1
+        Dim utm0, utm1, t, ppt, timutm0, lat
         Dim n, st, e, sx, y, yy, z, x, sz
-        Dim utmy(500), utmx(500)
+        Dim pty(500), ptx(500)
         Dim s, d, slon
 
         If mode = 1 Then
@@ -61,10 +61,10 @@ Partial Module Module1
             If st = 0 Then
                 st = 0.0001
             End If
-            timutm1 = Atan(e / Sqrt(st ^ 2 + n ^ 2))
+            lat = Atan(e / Sqrt(st ^ 2 + n ^ 2))
             ' The angle is halved so that radius * Tan(ppt) maps vertical to the centre and
             ' horizontal to the rim, since Tan(pi/4) = 1.
-            ppt = (pi / 2 - timutm1) / 2
+            ppt = (pi / 2 - lat) / 2
             utm0 = Atan(n / st)
             ' Atan returns only -pi/2..pi/2, so these checks move the azimuth into the full
             ' circle.
@@ -76,14 +76,14 @@ Partial Module Module1
             End If
             y = radius * Tan(ppt) * Cos(utm0)
             x = radius * Tan(ppt) * Sin(utm0)
-            utmx(b) = x + xscenter
-            utmy(b) = y + yscenter
+            ptx(b) = x + xscenter
+            pty(b) = y + yscenter
             b = b + 1
         Next
         b = b - 1
 
         For yy = 1 To b - 1
-            mdraw.AddObject(1, Int(CDbl(utmx(yy))), Int(CDbl(utmy(yy))), Int(CDbl(utmx(yy + 1))), Int(CDbl(utmy(yy + 1))))
+            mdraw.AddObject(1, Int(CDbl(ptx(yy))), Int(CDbl(pty(yy))), Int(CDbl(ptx(yy + 1))), Int(CDbl(pty(yy + 1))))
             mdraw.LineWidth = 0.15
             If col = 0 Then
                 mdraw.LineStyle = 0
