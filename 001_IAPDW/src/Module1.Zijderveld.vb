@@ -8,7 +8,7 @@ Partial Module Module1
 
      Public Sub Zijder_MD3(ByRef mdraw As Object)
         If datlen < 1 Then Exit Sub
-        Dim a1 As Object
+        Dim refstep As Object
         Dim b As Integer
         Dim a As Object
         Dim ca As Object
@@ -128,20 +128,20 @@ Partial Module Module1
                     mdraw.LineColor = Color.Blue
                 Next b
             End If
-            a1 = 1
+            refstep = 1
             For b = 1 To datlen
                 ' Takes the first step whose x position lies inside the picture and off the centre
                 ' (step 1 when none does); setting b to datlen ends the loop after it.
                 If xcenter + Xx(b) > 0 And xcenter + Xx(b) < deltax And Xx(b) <> 0 Then
                     '------------------------24 Sept 2002 Upgrade inserted to improve basic program--------
-                    a1 = b
+                    refstep = b
                     '------------------------------------------------------------------------------------
                     b = datlen
                 End If
             Next b
             ' Since Xx = XTT * itt * firstlen / itt(1), this ratio gives drawing units per unit of
             ' intensity, used to space the ticks.
-            scaleds = Xx(a1) / (XTT(a1) * itt(a1))
+            scaleds = Xx(refstep) / (XTT(refstep) * itt(refstep))
             '*** all above added 10/15/90  ***
             'labels on x-axis
 
@@ -155,7 +155,7 @@ Partial Module Module1
 
             Dim startp As Object
 
-            ittval = itt(a1)
+            ittval = itt(refstep)
             ' Adding 0.4 rounds up only when the fraction is at least 0.6.
             inttick = Int(ittval + 0.4)
             ' Str puts a leading space before a non-negative number, so tl is the digit count
