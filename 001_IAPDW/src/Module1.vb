@@ -6,7 +6,7 @@ Partial Module Module1
         Dim zeroinc, dec_cir, inc_cir, ii, penup, vi, vj, ti, tj, gi As Object
         Dim pc(4) As Short
         Dim decl, x1, y1, incl, alfa, r, xplus, yplus, boxbottom, radius_min, boxright, boxtop, boxleft As Object
-        Dim kn, minor As Object
+        Dim rimx, rimy As Object
         Dim fa, fb, fin As Object
 
         Dim i, j As Single
@@ -136,10 +136,10 @@ Partial Module Module1
             vi = xscenter + xplus
             vj = yscenter + yplus
 
-            kn = radius * Cos(decl * PIE)
-            minor = radius * Sin(decl * PIE)
+            rimx = radius * Cos(decl * PIE)
+            rimy = radius * Sin(decl * PIE)
 
-            r = Sqrt(kn * kn + minor * minor)
+            r = Sqrt(rimx * rimx + rimy * rimy)
 
             penup = -1
 
@@ -216,10 +216,10 @@ Partial Module Module1
                     vi = xscenter + xplus
                     vj = yscenter + yplus
 
-                    kn = radius * Cos(decl * PIE)
-                    minor = radius * Sin(decl * PIE)
+                    rimx = radius * Cos(decl * PIE)
+                    rimy = radius * Sin(decl * PIE)
 
-                    r = Sqrt(kn * kn + minor * minor)
+                    r = Sqrt(rimx * rimx + rimy * rimy)
 
                     ' Per-sample circles are drawn only for filtered samples whose line_mad lies
                     ' strictly between 1 and 30.
