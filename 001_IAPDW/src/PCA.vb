@@ -3,7 +3,6 @@ Module PCA
     ''' Same as calc_great, but stopp is not clamped to datlen.
     ''' </summary>
     Sub calc_greatINTER(ByRef start, ByRef stopp, ByRef dc, ByRef ic, ByRef madp)
-        Dim madv As Object
         Dim cc As Object
         Dim nns As Object
         Dim dcgc As Object
@@ -16,7 +15,6 @@ Module PCA
         Call pca(start, stopp, cc, ii, mads, nns, dcgc, icgc, madp)
         dc = dcgc
         ic = icgc
-        madv = madp
         ' Takes the antipode so the inclination is non-negative. Example: 30/-40 becomes 210/40.
         If ic < 0 Then
             ic = ic * -1
@@ -25,7 +23,6 @@ Module PCA
         End If
     End Sub
     Sub calc_great(ByRef start, ByRef stopp, ByRef dc, ByRef ic, ByRef madp)
-        Dim madv As Object
         Dim cc As Object
         Dim nns As Object
         Dim dcgc As Object
@@ -39,7 +36,6 @@ Module PCA
         Call pca(start, stopp, cc, ii, mads, nns, dcgc, icgc, madp)
         dc = dcgc
         ic = icgc
-        madv = madp
         If ic < 0 Then
             ic = ic * -1
             dc = dc + 180
@@ -55,7 +51,7 @@ Module PCA
         Dim h, dec1, sper1, sper2, ala As Object
         Dim xcom, ycom, zcom As Object
         Dim lsum, s3, demag, n1, r, paa1, dbdl, cmaad, rad, tal As Object
-        Dim ma, mi, inc1, dec, gc, absv, bb, tt3, l1, d1, rgc As Object
+        Dim ma, mi, th1, th2, th3, absv, bb, tt3, l1, d1, rgc As Object
         Dim mean1, l2, mean2, l3, mean3 As Object
 
         ' For an empty range, all outputs stay unchanged.
@@ -68,9 +64,9 @@ Module PCA
         Dim x(3) As Object
         Dim x0(3) As Object
         ' These arrays are indexed by step number, so stopp must not exceed 50.
-        Dim dexp(50) As Object
-        Dim meanx(50) As Object
-        Dim meany(50) As Object
+        Dim xdev(50) As Object
+        Dim ydev(50) As Object
+        Dim zdev(50) As Object
         Dim y0(3) As Object
         Dim z0(3) As Object
         Dim e(3, 3) As Object
@@ -134,21 +130,21 @@ Module PCA
                 l2 = Y5(j) / s3
                 l3 = Z5(j) / s3
             End If
-            dexp(j) = l1 - mean1
-            meanx(j) = l2 - mean2
-            meany(j) = l3 - mean3
+            xdev(j) = l1 - mean1
+            ydev(j) = l2 - mean2
+            zdev(j) = l3 - mean3
         Next
         For j = 1 To 6
             c(j) = 0
         Next j
         For j = start To stopp
 
-            c(1) = c(1) + dexp(j) * dexp(j)
-            c(2) = c(2) + dexp(j) * meanx(j)
-            c(3) = c(3) + dexp(j) * meany(j)
-            c(4) = c(4) + meanx(j) * meanx(j)
-            c(5) = c(5) + meanx(j) * meany(j)
-            c(6) = c(6) + meany(j) * meany(j)
+            c(1) = c(1) + xdev(j) * xdev(j)
+            c(2) = c(2) + xdev(j) * ydev(j)
+            c(3) = c(3) + xdev(j) * zdev(j)
+            c(4) = c(4) + ydev(j) * ydev(j)
+            c(5) = c(5) + ydev(j) * zdev(j)
+            c(6) = c(6) + zdev(j) * zdev(j)
         Next
 
         ' c holds the centred sums xx, xy, xz, yy, yz, zz. r, dbdl and cmaad are the coefficients
@@ -168,15 +164,15 @@ Module PCA
         yy = bb
         ' Avoids division by zero. atan then gives about ±90°.
         If xx = 0 Then xx = 0.00001
-        inc1 = System.Math.Atan(yy / xx)
-        ' atan(bb / sqrt(1 - bb²)) is asin(bb), so inc1 becomes acos(bb) / 3. The three roots
+        th1 = System.Math.Atan(yy / xx)
+        ' atan(bb / sqrt(1 - bb²)) is asin(bb), so th1 becomes acos(bb) / 3. The three roots
         ' follow at 120° steps.
-        inc1 = -inc1 / 3 + 30 / deg
-        dec = inc1 + 120 / deg
-        gc = inc1 + 240 / deg
-        l(1) = rgc * System.Math.Cos(inc1) - r / 3
-        l(2) = rgc * System.Math.Cos(dec) - r / 3
-        l(3) = rgc * System.Math.Cos(gc) - r / 3
+        th1 = -th1 / 3 + 30 / deg
+        th2 = th1 + 120 / deg
+        th3 = th1 + 240 / deg
+        l(1) = rgc * System.Math.Cos(th1) - r / 3
+        l(2) = rgc * System.Math.Cos(th2) - r / 3
+        l(3) = rgc * System.Math.Cos(th3) - r / 3
         lsum = l(1) + l(2) + l(3)
         ' Ascending bubble sort, so l(1) is the smallest and l(3) the largest. Eigenvector column
         ' k follows l(k).
