@@ -49,22 +49,22 @@ Friend Class FrmForm
         ' Setting Checked here raises that button's CheckedChanged handler. So loading NGUcore,
         ' NGUhand, Michigan or Oxford also resets IP1-IP3 to that preset. If the value matches
         ' none of these, no button is checked and nothing changes.
-        If coreToGeo = "NGUcore" Then Option34.Checked = CBool(True)
-		If coreToGeo = "NGUhand" Then Option35.Checked = CBool(True)
-		If coreToGeo = "Michigan" Then Option36.Checked = CBool(True)
-		If coreToGeo = "Oxford" Then Option37.Checked = CBool(True)
-		If coreToGeo = "Free" Then Option38.Checked = CBool(True)
+        If coreToGeo = "NGUcore" Then Option34.Checked = True
+		If coreToGeo = "NGUhand" Then Option35.Checked = True
+		If coreToGeo = "Michigan" Then Option36.Checked = True
+		If coreToGeo = "Oxford" Then Option37.Checked = True
+		If coreToGeo = "Free" Then Option38.Checked = True
 		
 		' These codes must match the strings the CheckedChanged handlers below assign, or the
 		' saved choice is not shown when the dialog reopens.
-		If Form = "o" Then Option1.Checked = CBool(True)
-		If Form = "b" Then Option2.Checked = CBool(True)
-		If Form = "f" Then Option4.Checked = CBool(True)
-		If Form = "g" Then Option3.Checked = CBool(True)
-		If Form = "a" Then Option5.Checked = CBool(True)
-		If Form = "cal" Then RadioButton1.Checked = CBool(True)
-		If Form = "c" Then Option6.Checked = CBool(True)
-		If Form = "2G" Then RadioButton2.Checked = CBool(True)
+		If Form = "o" Then Option1.Checked = True
+		If Form = "b" Then Option2.Checked = True
+		If Form = "f" Then Option4.Checked = True
+		If Form = "g" Then Option3.Checked = True
+		If Form = "a" Then Option5.Checked = True
+		If Form = "cal" Then RadioButton1.Checked = True
+		If Form = "c" Then Option6.Checked = True
+		If Form = "2G" Then RadioButton2.Checked = True
 	End Sub
 	
 	Private Sub Option1_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option1.CheckedChanged
