@@ -4,7 +4,7 @@ Partial Friend Class frmVGP
 	Inherits System.Windows.Forms.Form
 	
 	Public Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-		Dim dc, ic, alfa, g, M, c, L, dp, dm As Object
+		Dim dc, ic, alfa, site_lat, site_long, pole_lat, pole_long, dp, dm As Object
 		Text6.Text = "" : Text7.Text = "" : Text8.Text = "" : Text9.Text = ""
 		lblMsg.Text = ""
 		If Not (IsNumeric(Text1.Text) And IsNumeric(Text2.Text) And IsNumeric(Text3.Text) And IsNumeric(Text4.Text) And IsNumeric(Text5.Text)) Then
@@ -15,11 +15,11 @@ Partial Friend Class frmVGP
 		ic = Val(Text2.Text)
 		alfa = Val(Text3.Text)
 		' vgp turns its site latitude into radians in place, so it gets a copy of the box.
-		g = Val(Text4.Text)
-		M = Val(Text5.Text)
-		vgp(dc, ic, alfa, g, M, c, L, dp, dm)
-		Text6.Text = Format(c, "0.0")
-		Text7.Text = Format(L, "0.0")
+		site_lat = Val(Text4.Text)
+		site_long = Val(Text5.Text)
+		vgp(dc, ic, alfa, site_lat, site_long, pole_lat, pole_long, dp, dm)
+		Text6.Text = Format(pole_lat, "0.0")
+		Text7.Text = Format(pole_long, "0.0")
 		Text8.Text = Format(dp, "0.0")
 		Text9.Text = Format(dm, "0.0")
 	End Sub
