@@ -8,9 +8,7 @@ Partial Friend Class frmLNFResult
 	Inherits System.Windows.Forms.Form
 
 	Private Sub frmLNFResult_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		Dim file As String
-		file = Dir(Iapd_Start_Path & "\lnf.txt")
-		If file = "" Then
+		If Dir(Iapd_Start_Path & "\lnf.txt") = "" Then
 			Text1.Text = "RUN LINEFIND first"
 		Else
 			Text1.Text = My.Computer.FileSystem.ReadAllText(Iapd_Start_Path & "\lnf.txt")
