@@ -1,10 +1,10 @@
 ' Stand-in for the commercial chart control dotnetCHARTING.WinForms (not to be had here), written
-' from the program's callers only (frmstep.designer.vb, frmstep.vb, FrmFish, Module1.4.vb). It has
+' from the program's callers only (frmstep.designer.vb, frmstep.vb, FrmFish, Module1.Charts.vb). It has
 ' just the types and members those files use. Chart is a Windows Forms control that keeps its
 ' SeriesCollection and paints, with plain GDI+, the title, the axes with their ticks and labels,
 ' each series as lines through its points, and the series' names. GetChartStream renders the
 ' same picture to a bitmap and FileManager.SaveImage writes it to the file that FileName names.
-' The data written is always PNG, whatever the extension or the ImageFormat asked for (Module1.4
+' The data written is always PNG, whatever the extension or the ImageFormat asked for (Module1.Charts
 ' asks for PDF and names a .pdf file: it gets PNG content). The licence string (Application) and
 ' the box, legend box, shadow, time and 3D settings that the designer sets are only stored.
 Imports System.ComponentModel
