@@ -774,7 +774,7 @@ Friend Class frmZij
     Private Sub Check1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check1.CheckedChanged
         ' ////////////////////////////
 
-        If Check1.Checked Then
+        If Check1.Checked = True Then
             showtext = -1
             Call Zijder_MD3(MDraw)
         Else
@@ -950,7 +950,7 @@ Friend Class frmZij
     End Sub
 
     Private Sub Check33_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check33.CheckedChanged
-        If Check33.Checked Then
+        If (Check33.Checked = True) Then
             ' anch = 1 leaves the line free.
             anch = 2 'Force line through origin (spacial point 0,0,0) in lnf-txt-file
         Else
@@ -960,7 +960,7 @@ Friend Class frmZij
     End Sub
 
     Private Sub Check32_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check32.CheckedChanged
-        If Check32.Checked Then
+        If (Check32.Checked = True) Then
             origo = True 'Include spacial origo 0,0,0 as data point for PCA
         Else
             origo = False

@@ -96,21 +96,21 @@ Friend Class Frmlf
         If lnfCRITL <= 0 Then lnfCRITL = 3
         lnfCRITP = Val(Text5.Text)
         If lnfCRITP <= 0 Then lnfCRITP = 3
-        If Check34.Checked Then
+        If Check34.Checked = True Then
             suppress = 1
         Else
             suppress = 0
         End If
-        If Option1.Checked Then lnfiwt = 0
-        If Option2.Checked Then lnfiwt = 1
-        If Option3.Checked Then lnfiwt = 2
-        If Check31.Checked Then lnfklin = 1 Else lnfklin = 0
-        If Check32.Checked Then lnfincl0 = 1 Else lnfincl0 = 0
-        If Check33.Checked Then lnfIANCH = 1 Else lnfIANCH = 0
-        If Option34.Checked Then lnfinasd = 1
-        If Option35.Checked Then lnfinasd = 2
-        If Option36.Checked Then lnfinasd = 3
-        If Option37.Checked Then lnfinasd = 4
+        If Option1.Checked = True Then lnfiwt = 0
+        If Option2.Checked = True Then lnfiwt = 1
+        If Option3.Checked = True Then lnfiwt = 2
+        If Check31.Checked = True Then lnfklin = 1 Else lnfklin = 0
+        If Check32.Checked = True Then lnfincl0 = 1 Else lnfincl0 = 0
+        If Check33.Checked = True Then lnfIANCH = 1 Else lnfIANCH = 0
+        If Option34.Checked = True Then lnfinasd = 1
+        If Option35.Checked = True Then lnfinasd = 2
+        If Option36.Checked = True Then lnfinasd = 3
+        If Option37.Checked = True Then lnfinasd = 4
 
     End Sub
 
