@@ -248,7 +248,7 @@ Partial Friend Class FrmFish
 		Dim tst As Object
         Dim clip_mask As Object
 		
-		clip_mask = clip_mask + MetaDrawLib.C_ClipBoardMask.Picture
+		clip_mask = clip_mask + CType(16, MetaDrawLib.C_ClipBoardMask)
 		
 		
 		retval = MDraw.CopyToClipboard(clip_mask, tst)
