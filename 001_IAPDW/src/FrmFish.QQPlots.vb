@@ -200,7 +200,7 @@ mu_line = LineInput(1)
 FileClose(1)
 
              BUFFER = mu_line
-    linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, CORREL(1), SLOPE(1), INTERCEPT(1))
+    linear_Regression(INTER_1, X_PLOT, Y_PLOT, CORREL(1), SLOPE(1), INTERCEPT(1))
     Call FisherQQPlots(Chart1, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Uniform quantile", "Data quantile")
 For i = 1 To INTER_1
 IA = QD_ORDER(i)
@@ -232,7 +232,7 @@ Y_PLOT(i) = THETA_NP
 line_to(III) = i
 Next i
 
-linear_Regresssion(INTER_1, X_PLOT, Y_PLOT, CORREL(3), SLOPE(3), INTERCEPT(3))
+linear_Regression(INTER_1, X_PLOT, Y_PLOT, CORREL(3), SLOPE(3), INTERCEPT(3))
  ' k is the squared reciprocal of the fitted slope, truncated; a slope of 0.2 gives k = 25.
  k_kqq = Int(((1 / SLOPE(3)) ^ 2))
 BUFFER = "Two-variable plot (k=" + k_kqq.ToString() + ")"

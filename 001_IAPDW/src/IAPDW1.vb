@@ -1966,7 +1966,7 @@ read_error:
 	''' The xlg and ylg arrays are read from index 1 to N. R is the correlation, B the slope and A
 	''' the intercept; Sy here holds the x sum of squares.
 	''' </summary>
-	Sub linear_Regresssion(ByVal N As Integer, ByVal xlg() As Double, ByVal ylg() As Double, ByRef R As Double, ByRef B As Double, ByRef A As Double)
+	Sub linear_Regression(ByVal N As Integer, ByVal xlg() As Double, ByVal ylg() As Double, ByRef R As Double, ByRef B As Double, ByRef A As Double)
 		Dim sumx As Double = 0, sumy As Double = 0, sumxsq As Double = 0
 		Dim revisit As Double = 0, Sx As Double, Sy As Double
 		Dim i As Integer, xysumrevisit As Double = 0

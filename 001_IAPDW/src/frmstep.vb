@@ -520,7 +520,7 @@ Friend Class FrmStep
 
     ''' <summary>
     ''' Strike test: fits the sites' declinations against their bedding strikes with
-    ''' linear_Regresssion and shows the slope, intercept and correlation in result.
+    ''' linear_Regression and shows the slope, intercept and correlation in result.
     ''' </summary>
     Private Sub strike_dec()
         Dim xs(tlen), ys(tlen), R, B, A As Double
@@ -528,7 +528,7 @@ Friend Class FrmStep
             xs(i) = tcstrike(i)
             ys(i) = tcdec(i)
         Next
-        linear_Regresssion(tlen, xs, ys, R, B, A)
+        linear_Regression(tlen, xs, ys, R, B, A)
         result = "Strike Test: declination = " & VB6.Format(B, "0.000") & " x strike + " & VB6.Format(A, "0.0") & ", r = " & VB6.Format(R, "0.000") & " (N = " & tlen & ")"
         VB.MsgBox(result, MsgBoxStyle.Information, "Strike Test")
     End Sub

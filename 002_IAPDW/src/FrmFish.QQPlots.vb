@@ -145,7 +145,7 @@ Partial Friend Class FrmFish
         UNIFORM = LineInput(1)
         FileClose(1)
         rw = UNIFORM
-        Call linear_Regresssion(NSAMPS, chi_sq_sorted, chi_star_sorted, B_int(1), F_avg(1), Correl(1))
+        Call linear_Regression(NSAMPS, chi_sq_sorted, chi_star_sorted, B_int(1), F_avg(1), Correl(1))
         Call FisherQQPlots(Chart1, NSAMPS, chi_sq_sorted, chi_star_sorted, rw, "Uniform quantile", "Data quantile")
         For I = 1 To NSAMPS
             UU = SORTED(I)
@@ -171,7 +171,7 @@ Partial Friend Class FrmFish
             chi_star_sorted(I) = t1
             line_to(t3) = I
         Next I
-        Call linear_Regresssion(NSAMPS, chi_sq_sorted, chi_star_sorted, B_int(3), F_avg(3), Correl(3))
+        Call linear_Regression(NSAMPS, chi_sq_sorted, chi_star_sorted, B_int(3), F_avg(3), Correl(3))
         ' The slope of sample against normal quantiles is taken as 1/sqrt(k); for a slope of 0.1,
         ' k=100.
         Kpar = Int((1.0 / F_avg(3)) ^ 2)

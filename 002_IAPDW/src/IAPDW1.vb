@@ -1999,7 +1999,7 @@ exit_arc:
     ''' values that are all equal, make r0 zero, and Double division then gives NaN or Infinity
     ''' instead of an error.
     ''' </summary>
-    Sub linear_Regresssion(ByVal N As Integer, ByVal xlg() As Double, ByVal ylg() As Double, ByRef R As Double, ByRef B As Double, ByRef A As Double)
+    Sub linear_Regression(ByVal N As Integer, ByVal xlg() As Double, ByVal ylg() As Double, ByRef R As Double, ByRef B As Double, ByRef A As Double)
         Dim x, Y, sxx, syy, sxy As Double
         Dim l As Integer
         x = 0.0

@@ -140,7 +140,7 @@ Public Class FoldTests
         f.Close()
     End Sub
 
-    ' Strike Test: declination against strike with linear_Regresssion. Here dec = 0.5 strike + 10.
+    ' Strike Test: declination against strike with linear_Regression. Here dec = 0.5 strike + 10.
     <Fact>
     Public Sub StrikeTestFitsDeclinationAgainstStrike()
         Dim f As FrmStep = OpenStep({"0,40,10,40,5,A", "60,40,40,40,5,B", "120,40,70,40,5,C", "180,30,100,40,5,D"})
