@@ -153,7 +153,7 @@ Module IAPDW1
 	Public coredec_col As Object
 	Public alfa_col As Object
 	Public int_col As Object
-	Public bottum_lines As Object
+	Public bottom_lines As Object
 	Public IP3, IP1, IP2, IP4 As Short
 	Public coreToGeo As String
 	Public Ceed_Header1 As String
@@ -340,7 +340,7 @@ Module IAPDW1
 		alfa_col = 0
 		coredec_col = 0
 		coreinc_col = 0
-		bottum_lines = 0
+		bottom_lines = 0
 
 
 
@@ -559,14 +559,14 @@ Module IAPDW1
 
 			FileOpen(1, nf, OpenMode.Input)
 
-			' The data end where the last bottum_lines lines of the file begin.
+			' The data end where the last bottom_lines lines of the file begin.
 			data_end = 0
 			While Not EOF(1)
 				t = LineInput(1)
 				data_end = data_end + 1
 			End While
 			Seek(1, 1)
-			For j = 1 To data_end - bottum_lines
+			For j = 1 To data_end - bottom_lines
 				t = LineInput(1)
 			Next
 			data_end = Seek(1)
@@ -628,7 +628,7 @@ Module IAPDW1
 			datlen = NUMBER
 			TELL = 1
 
-			For j = 1 To bottum_lines
+			For j = 1 To bottom_lines
 				t = LineInput(1)
 			Next
 
@@ -920,7 +920,7 @@ Module IAPDW1
 				Input(3, coreinc_col)
 				Input(3, alfa_col)
 				Input(3, int_col)
-				Input(3, bottum_lines)
+				Input(3, bottom_lines)
 				Input(3, hsize)
 				Input(3, hpar)
 				Input(3, hdat)
@@ -1358,7 +1358,7 @@ read_error:
 		PrintLine(3, coreinc_col)
 		PrintLine(3, alfa_col)
 		PrintLine(3, int_col)
-		PrintLine(3, bottum_lines)
+		PrintLine(3, bottom_lines)
 		PrintLine(3, hsize)
 		PrintLine(3, hpar)
 		PrintLine(3, hdat)

@@ -135,7 +135,7 @@ Module IAPDW1
     Public coredec_col As Object ' inclination column
     Public alfa_col As Object ' error in ASD_2G computed summspheor file
     Public int_col As Object ' intensity of magnetization
-    Public bottum_lines As Object ' number of lines prior to the data liness
+    Public bottom_lines As Object ' number of lines after the data lines
     Public IP1 As Short
     Public IP2 As Short
     Public IP3 As Short
@@ -358,7 +358,7 @@ Module IAPDW1
         coredec_col = 0
         coreinc_col = 0
 
-        bottum_lines = 0 ' located on the bottum
+        bottom_lines = 0 ' located on the bottum
         hsize = "4"
         hpar = "n"
         hdat = "7"
@@ -532,7 +532,7 @@ err_fisher:
     End Sub
     ''' <summary>
     ''' Reads a user-chosen text file laid out by header_lines, data_lines and the *_col settings;
-    ''' the last bottum_lines lines are not data. A read error ends the import with a message,
+    ''' the last bottom_lines lines are not data. A read error ends the import with a message,
     ''' keeping the steps read so far, and the FileClose() after the Try closes whatever was left
     ''' open. Cancel in the file dialog reads nothing.
     ''' </summary>
@@ -557,14 +557,14 @@ err_fisher:
             nf = frmMain.CMDialog1Open.FileName
             co_system = 1
             FileOpen(1, nf, OpenMode.Input)
-            ' The data end where the last bottum_lines lines of the file begin.
+            ' The data end where the last bottom_lines lines of the file begin.
             data_end = 0
             While Not (EOF(1))
                 bline = LineInput(1)
                 data_end = data_end + 1
             End While
             Seek(1, 1)
-            For w = 1 To data_end - bottum_lines
+            For w = 1 To data_end - bottom_lines
                 bline = LineInput(1)
             Next
             data_end = Seek(1)
@@ -612,7 +612,7 @@ err_fisher:
             NUMBER = w99 - 1
             datlen = NUMBER
             TELL = 1
-            For w = 1 To bottum_lines
+            For w = 1 To bottom_lines
                 bline = LineInput(1)
             Next
 
@@ -879,7 +879,7 @@ exit_Mcfad:
                 Input(3, coreinc_col)
                 Input(3, alfa_col)
                 Input(3, int_col)
-                Input(3, bottum_lines)
+                Input(3, bottom_lines)
                 Input(3, hsize)
                 Input(3, hpar)
                 Input(3, hdat)
@@ -1402,7 +1402,7 @@ read_error:
         PrintLine(3, coreinc_col)
         PrintLine(3, alfa_col)
         PrintLine(3, int_col) ' default column number for intensities
-        PrintLine(3, bottum_lines)
+        PrintLine(3, bottom_lines)
         PrintLine(3, hsize)
         PrintLine(3, hpar)
         PrintLine(3, hdat)

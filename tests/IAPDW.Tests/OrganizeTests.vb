@@ -210,7 +210,7 @@ Public Class OrganizeTests
         Assert.Equal(2, IAPDW1.datlen)
         AssertStep(2, 100, 350.5, -40, 1.25)
         ' Bottom lines (a count kept in iapdw.set) follow the data and are not read as steps.
-        IAPDW1.bottum_lines = 2
+        IAPDW1.bottom_lines = 2
         p = Put("foot.txt", "free file", "second header", "0 2.5 10.0 20.0 1.5", "50 2 15 25 1", "100 1.25 350.5 -40 2.0", "end of data", "3 steps")
         WithDialogs(AddressOf IAPDW1.free_import, p, CloseIt)
         Assert.Equal(3, IAPDW1.datlen)
