@@ -291,7 +291,7 @@ Module IAPDW1
 		Y = (Y - vpmin) / (vpmax - vpmin) * (ysmax - ysmin) + ysmin
 
 	End Sub
-	Public Sub default_Renamed()
+	Public Sub set_defaults()
 		' DESCRIPTION OF THE SUBROUTINE
 		' ****************************************************************************************
 		'

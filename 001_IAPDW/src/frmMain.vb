@@ -12,7 +12,7 @@ Friend Class frmMain
             ' gives "C:", the drive letter and colon.
             direct = Mid(direct, 1, 2)
             dismode = 0
-            default_Renamed()
+            set_defaults()
             student_test()
         Catch
             MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error TRAP")

@@ -314,7 +314,7 @@ Module IAPDW1
         Y = ((Y - vpmin) / ((vpmax - vpmin)) * ((ysmax - ysmin)) + ysmin)
     End Sub
 
-    Sub default_Renamed()
+    Sub set_defaults()
         ' MAIN INITIALIZATON FOR NORMAL SEQUENCE OF EVENTS
 
         Form = "o" ' defalt draw only data points

@@ -6,7 +6,7 @@ Public Class FisherTests
 
     ' Fills the rows as File > Open does from a .gsl (14 fields a record) and leaves the filters open.
     Private Shared Sub SetRows(ByVal rows(,) As Object)
-        IAPDW1.default_Renamed()
+        IAPDW1.set_defaults()
         Array.Clear(IAPDW1.samp, 0, IAPDW1.samp.Length)
         IAPDW1.sitefilter = "" : IAPDW1.compfilter = "" : IAPDW1.AlfaFilter = ""
         IAPDW1.folding = False

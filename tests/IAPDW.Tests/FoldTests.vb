@@ -13,7 +13,7 @@ Public Class FoldTests
 
     ' Sets the arrays as Organize > Open fills them and opens FrmStep, which shows them in its grid.
     Private Shared Function OpenStep(ByVal rows() As String) As FrmStep
-        IAPDW1.default_Renamed()
+        IAPDW1.set_defaults()
         IAPDW1.student_test()
         For i As Integer = 1 To rows.Length
             Dim v() As String = rows(i - 1).Split(","c)

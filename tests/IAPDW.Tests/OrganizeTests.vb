@@ -11,7 +11,7 @@ Public Class OrganizeTests
     Public Sub New()
         Directory.CreateDirectory(dir)
         IAPDW1.Iapd_Start_Path = dir ' no iapdw.set there: the defaults stay
-        IAPDW1.default_Renamed()
+        IAPDW1.set_defaults()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -378,7 +378,7 @@ Public Class OrganizeTests
         Dim cwd = Environment.CurrentDirectory
         Try
             Environment.CurrentDirectory = Path.GetTempPath()
-            IAPDW1.default_Renamed()
+            IAPDW1.set_defaults()
         Finally
             Environment.CurrentDirectory = cwd
         End Try

@@ -18,7 +18,7 @@ Public Class TableTests
     End Function
 
     Private Shared Sub Load(ByVal file As String)
-        IAPDW1.default_Renamed()
+        IAPDW1.set_defaults()
         IAPDW1.Form = "o"
         IAPDW1.nf = file
         IAPDW1.open_file()
@@ -109,7 +109,7 @@ Public Class TableTests
     Public Sub RapidDisplayMovesThroughThePickedFiles()
         Dim a As String = WriteSample("KV0101A1")
         Dim b As String = WriteSample("KV0102A1")
-        IAPDW1.default_Renamed()
+        IAPDW1.set_defaults()
         Dim f As New FrmSpool
         f.Show()
         Try
@@ -141,7 +141,7 @@ Public Class TableTests
     ' plotted points on y = 2x and z = x) and leaves the plotted points as they were.
     <Fact>
     Public Sub LineFitOfAComponentPastStepFifty()
-        IAPDW1.default_Renamed()
+        IAPDW1.set_defaults()
         For t As Integer = 1 To 60
             IAPDW1.Xx(t) = 100 - t : IAPDW1.Yy(t) = 2 * (100 - t) : IAPDW1.zz(t) = 100 - t
         Next

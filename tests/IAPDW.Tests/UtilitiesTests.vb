@@ -4,7 +4,7 @@
 Public Class UtilitiesTests
 
     Public Sub New()
-        ' As default_Renamed sets them at start.
+        ' As set_defaults sets them at start.
         IAPDW1.pi = System.Math.Atan(1) * 4
         IAPDW1.PIE = IAPDW1.pi / 180
     End Sub

@@ -15,7 +15,7 @@ Public Class ZijderveldTests
         ' Scale and centre of the Zijderveld plot as frmZij_Load sets them.
         IAPDW1.proj = 180 : IAPDW1.fac = 30 : IAPDW1.xcenter = 4000 : IAPDW1.ycenter = 4000
         IAPDW1.Iapd_Start_Path = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        ' LINEFIND parameters as default_Renamed sets them.
+        ' LINEFIND parameters as set_defaults sets them.
         IAPDW1.lnfrho = 2.5 : IAPDW1.lnfRADTOL = 20 : IAPDW1.lnfspcon = 1.64 : IAPDW1.lnfnt = 4
         IAPDW1.lnfiwt = 1 : IAPDW1.lnfklin = 0 : IAPDW1.lnfincl0 = 1 : IAPDW1.lnfIANCH = 1
         IAPDW1.lnfinasd = 1 : IAPDW1.lnfrinc = 1.2 : IAPDW1.lnfntry = 10 : IAPDW1.lnfCRITL = 2
