@@ -84,7 +84,7 @@ Module IAPDW1
 	Public lfrho(100) As Single
 	Public lfaicp(100) As Single
 	Public madset As Single
-	Public auto_Renamed As Boolean
+	Public auto_fit As Boolean
 	Public origo As Boolean
 	Public vect As Short
 	Public sb As Object
@@ -310,7 +310,7 @@ Module IAPDW1
 		PIE = pi / 180
 		deg = 180 / pi
 		madset = 5
-		auto_Renamed = True
+		auto_fit = True
 		anch = 2
 		origo = True
 		vect = 2

@@ -377,7 +377,7 @@ Module PCA
         z = datlen
 
         ' A manual range starting at the last step is fitted about the origin.
-        If auto_Renamed = False And sa = datlen Then anch = 2
+        If auto_fit = False And sa = datlen Then anch = 2
 
         If origo = True Then
             s = datlen + 1
@@ -390,7 +390,7 @@ Module PCA
         q2 = 0
         q0 = 0
         q3 = 3
-        If auto_Renamed = True Then TELL = 1
+        If auto_fit = True Then TELL = 1
 lb2:
         tt = 1
         kk = 1
@@ -405,7 +405,7 @@ lb2:
         End If
         k = q2
 
-        If auto_Renamed = False Then
+        If auto_fit = False Then
             p = sa
             p1 = sb
             If sb > datlen Then
@@ -431,7 +431,7 @@ lb2:
 
 
         ' A manual range is stored whatever its MAD.
-        If auto_Renamed = False Then
+        If auto_fit = False Then
             dc = dc1
             ic = ic1
             mdsave = md1
@@ -490,7 +490,7 @@ lb4:
 
         TELL = TELL + 1
         q3 = q3 + 2
-        If auto_Renamed = False Then GoTo 12
+        If auto_fit = False Then GoTo 12
 
 8:
         ' The next search starts at the end of the stored segment, so neighbouring segments share

@@ -142,7 +142,7 @@ Friend Class frmZij
                 End If
             Loop 
             FileClose(fileNo)
-            auto_Renamed = True
+            auto_fit = True
             zmode = -1
 			' Setting the radio button fires its CheckedChanged handler, which also redraws, so
 			' the plot may be drawn twice here.
@@ -252,7 +252,7 @@ Friend Class frmZij
 	Private Sub Command3D7_Click()
 		'  ////////////////////////////////////////////////////////////////
 		Frmlf.ShowDialog()
-		auto_Renamed = True
+		auto_fit = True
 		zmode = -1
 		Dim a As Object
 		If TELL > 1 Then
@@ -269,7 +269,7 @@ Friend Class frmZij
 	Private Sub Command4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command4.Click
 		'  ////////////////////////////////////////////////////////////////
         linefind = 0
-        auto_Renamed = True
+        auto_fit = True
 		compute()
 		load_comp()
 		'  ////////////////////////////////////////////////////////////////
@@ -286,7 +286,7 @@ Friend Class frmZij
 	Private Sub Command7_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command7.Click
         '  ////////////////////////////////////////////////////////////////
         linefind = 0
-        auto_Renamed = False
+        auto_fit = False
         compute()
         load_comp()
         '  ////////////////////////////////////////////////////////////////
@@ -337,7 +337,7 @@ Friend Class frmZij
 	
 	Private Sub compute()
 		'  ////////////////////////////////////////////////////////////////
-		If auto_Renamed = False Then frmMan.ShowDialog()
+		If auto_fit = False Then frmMan.ShowDialog()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Call pcacontrol()
         ' TELL > 1 after fitting switches the view to fitted components; otherwise it returns to
@@ -664,13 +664,13 @@ Friend Class frmZij
 
     Private Sub Option3D5_Click(ByRef Value As Short)
         '        //////////////////////////////////////////////////////////////
-        auto_Renamed = False
+        auto_fit = False
         '        //////////////////////////////////////////////////////////////
     End Sub
 
     Private Sub Option3D6_Click(ByRef Value As Short)
         '        //////////////////////////////////////////////////////////////
-        auto_Renamed = True
+        auto_fit = True
         '        //////////////////////////////////////////////////////////////
     End Sub
 

@@ -45,8 +45,7 @@ Module IAPDW1
     Public temp As Object
     Public Iapd_Start_Path As String ' drive and subdirect where the program was started
     Public madset As Single ' cutoff value for data open and editing
-    Public auto_Renamed As Boolean ' thios true if the data is adjusted to t1.line fit to core bedding(auto_Renamed default is changes
-    'to geographic coordinates during the data read proviededtilt varibles at rike and dip are not 0 or blank
+    Public auto_fit As Boolean ' True: PCA finds the lines itself; False: it fits the steps sa to sb chosen in frmMan
     Public origo As Boolean
 
     Public vect As Short ' 1=line 2=arrows oon lotus programs
@@ -324,7 +323,7 @@ Module IAPDW1
         PIE = pi / 180
         deg = 180 / pi
         madset = 5
-        auto_Renamed = True
+        auto_fit = True
         anch = 2
         origo = True
         vect = 2

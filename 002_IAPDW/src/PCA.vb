@@ -385,7 +385,7 @@ Module PCA
         vlen = datlen
 
         ' In manual mode, a run starting at the last step is fitted through the origin.
-        If (auto_Renamed = False) And (sa = datlen) Then anch = 2
+        If (auto_fit = False) And (sa = datlen) Then anch = 2
 
         If origo = True Then
             s = datlen + 1
@@ -400,7 +400,7 @@ Module PCA
         Dim knap As String
         punktb = 0
         tp4 = 3
-        If auto_Renamed Then TELL = 1
+        If auto_fit Then TELL = 1
 
 ' Automatic search state in icord. 0 slides a three-step window (midpoint − 1 to midpoint + 1)
 ' forward until mad is within madset. 1 then extends the start backward, and 2 extends the end
@@ -419,7 +419,7 @@ retry:
         End If
 
         tp1 = icord
-        If Not auto_Renamed Then
+        If Not auto_fit Then
             punkta = sa
             tp5 = sb
             If sb > datlen Then
@@ -444,7 +444,7 @@ retry:
 
 
         ' In manual mode the fit is recorded whatever its mad.
-        If Not auto_Renamed Then
+        If Not auto_fit Then
             bet = comdec
             normal = cominc
             bmad = gcp
@@ -502,7 +502,7 @@ failed:
         If Atell(2, TELL) = 999 Then Atell(2, TELL) = felt(tp5 - 1) + 9000
         TELL = TELL + 1
         tp4 = tp4 + 2
-        If Not auto_Renamed Then GoTo slu
+        If Not auto_fit Then GoTo slu
 falsk3:
         ' The next search starts with its midpoint at this segment's end.
         midpoint = tp5

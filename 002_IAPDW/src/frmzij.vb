@@ -130,7 +130,7 @@ Partial Friend Class frmZij
 				
 			Loop 
 			FileClose(filebe)
-            auto_Renamed = True
+            auto_fit = True
             zmode = -1
             ' TELL points one past the last stored component, so TELL > 1 means at least one was
             ' found. The plot then shows fitted components instead of raw lines.
@@ -240,7 +240,7 @@ Partial Friend Class frmZij
         Dim Label4 As Object
         Frmlf.ShowDialog()
 
-        auto_Renamed = True
+        auto_fit = True
         zmode = -1
         If TELL > 1 Then
             normal = False
@@ -255,7 +255,7 @@ Partial Friend Class frmZij
 	Private Sub Command4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command4.Click
 		' linefind 0 marks the list as PCA, which sets the table header and the saved label.
 		linefind = 0
-		auto_Renamed = True
+		auto_fit = True
 		compute()
 		load_comp()
 	End Sub
@@ -268,7 +268,7 @@ Partial Friend Class frmZij
 	
 	Private Sub Command7_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command7.Click
 		linefind = 0
-		auto_Renamed = False
+		auto_fit = False
 		compute()
         load_comp()
 	End Sub
@@ -314,7 +314,7 @@ Partial Friend Class frmZij
     Private Sub compute()
         ' Manual mode shows frmMan modally before fitting; automatic mode goes straight to
         ' pcacontrol.
-        If auto_Renamed = False Then
+        If auto_fit = False Then
             frmMan.ShowDialog()
         End If
         Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
@@ -616,11 +616,11 @@ Partial Friend Class frmZij
     End Sub
 	
 	Private Sub Option3D5_Click(ByRef Value As Short)
-        auto_Renamed = False
+        auto_fit = False
 	End Sub
 	
 	Private Sub Option3D6_Click(ByRef Value As Short)
-        auto_Renamed = True
+        auto_fit = True
 	End Sub
 	
 	Private Sub P1_MouseDown(ByRef Button As Short, ByRef Shift As Short, ByRef X As Single, ByRef Y As Single)
