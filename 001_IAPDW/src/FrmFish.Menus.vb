@@ -117,7 +117,7 @@ Partial Friend Class FrmFish
             ' never counted.
             D = Val(line_comm(i))
             If D > 0 Then
-                Filter_Renamed(Flag, i)
+                filter_line(Flag, i)
                 If Flag = True Then
                     D = D / 12.56636
                     Dim N As Single
@@ -163,10 +163,10 @@ Partial Friend Class FrmFish
         If filename_iap <> "" Then
             Dim rslt As Object
             FileOpen(1, filename_iap, OpenMode.Output)
-            ' Only records that pass Filter_Renamed are written. A reopened file therefore holds
+            ' Only records that pass filter_line are written. A reopened file therefore holds
             ' just the filtered subset, renumbered from 1.
             For i = 1 To flen
-                Filter_Renamed(rslt, i)
+                filter_line(rslt, i)
                 If rslt = True Then
                     PrintLine(1, samp(i))
                     PrintLine(1, line_loc(i))
@@ -206,7 +206,7 @@ Partial Friend Class FrmFish
         For i = 1 To flen
             ' Same running mean and spread as mnuQ_Click, but taken directly on the comment value.
             If Val(line_comm(i)) > 0 Then
-                Filter_Renamed(Flag, i)
+                filter_line(Flag, i)
                 If Flag = True Then
                     c = c + 1
                     delta = Val(line_comm(i)) - KMEANI
@@ -385,8 +385,8 @@ Partial Friend Class FrmFish
             Try
                 For i = 1 To flen
                     Dr = dt.NewRow 'new DataRow
-                    Filter_Renamed(Flag, i)
-                    ' Records passing Filter_Renamed are marked with their index and " **". The
+                    filter_line(Flag, i)
+                    ' Records passing filter_line are marked with their index and " **". The
                     ' others get a blank cell.
                     If Flag = False Then
                         Dr("No(Incl)") = ""

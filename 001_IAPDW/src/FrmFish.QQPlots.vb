@@ -288,7 +288,7 @@ End Sub
 		' that pass the filter count, and fewer than two such rows leave the spread undefined.
 		For i = 1 To FLEN
 			If line_mad(i) > 0 Then
-				Call Filter_Renamed(Flag, i)
+				Call filter_line(Flag, i)
 				If Flag = True Then
 					n = n + 1
 					delta = line_mad(i) - mean

@@ -183,7 +183,7 @@ Partial Friend Class FrmFish
 			rot_inc = (MeanInc + 90) * IAPDW1.PIE
 			rot_dec = (360 - MeanDec) * IAPDW1.PIE
 			For flen2 = 1 To IAPDW1.flen
-				Call IAPDW1.Filter_Renamed(fish_line_on, flen2)
+				Call IAPDW1.filter_line(fish_line_on, flen2)
 				If fish_line_on Then
 					pt_inc = (IAPDW1.fINC(flen2) + 90) * IAPDW1.PIE
 					pt_dec = (360 - IAPDW1.fDEC(flen2)) * IAPDW1.PIE
@@ -229,7 +229,7 @@ Partial Friend Class FrmFish
 		Else
 			If IAPDW1.alfa_show = 2 Then
 				For flen2 = 1 To IAPDW1.flen
-					Call IAPDW1.Filter_Renamed(fish_line_on, flen2)
+					Call IAPDW1.filter_line(fish_line_on, flen2)
 					If fish_line_on Then
 						pdec = IAPDW1.fDEC(flen2) - 90
 						If pdec < 0 Then pdec = pdec + 360
@@ -292,7 +292,7 @@ Partial Friend Class FrmFish
 			
 			For flen2 = 1 To IAPDW1.flen
 				
-				Call IAPDW1.Filter_Renamed(fish_line_on, flen2)
+				Call IAPDW1.filter_line(fish_line_on, flen2)
 				
 				If fish_line_on Then
 					pdec = IAPDW1.fDEC(flen2) - 90

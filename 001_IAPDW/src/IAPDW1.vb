@@ -392,7 +392,7 @@ Module IAPDW1
 		Call open_defaults()
 	End Sub
 
-	Public Sub Filter_Renamed(ByRef ok As Object, ByRef w99 As Object)
+	Public Sub filter_line(ByRef ok As Object, ByRef w99 As Object)
 		Dim test As Object
 
 
@@ -431,7 +431,7 @@ Module IAPDW1
 
 	End Sub
 	''' <summary>
-	''' flen is ByRef. On return it holds the number of directions that passed Filter_Renamed, not
+	''' flen is ByRef. On return it holds the number of directions that passed filter_line, not
 	''' the count passed in.
 	''' </summary>
 	Public Sub fisher(ByRef flen As Object, ByRef mdec As Object, ByRef minc As Object, ByRef alfa As Object, ByRef kappa As Object, ByRef r As Object, ByRef pal As Object, ByRef temp As Object)
@@ -452,7 +452,7 @@ Module IAPDW1
 
 		temp = 0 'CLOSE LOOP (TEMP IS THE NUMBER OF UNIT VEKTORES)
 		For i = 1 To flen
-			Filter_Renamed(ok, i)
+			filter_line(ok, i)
 			If ok = True Then
 				dec = fDEC(i) * PIE
 				inc = fINC(i) * PIE

@@ -186,7 +186,7 @@ Partial Module Module1
         End If
         If alfa_show = 2 Then
             For i = 1 To flen
-                Filter_Renamed(fin, i)
+                filter_line(fin, i)
                 If fin = True Then
                     decl = fDEC(i) - 90
                     If decl < 0 Then decl = decl + 360

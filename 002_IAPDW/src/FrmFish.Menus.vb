@@ -124,7 +124,7 @@ Partial Friend Class FrmFish
 			k = Val(line_comm(m))
 			' Only rows with a positive Comment value that also pass the filter are counted.
 			If k > 0 Then
-				Filter_Renamed(selected, m)
+				filter_line(selected, m)
 				If selected = True Then
 					' 12.56636 is 4π. With n = 0.5 the value is alfa * 8π / k, e.g. alfa 5, k 100
 					' gives 1.26.
@@ -175,7 +175,7 @@ Partial Friend Class FrmFish
 			FileOpen(1, filename_iap, OpenMode.Output)
 			
 			For j = 1 To flen
-				Filter_Renamed(a2, j)
+				filter_line(a2, j)
 				If a2 = True Then
 					' One field per line, same order as mnuOpen_Click reads, so the saved file can
 					' be reopened. Only rows passing the filter are written.
@@ -223,7 +223,7 @@ Partial Friend Class FrmFish
 		For m = 1 To flen
 			' Same running mean and deviation as mnuQ_Click, taken directly on the Comment value.
 			If Val(line_comm(m)) > 0 Then
-				Filter_Renamed(eventsuscpt, m)
+				filter_line(eventsuscpt, m)
 				If eventsuscpt = True Then
 					inc = inc + 1
 					delta = Val(line_comm(m)) - mean
@@ -422,7 +422,7 @@ Partial Friend Class FrmFish
 				Try
 					For i = 1 To flen
 						g = t.NewRow
-						Filter_Renamed(selle, i)
+						filter_line(selle, i)
 						If selle = False Then
 							g.Item("No(Incl)") = ""
 						Else

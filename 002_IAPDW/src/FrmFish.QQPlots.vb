@@ -215,7 +215,7 @@ Partial Friend Class FrmFish
         For x As Short = 1 To flen
             If line_mad(x) > 0 Then
                 Dim newval As Object = x
-                Call Filter_Renamed(filt, newval)
+                Call filter_line(filt, newval)
                 ' x is written back from the filter, so the filter can move the loop position.
                 x = newval
                 If filt = True Then

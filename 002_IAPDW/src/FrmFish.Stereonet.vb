@@ -189,7 +189,7 @@ Partial Friend Class FrmFish
             DECMEAN = (360 - MeanDec) * PIE
 
             For i = 1 To flen
-                Filter_Renamed(Filterit, i)
+                filter_line(Filterit, i)
                 If (Filterit = True) Then
                     FISHK = (fINC(i) + 90) * PIE
                     PHI = (360 - fDEC(i)) * PIE
@@ -242,7 +242,7 @@ Partial Friend Class FrmFish
         If alfa_show = 2 Then
             For i = 1 To flen
 
-                Filter_Renamed(Filterit, i)
+                filter_line(Filterit, i)
                 If Filterit = True Then
 
                     PHI1 = fDEC(i) - 90
@@ -310,7 +310,7 @@ Partial Friend Class FrmFish
 
         'Plot the points
         For i = 1 To flen
-            Filter_Renamed(Filterit, i)
+            filter_line(Filterit, i)
             If (Filterit = True) Then
                 PHI1 = fDEC(i) - 90
                 If PHI1 < 0 Then PHI1 = PHI1 + 360

@@ -399,7 +399,7 @@ Module IAPDW1
     ''' Sets ok to False when saved line w99 fails any filter that is set. An empty filter places no
     ''' limit.
     ''' </summary>
-    Sub Filter_Renamed(ByRef ok As Object, ByRef w99 As Object)
+    Sub filter_line(ByRef ok As Object, ByRef w99 As Object)
         Dim test As Object
         ok = True
         If Trim(compfilter) <> "" Then
@@ -454,9 +454,9 @@ Module IAPDW1
         temp = 0
         Dim a As Object
         For a = 1 To tlen
-            ' Filter_Renamed sets its first argument to True or False. Stored in the Short n, True
+            ' filter_line sets its first argument to True or False. Stored in the Short n, True
             ' becomes -1, so only samples that pass every filter set are summed.
-            Filter_Renamed(n, a)
+            filter_line(n, a)
             If n = -1 Then ' Apply Filters
                 decRad = fDEC(a) * PIE
                 incRad = fINC(a) * PIE

@@ -160,7 +160,7 @@ Partial Module Module1
 				'Bi  " fINC" filtered data
 				'ellipses of FINC and FDEC
 				For filt = 1 To flen
-					Filter_Renamed(mark, filt)
+					filter_line(mark, filt)
 					If mark = True Then
 						
 						Dec_d = fDEC(filt) - 90
