@@ -16,11 +16,11 @@
 	
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents mnuOpen As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents mnudunnn As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
 	Public WithEvents mnuOrient As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents ddddddddd As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
 	Public WithEvents mnUauto As System.Windows.Forms.ToolStripMenuItem
-	Public WithEvents tyyyyt As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
 	Public WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
@@ -49,11 +49,11 @@
 		Me.MainMenu1 = New System.Windows.Forms.MenuStrip
 		Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem
 		Me.mnuOpen = New System.Windows.Forms.ToolStripMenuItem
-		Me.mnudunnn = New System.Windows.Forms.ToolStripSeparator
+		Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
 		Me.mnuOrient = New System.Windows.Forms.ToolStripMenuItem
-		Me.ddddddddd = New System.Windows.Forms.ToolStripSeparator
+		Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
 		Me.mnUauto = New System.Windows.Forms.ToolStripMenuItem
-		Me.tyyyyt = New System.Windows.Forms.ToolStripSeparator
+		Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator
 		Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem
 		Me.Command1 = New System.Windows.Forms.Button
 		Me.List4 = New System.Windows.Forms.ListBox
@@ -107,25 +107,25 @@
 		Me.mnuOpen.Checked = False
 		Me.mnuOpen.Enabled = True
 		Me.mnuOpen.Visible = True
-		Me.mnudunnn.Enabled = True
-		Me.mnudunnn.Visible = True
-		Me.mnudunnn.Name = "mnudunnn"
+		Me.ToolStripSeparator1.Enabled = True
+		Me.ToolStripSeparator1.Visible = True
+		Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
 		Me.mnuOrient.Name = "mnuOrient"
 		Me.mnuOrient.Text = "Open Michigan Orientation File"
 		Me.mnuOrient.Checked = False
 		Me.mnuOrient.Enabled = True
 		Me.mnuOrient.Visible = True
-		Me.ddddddddd.Enabled = True
-		Me.ddddddddd.Visible = True
-		Me.ddddddddd.Name = "ddddddddd"
+		Me.ToolStripSeparator2.Enabled = True
+		Me.ToolStripSeparator2.Visible = True
+		Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
 		Me.mnUauto.Name = "mnUauto"
 		Me.mnUauto.Text = "Autoconvert all data to IAPD format"
 		Me.mnUauto.Checked = False
 		Me.mnUauto.Enabled = True
 		Me.mnUauto.Visible = True
-		Me.tyyyyt.Enabled = True
-		Me.tyyyyt.Visible = True
-		Me.tyyyyt.Name = "tyyyyt"
+		Me.ToolStripSeparator3.Enabled = True
+		Me.ToolStripSeparator3.Visible = True
+		Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
 		Me.mnuExit.Name = "mnuExit"
 		Me.mnuExit.Text = "Exit"
 		Me.mnuExit.Checked = False
@@ -406,7 +406,7 @@
 		Me.Controls.Add(Label2)
 		Me.Controls.Add(Label1)
 		Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem(){Me.mnuFile})
-		Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem(){Me.mnuOpen, Me.mnudunnn, Me.mnuOrient, Me.ddddddddd, Me.mnUauto, Me.tyyyyt, Me.mnuExit})
+		Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem(){Me.mnuOpen, Me.ToolStripSeparator1, Me.mnuOrient, Me.ToolStripSeparator2, Me.mnUauto, Me.ToolStripSeparator3, Me.mnuExit})
 		Me.Controls.Add(MainMenu1)
 		Me.MainMenu1.ResumeLayout(False)
 		Me.ResumeLayout(False)
