@@ -24,7 +24,7 @@ Module IAPDW1
     Public PIE As Single
     Public NUMBER As Integer
     Public datlen As Integer
-    Public nf As String ' holds the title of the opened file
+    Public nf As String ' holds the name of the opened file
     Public deg As Object
 
     Public tcancel As Short ' Control Variable
@@ -126,12 +126,12 @@ Module IAPDW1
     Public ColSelected As Integer
 
     Public dec_col As Object ' declination collumn
-    Public data_lines As Object ' number of lines before the data lines aare encountered
+    Public data_lines As Object ' number of values in each data step
     Public header_lines As Object ' number of lines prior to the data liness
     Public felt_col As Object ' field from data file
     Public inc_col As Object ' inclination column
-    Public coreinc_col As Object ' inclination column
-    Public coredec_col As Object ' inclination column
+    Public coreinc_col As Object ' core inclination column
+    Public coredec_col As Object ' core declination column
     Public alfa_col As Object ' error in ASD_2G computed summspheor file
     Public int_col As Object ' intensity of magnetization
     Public bottom_lines As Object ' number of lines after the data lines
@@ -216,9 +216,9 @@ Module IAPDW1
     Public zz(1000) As Object
     Public i(1000) As Object
     Public d(1000) As Object
-    Public X5(250) As Single ' array of lengths
-    Public Y5(250) As Single ' array of lengths
-    Public Z5(250) As Single ' array of lengths
+    Public X5(250) As Single ' x components of the step vectors
+    Public Y5(250) As Single ' y components of the step vectors
+    Public Z5(250) As Single ' z components of the step vectors
     Public XTT(250) As Object
     Public yTT(250) As Object
     Public ZtT(250) As Object
