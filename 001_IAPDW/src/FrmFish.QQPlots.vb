@@ -15,7 +15,7 @@ Partial Friend Class FrmFish
 	''' </summary>
 	Sub Fisher_QQ_Plots(ByVal DECM As Double, ByVal INCM As Double)
 Dim DUMMY_PI As Double = 57.295780490442965
-Dim INTER_1 As Integer
+Dim NSAMPS As Integer
 Dim i As Integer
 Dim ARRAY_Renamed(,) As Double
 Dim ARRAY2(50, 15) As Double
@@ -58,8 +58,8 @@ Dim mu_line As String
 Dim CORREL(3) As Double
 Dim MU(370) As Double
 ReDim ARRAY_Renamed(50, 15)
-INTER_1 = FLEN
-For i = 1 To INTER_1
+NSAMPS = FLEN
+For i = 1 To NSAMPS
 INCR(i) = (fINC(i) + 90) * PIE
 DECR(i) = (360 - fDEC(i)) * PIE
 Next i
@@ -67,7 +67,7 @@ Next i
 INC_QQ = (INCM + 90) * PIE
 DEC_QQ = (360 - DECM) * PIE
 
-For i = 1 To INTER_1
+For i = 1 To NSAMPS
 ' ALPHA, BETA and JV are each direction's components in a frame whose pole is the mean direction,
 ' so JV is the cosine of the angle to the mean.
 ALPHA(i) = System.Math.Sin((INCR(i))) * System.Math.Cos(INC_QQ) * System.Math.Cos((DECR(i) - DEC_QQ)) - System.Math.Cos((INCR(i))) * System.Math.Sin(INC_QQ)
@@ -88,20 +88,20 @@ iline433:
 If THETA(i) > 360 Then THETA(i) = THETA(i) - 360
 Next i
 
-For i = 1 To INTER_1
+For i = 1 To NSAMPS
 ' Under a Fisher model, 1 - cos of that angle should be exponential and THETA uniform; Chart2 and
 ' Chart1 plot these.
 QD(i) = (1 - System.Math.Cos(PHI(i)))
 Next i
 
-For III1 = 1 To INTER_1
+For III1 = 1 To NSAMPS
 QD_ORDER(III1) = III1
 Next III1
 
 ' Only the indices are sorted. QD keeps its order, and QD_ORDER(k) is the row with the k-th smallest
 ' value.
-For III = 1 To INTER_1
-For III2 = 1 To INTER_1 - 1
+For III = 1 To NSAMPS
+For III2 = 1 To NSAMPS - 1
 IA = QD_ORDER(III2 + 1)
 IB = QD_ORDER(III2)
 If (QD(IB) < QD(IA)) Then GoTo line6
@@ -111,18 +111,18 @@ line6:
 Next III2
 Next III
 
-For i = 1 To INTER_1
+For i = 1 To NSAMPS
 ' Exponential quantile -ln(1 - (i - 0.5)/n). For n = 10, i = 1 gives ln(10/9.5) = 0.051 and i = 10
 ' gives ln(20) = 3.0.
-R_Renamed(i) = System.Math.Log(INTER_1 / (INTER_1 - i + 0.5))
+R_Renamed(i) = System.Math.Log(NSAMPS / (NSAMPS - i + 0.5))
 Next i
 
-For III1 = 1 To INTER_1
+For III1 = 1 To NSAMPS
 THETA_ORDER(III1) = III1
 Next III1
 
-For III = 1 To INTER_1
-For III2 = 1 To INTER_1 - 1
+For III = 1 To NSAMPS
+For III2 = 1 To NSAMPS - 1
 IA = THETA_ORDER(III2 + 1)
 IB = THETA_ORDER(III2)
 If (THETA(IB) < THETA(IA)) Then GoTo line11
@@ -134,13 +134,13 @@ line11:
 Next III2
 Next III
 
-For i = 1 To INTER_1
+For i = 1 To NSAMPS
 ' Plotting positions (i - 0.5)/n; for n = 4 they are 0.125, 0.375, 0.625 and 0.875. They stay
 ' inside (0, 1), so SNormInv does not throw here.
-BETAEX(i) = (i - 0.5) / INTER_1
+BETAEX(i) = (i - 0.5) / NSAMPS
 Next i
 
-For i = 1 To INTER_1
+For i = 1 To NSAMPS
 BETA(i) = -BETA(i)
 ALPHA(i) = System.Math.Sin((INCR(i))) * System.Math.Sin(INC_QQ) * System.Math.Cos((DECR(i) - DEC_QQ)) + System.Math.Cos((INCR(i))) * System.Math.Cos(INC_QQ)
 JV(i) = System.Math.Sin((INCR(i))) * System.Math.Cos(INC_QQ) * System.Math.Cos((DECR(i) - DEC_QQ)) - System.Math.Cos((INCR(i))) * System.Math.Sin(INC_QQ)
@@ -148,17 +148,17 @@ inc_Renamed(i) = System.Math.Atan(BETA(i) / ALPHA(i)) / PIE
 inct(i) = -System.Math.Atan(JV(i) / System.Math.Sqrt(-JV(i) * JV(i) + 1)) + 1.570795
 Next i
 
-For i = 1 To INTER_1
+For i = 1 To NSAMPS
 If inc_Renamed(i) > 180 Then ALPHA(i) = inc_Renamed(i) - 360 Else ALPHA(i) = inc_Renamed(i)
    ALPHA(i) = ALPHA(i) * PIE * (System.Math.Sqrt(System.Math.Sin(inct(i))))
 Next i
 
-For III1 = 1 To INTER_1
+For III1 = 1 To NSAMPS
 ALPHA_ORDER(III1) = III1
 Next III1
 
-For III = 1 To INTER_1
-For III2 = 1 To INTER_1 - 1
+For III = 1 To NSAMPS
+For III2 = 1 To NSAMPS - 1
 IA = ALPHA_ORDER(III2 + 1)
 IB = ALPHA_ORDER(III2)
 If (ALPHA(IB) < ALPHA(IA)) Then GoTo line1
@@ -168,12 +168,12 @@ line1:
 Next III2
 Next III
 
-For III = 1 To INTER_1
+For III = 1 To NSAMPS
 AA(III) = SNormInv(BETAEX(III))
 Next III
 
 Dim theta_iq As Double
-For III = 1 To INTER_1
+For III = 1 To NSAMPS
 theta_iq = THETA_ORDER(III)
 THETA_NP = THETA(CInt(theta_iq)) / 360
 X_PLOT(III) = BETAEX(III)
@@ -183,8 +183,8 @@ Next III
 
 ' The first line holds the count, then one declination-inclination pair follows per line.
 FileOpen(1, Iapd_Start_Path & "\fdata.dat", OpenMode.Output)
-PrintLine(1, INTER_1)
-For i = 1 To INTER_1
+PrintLine(1, NSAMPS)
+For i = 1 To NSAMPS
 PrintLine(1, fDEC(i), fINC(i))
 Next i
 FileClose(1)
@@ -200,9 +200,9 @@ mu_line = LineInput(1)
 FileClose(1)
 
              BUFFER = mu_line
-    linear_Regression(INTER_1, X_PLOT, Y_PLOT, CORREL(1), SLOPE(1), INTERCEPT(1))
-    Call FisherQQPlots(Chart1, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Uniform quantile", "Data quantile")
-For i = 1 To INTER_1
+    linear_Regression(NSAMPS, X_PLOT, Y_PLOT, CORREL(1), SLOPE(1), INTERCEPT(1))
+    Call FisherQQPlots(Chart1, NSAMPS, X_PLOT, Y_PLOT, BUFFER, "Uniform quantile", "Data quantile")
+For i = 1 To NSAMPS
 IA = QD_ORDER(i)
 X_PLOT(i) = R_Renamed(i)
 Y_PLOT(i) = QD(IA)
@@ -213,7 +213,7 @@ Next i
 
 pline = me_line
 
-    Call FisherQQPlots(Chart2, INTER_1, X_PLOT, Y_PLOT, pline, "Exponential quantile", "Data quantile")
+    Call FisherQQPlots(Chart2, NSAMPS, X_PLOT, Y_PLOT, pline, "Exponential quantile", "Data quantile")
 Dim mu_stat As Double, me_stat As Double
 ' The statistic is read from characters 5 to 14 of each QQ.dat line. Both must be below their
 ' limits for the set to count as Fisherian.
@@ -224,7 +224,7 @@ FisherResult.Text = BUFFER & "  " & pline & "   *FISHERIAN*"
 Else
 FisherResult.Text = BUFFER & "  " & pline & "   *NOT Fisherian*"
 End If
-For i = 1 To INTER_1
+For i = 1 To NSAMPS
 III = ALPHA_ORDER(i)
 THETA_NP = ALPHA(III)
 X_PLOT(i) = AA(i)
@@ -232,12 +232,12 @@ Y_PLOT(i) = THETA_NP
 line_to(III) = i
 Next i
 
-linear_Regression(INTER_1, X_PLOT, Y_PLOT, CORREL(3), SLOPE(3), INTERCEPT(3))
+linear_Regression(NSAMPS, X_PLOT, Y_PLOT, CORREL(3), SLOPE(3), INTERCEPT(3))
  ' k is the squared reciprocal of the fitted slope, truncated; a slope of 0.2 gives k = 25.
  k_kqq = Int(((1 / SLOPE(3)) ^ 2))
 BUFFER = "Two-variable plot (k=" + k_kqq.ToString() + ")"
 
-Call FisherQQPlots(Chart3, INTER_1, X_PLOT, Y_PLOT, BUFFER, "Theoretical ND quantile (Q(i))", "Sample quantile (t(i))")
+Call FisherQQPlots(Chart3, NSAMPS, X_PLOT, Y_PLOT, BUFFER, "Theoretical ND quantile (Q(i))", "Sample quantile (t(i))")
 
 Call reload_grid()
 
