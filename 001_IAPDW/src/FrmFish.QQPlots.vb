@@ -14,16 +14,11 @@ Partial Friend Class FrmFish
 	''' working arrays stop at index 500.
 	''' </summary>
 	Sub Fisher_QQ_Plots(ByVal DECM As Double, ByVal INCM As Double)
-Dim DUMMY_PI As Double = 57.295780490442965
 Dim NSAMPS As Integer
 Dim i As Integer
-Dim ARRAY_Renamed(,) As Double
-Dim ARRAY2(50, 15) As Double
 Dim INCR(500) As Double
 Dim INC_QQ As Double
 Dim DEC_QQ As Double
-Dim DEC_QQO(500) As Double
-Dim INC_QQO(500) As Double
 Dim ALPHA(500) As Double
 Dim BETA(500) As Double
 Dim JV(500) As Double
@@ -46,7 +41,6 @@ Dim inct(500) As Double
 Dim AA(500) As Double
 Dim X_PLOT(500) As Double
 Dim Y_PLOT(500) As Double
-Dim EDDR(500) As Double
 Dim SLOPE(3) As Double
 Dim INTERCEPT(3) As Double
 Dim k_kqq As Integer
@@ -56,8 +50,6 @@ Dim THETA_NP As Double
 Dim me_line As String
 Dim mu_line As String
 Dim CORREL(3) As Double
-Dim MU(370) As Double
-ReDim ARRAY_Renamed(50, 15)
 NSAMPS = FLEN
 For i = 1 To NSAMPS
 INCR(i) = (fINC(i) + 90) * PIE
