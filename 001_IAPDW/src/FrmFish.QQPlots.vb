@@ -25,9 +25,9 @@ Dim JV(500) As Double
 Dim QD(500) As Double
 Dim THETA(500) As Double
 Dim PHI(500) As Double
-Dim R_Renamed(500) As Double
+Dim EXP_QUANTILE(500) As Double
 Dim DECR(500) As Double
-Dim BETAEX(500) As Double
+Dim UNIF_QUANTILE(500) As Double
 Dim III As Integer
 Dim III1 As Integer
 Dim III2 As Integer
@@ -38,12 +38,12 @@ Dim THETA_ORDER(500) As Double
 Dim ALPHA_ORDER(500) As Double
 Dim inc_Renamed(500) As Double
 Dim inct(500) As Double
-Dim AA(500) As Double
+Dim NORM_QUANTILE(500) As Double
 Dim X_PLOT(500) As Double
 Dim Y_PLOT(500) As Double
 Dim SLOPE(3) As Double
 Dim INTERCEPT(3) As Double
-Dim k_kqq As Integer
+Dim KPAR As Integer
 Dim pline As String
 Dim BUFFER As String
 Dim THETA_NP As Double
@@ -106,7 +106,7 @@ Next III
 For i = 1 To NSAMPS
 ' Exponential quantile -ln(1 - (i - 0.5)/n). For n = 10, i = 1 gives ln(10/9.5) = 0.051 and i = 10
 ' gives ln(20) = 3.0.
-R_Renamed(i) = System.Math.Log(NSAMPS / (NSAMPS - i + 0.5))
+EXP_QUANTILE(i) = System.Math.Log(NSAMPS / (NSAMPS - i + 0.5))
 Next i
 
 For III1 = 1 To NSAMPS
@@ -129,7 +129,7 @@ Next III
 For i = 1 To NSAMPS
 ' Plotting positions (i - 0.5)/n; for n = 4 they are 0.125, 0.375, 0.625 and 0.875. They stay
 ' inside (0, 1), so SNormInv does not throw here.
-BETAEX(i) = (i - 0.5) / NSAMPS
+UNIF_QUANTILE(i) = (i - 0.5) / NSAMPS
 Next i
 
 For i = 1 To NSAMPS
@@ -161,14 +161,14 @@ Next III2
 Next III
 
 For III = 1 To NSAMPS
-AA(III) = SNormInv(BETAEX(III))
+NORM_QUANTILE(III) = SNormInv(UNIF_QUANTILE(III))
 Next III
 
 Dim theta_iq As Double
 For III = 1 To NSAMPS
 theta_iq = THETA_ORDER(III)
 THETA_NP = THETA(CInt(theta_iq)) / 360
-X_PLOT(III) = BETAEX(III)
+X_PLOT(III) = UNIF_QUANTILE(III)
 Y_PLOT(III) = THETA_NP
 
 Next III
@@ -196,7 +196,7 @@ FileClose(1)
     Call FisherQQPlots(Chart1, NSAMPS, X_PLOT, Y_PLOT, BUFFER, "Uniform quantile", "Data quantile")
 For i = 1 To NSAMPS
 IA = QD_ORDER(i)
-X_PLOT(i) = R_Renamed(i)
+X_PLOT(i) = EXP_QUANTILE(i)
 Y_PLOT(i) = QD(IA)
 ' This overwrites the grid's line_from with each row's rank on the exponential plot; line_to below
 ' gets the rank on Chart3.
@@ -219,15 +219,15 @@ End If
 For i = 1 To NSAMPS
 III = ALPHA_ORDER(i)
 THETA_NP = ALPHA(III)
-X_PLOT(i) = AA(i)
+X_PLOT(i) = NORM_QUANTILE(i)
 Y_PLOT(i) = THETA_NP
 line_to(III) = i
 Next i
 
 linear_Regression(NSAMPS, X_PLOT, Y_PLOT, CORREL(3), SLOPE(3), INTERCEPT(3))
  ' k is the squared reciprocal of the fitted slope, truncated; a slope of 0.2 gives k = 25.
- k_kqq = Int(((1 / SLOPE(3)) ^ 2))
-BUFFER = "Two-variable plot (k=" + k_kqq.ToString() + ")"
+ KPAR = Int(((1 / SLOPE(3)) ^ 2))
+BUFFER = "Two-variable plot (k=" + KPAR.ToString() + ")"
 
 Call FisherQQPlots(Chart3, NSAMPS, X_PLOT, Y_PLOT, BUFFER, "Theoretical ND quantile (Q(i))", "Sample quantile (t(i))")
 
