@@ -9,7 +9,7 @@ Partial Friend Class FrmFish
 	
 	
 	Private Sub Stereo_Fisher_MD3(ByRef MeanDec As Object, ByRef MeanInc As Object, ByRef MeanAlfa As Object, ByRef MaxPlotAlfa As Object)
-		Dim jj, iii, flen2 As Integer
+		Dim jj, iii, i As Integer
 		Dim alfa As Double
 		Dim s_size As Double
 		Dim fish_line_on As Boolean
@@ -182,11 +182,11 @@ Partial Friend Class FrmFish
 			' the mean to inclination 90, at the plot centre.
 			rot_inc = (MeanInc + 90) * IAPDW1.PIE
 			rot_dec = (360 - MeanDec) * IAPDW1.PIE
-			For flen2 = 1 To IAPDW1.flen
-				Call IAPDW1.filter_line(fish_line_on, flen2)
+			For i = 1 To IAPDW1.flen
+				Call IAPDW1.filter_line(fish_line_on, i)
 				If fish_line_on Then
-					pt_inc = (IAPDW1.fINC(flen2) + 90) * IAPDW1.PIE
-					pt_dec = (360 - IAPDW1.fDEC(flen2)) * IAPDW1.PIE
+					pt_inc = (IAPDW1.fINC(i) + 90) * IAPDW1.PIE
+					pt_dec = (360 - IAPDW1.fDEC(i)) * IAPDW1.PIE
 					cx = Math.Sin(pt_inc) * Math.Cos(rot_inc) * Math.Cos(pt_dec - rot_dec) - Math.Cos(pt_inc) * Math.Sin(rot_inc)
 					cy = Math.Sin(pt_inc) * Math.Sin(pt_dec - rot_dec)
 					cz = Math.Sin(pt_inc) * Math.Sin(rot_inc) * Math.Cos(pt_dec - rot_dec) + Math.Cos(pt_inc) * Math.Cos(rot_inc)
@@ -225,26 +225,26 @@ Partial Friend Class FrmFish
 						Call Add_Object_Square(xo, yo, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White))
 					End If
 				End If
-			Next flen2
+			Next i
 		Else
 			If IAPDW1.alfa_show = 2 Then
-				For flen2 = 1 To IAPDW1.flen
-					Call IAPDW1.filter_line(fish_line_on, flen2)
+				For i = 1 To IAPDW1.flen
+					Call IAPDW1.filter_line(fish_line_on, i)
 					If fish_line_on Then
-						pdec = IAPDW1.fDEC(flen2) - 90
+						pdec = IAPDW1.fDEC(i) - 90
 						If pdec < 0 Then pdec = pdec + 360
-						R = 1 / (1 + Math.Abs(Math.Sin(IAPDW1.fINC(flen2) * IAPDW1.PIE))) * Math.Cos(IAPDW1.fINC(flen2) * IAPDW1.PIE)
+						R = 1 / (1 + Math.Abs(Math.Sin(IAPDW1.fINC(i) * IAPDW1.PIE))) * Math.Cos(IAPDW1.fINC(i) * IAPDW1.PIE)
 						xx = Int(R * IAPDW1.radius * Math.Cos(pdec * IAPDW1.PIE) + 0.5)
 						yy = Int(R * IAPDW1.radius * Math.Sin(pdec * IAPDW1.PIE) + 0.5)
 						xo = IAPDW1.xscenter + xx
 						yo = IAPDW1.yscenter + yy
-						phi1 = IAPDW1.fDEC(flen2) * IAPDW1.PIE
-						theta = IAPDW1.fINC(flen2) * IAPDW1.PIE
-						alfa = IAPDW1.line_mad(flen2) * IAPDW1.PIE
+						phi1 = IAPDW1.fDEC(i) * IAPDW1.PIE
+						theta = IAPDW1.fINC(i) * IAPDW1.PIE
+						alfa = IAPDW1.line_mad(i) * IAPDW1.PIE
 	                    If theta < 0 Then theta = 0 - theta
 						b1r = (IAPDW1.radius * Math.Sin(alfa)) / (Math.Sin(theta) + Math.Cos(alfa))
 						b2r = (IAPDW1.radius * Math.Sin(alfa)) / (Math.Sin(theta) + Math.Cos(alfa))
-						pdec = IAPDW1.fDEC(flen2) - 90
+						pdec = IAPDW1.fDEC(i) - 90
 						If pdec < 0 Then pdec = pdec + 360
 						Rm = 1 / (1 + Math.Abs(Math.Sin(theta))) * Math.Cos(theta)
 						xx = Int(Rm * IAPDW1.radius * Math.Cos(pdec * IAPDW1.PIE) + 0.5)
@@ -257,7 +257,7 @@ Partial Friend Class FrmFish
 						rradm = Math.Sqrt(xo1 * xo1 + yo1 * yo1)
 						' Circles are drawn only when line_mad is strictly between 1 and
 						' MaxPlotAlfa.
-						If IAPDW1.line_mad(flen2) > 1 And IAPDW1.line_mad(flen2) < MaxPlotAlfa Then
+						If IAPDW1.line_mad(i) > 1 And IAPDW1.line_mad(i) < MaxPlotAlfa Then
 							prev_state = -1
 							For angle = 0 To 360 Step 2
 								xx = xo + b1r * Math.Cos(angle * IAPDW1.PIE)
@@ -286,29 +286,29 @@ Partial Friend Class FrmFish
 							Next angle
 	                    End If
 					End If
-				Next flen2
+				Next i
 			End If
 			
 			
-			For flen2 = 1 To IAPDW1.flen
+			For i = 1 To IAPDW1.flen
 				
-				Call IAPDW1.filter_line(fish_line_on, flen2)
+				Call IAPDW1.filter_line(fish_line_on, i)
 				
 				If fish_line_on Then
-					pdec = IAPDW1.fDEC(flen2) - 90
+					pdec = IAPDW1.fDEC(i) - 90
 					If pdec < 0 Then pdec = pdec + 360
-					R = 1 / (1 + Math.Abs(Math.Sin(IAPDW1.fINC(flen2) * IAPDW1.PIE))) * Math.Cos(IAPDW1.fINC(flen2) * IAPDW1.PIE)
+					R = 1 / (1 + Math.Abs(Math.Sin(IAPDW1.fINC(i) * IAPDW1.PIE))) * Math.Cos(IAPDW1.fINC(i) * IAPDW1.PIE)
 					xx = Int(R * IAPDW1.radius * Math.Cos(pdec * IAPDW1.PIE) + 0.5)
 					yy = Int(R * IAPDW1.radius * Math.Sin(pdec * IAPDW1.PIE) + 0.5)
 					xo = IAPDW1.xscenter + xx
 					yo = IAPDW1.yscenter + yy
-					If IAPDW1.fINC(flen2) > 0 Then
+					If IAPDW1.fINC(i) > 0 Then
 						Call Add_Object_Square(xo, yo, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black))
 					Else
 						Call Add_Object_Square(xo, yo, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White))
 					End If
 				End If
-			Next flen2
+			Next i
 	        ' North sits just above the rim top at 500 and South just below its bottom at 8500.
 	        ' Labels are drawn only outside the F test.
 	        MDraw.AddObject(10, IAPDW1.xscenter - 250, 200, IAPDW1.xscenter, 450)
