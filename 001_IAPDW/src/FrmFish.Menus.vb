@@ -64,8 +64,8 @@ Partial Friend Class FrmFish
             End If
 
             Me.Text = "Fisher file: " & filename_iap
-            Dim lFlen = Len(Trim$(filename_iap))
-            For k = lFlen To 1 Step -1
+            Dim name_len = Len(Trim$(filename_iap))
+            For k = name_len To 1 Step -1
                 ' InStr searches from k onward, and k counts down from the end. So the first
                 ' non-zero hit comes when k equals the position of the last backslash or slash.
                 Dim p = InStr(k, Replace(filename_iap, "/", "\"), "\")
@@ -73,7 +73,7 @@ Partial Friend Class FrmFish
                     ' Mid starts after the last backslash and drops the last four characters,
                     ' which removes ".gsl". For example, "C:\d\ab.gsl" has length 11 and its last
                     ' backslash at 5, so Mid(s, 6, 2) gives "ab".
-                    Text16.Text = Trim$(Mid$(filename_iap, k + 1, (lFlen - k) - 4))
+                    Text16.Text = Trim$(Mid$(filename_iap, k + 1, (name_len - k) - 4))
                     Exit For
                 End If
             Next k
