@@ -199,29 +199,29 @@ Partial Module Module1
     End Sub
 
     Sub Add_Object_SquareZIJ(ByRef mdraw As Object, ByRef X As Object, ByRef Y As Object, ByRef FillColor As Object)
-        Dim X1 As Object
-        Dim Y1 As Object
+        Dim r As Object
+        Dim ht As Object
         Dim pt_arr(10) As Object
-        X1 = 50
-        Y1 = 10
+        r = 50
+        ht = 10
 
-        pt_arr(0) = ((X) - (X1))
-        pt_arr(1) = ((Y) - (X1))
-        pt_arr(2) = ((X) + (X1))
-        pt_arr(3) = ((Y) - (X1))
-        pt_arr(4) = ((X) + (X1))
-        pt_arr(5) = ((Y) + (X1))
-        pt_arr(6) = ((X) - (X1))
-        pt_arr(7) = ((Y) + (X1))
-        pt_arr(8) = ((X) - (X1))
-        pt_arr(9) = ((Y) - (X1))
+        pt_arr(0) = ((X) - (r))
+        pt_arr(1) = ((Y) - (r))
+        pt_arr(2) = ((X) + (r))
+        pt_arr(3) = ((Y) - (r))
+        pt_arr(4) = ((X) + (r))
+        pt_arr(5) = ((Y) + (r))
+        pt_arr(6) = ((X) - (r))
+        pt_arr(7) = ((Y) + (r))
+        pt_arr(8) = ((X) - (r))
+        pt_arr(9) = ((Y) - (r))
 
         mdraw.AddObject( _
         MetaDrawLib.C_ObjectType.ot_SOLID, 0, 0, 0, 0)
-        ' The marker is a closed outline of five corners with half-side X1 (50), so it is 100
+        ' The marker is a closed outline of five corners with half-side r (50), so it is 100
         ' units wide. For X=200 and Y=300 it runs from (150,250) to (250,350) and returns to
         ' (150,250). Only indices 0 to 9 of pt_arr are filled.
-        mdraw.SetParams(0, (Y1 / 2), pt_arr, 0)
+        mdraw.SetParams(0, (ht / 2), pt_arr, 0)
         mdraw.FillColor = System.Drawing.ColorTranslator.FromOle(FillColor)
 
     End Sub
