@@ -37,8 +37,6 @@ Partial Module Module1
         Dim maxfelt As Integer
         Dim topY As Object
         Dim bottomY As Object
-        Dim AK6 As Object
-        Dim AL8 As Object
         Dim firstlen As Object
         Dim forBase As Object
         Dim PolToCarAF As Object
@@ -52,7 +50,6 @@ Partial Module Module1
         Dim anew As Object
         Dim ptX As Object
         Dim ptX2 As Object
-        Dim AK6data As Object
         Dim netx(100) As Double
         Dim ScaleZ As Object
         Dim ScaleX As Object
@@ -60,7 +57,6 @@ Partial Module Module1
         Dim AL6 As Object
         Dim ptY As Object
         Dim ptY2 As Object
-        Dim Ay As Object
         Dim nety(100) As Double
         Dim ScaleF1 As Object
         Dim ScaleF2 As Object
@@ -256,8 +252,6 @@ Partial Module Module1
         ScaleF2 = maxr * 5
         ScaleZ = 25000 - (maxr * 5)
         ScaleF1 = 10000
-        AK6data = IAPDW1.xcenter
-        Ay = IAPDW1.ycenter
 
         For k = 1 To IAPDW1.datlen
             ' Rotate declination by the projection azimuth and turn it through 180 degrees,
@@ -272,8 +266,6 @@ Partial Module Module1
 
         firstlen = forBase * IAPDW1.fac * 1.5
 
-        AK6 = IAPDW1.MX
-        AL8 = IAPDW1.my_Renamed
         bottomY = ScaleF2
         topY = ScaleF1
         ycen = IAPDW1.ycenter
