@@ -39,7 +39,7 @@ Partial Module Module1
         Dim bottomY As Object
         Dim firstlen As Object
         Dim forBase As Object
-        Dim PolToCarAF As Object
+        Dim steplen As Object
         Dim ScaleMX As Double
         Dim Lbl As String
         Dim inttick As Integer
@@ -276,10 +276,10 @@ Partial Module Module1
 
         For k = 1 To IAPDW1.datlen
             ' Step 1 is drawn with length firstlen; the other steps are scaled by itt(k)/itt(1).
-            PolToCarAF = firstlen / IAPDW1.itt(1) * IAPDW1.itt(k)
-            IAPDW1.Xx(k) = PolToCarAF * IAPDW1.XTT(k)
-            IAPDW1.Yy(k) = PolToCarAF * IAPDW1.yTT(k)
-            IAPDW1.zz(k) = PolToCarAF * IAPDW1.ZtT(k)
+            steplen = firstlen / IAPDW1.itt(1) * IAPDW1.itt(k)
+            IAPDW1.Xx(k) = steplen * IAPDW1.XTT(k)
+            IAPDW1.Yy(k) = steplen * IAPDW1.yTT(k)
+            IAPDW1.zz(k) = steplen * IAPDW1.ZtT(k)
         Next k
 
         For k = 1 To IAPDW1.datlen - 1
