@@ -46,7 +46,7 @@ Partial Module Module1
         Dim y1 As Double
         Dim y2 As Double
         Dim ittval As Object
-        Dim EqualradiusIP As Integer
+        Dim picwidth As Integer
         Dim anew As Object
         Dim ptX As Object
         Dim ptX2 As Object
@@ -68,11 +68,11 @@ Partial Module Module1
         frameY1 = 500
         frameX2 = 9000
         frameY2 = 8500
-        EqualradiusIP = 25000
+        picwidth = 25000
         ' Canvas size is set before any object is added, so all coordinates are relative to 25000
         ' units.
-        mdraw.PicWidth = EqualradiusIP ' First assign the relative canvas size
-        mdraw.PicHeight = EqualradiusIP
+        mdraw.PicWidth = picwidth ' First assign the relative canvas size
+        mdraw.PicHeight = picwidth
         mdraw.AddObject(4, frameX1, frameY1, frameX2, frameY2)
 
         mdraw.LineWidth = 0.25
@@ -239,14 +239,14 @@ Partial Module Module1
             IAPDW1.ZtT(m) = IAPDW1.Z5(m) / IAPDW1.itt(m)
         Next m
 
-        EqualradiusIP = 15000
+        picwidth = 15000
 
         IAPDW1.xcenter = 17500
         IAPDW1.ycenter = 5000
 
         ' Tick half-length base, now 150 units. This gives ScaleX 10750, ScaleZ 24250, ScaleF2 750
         ' and ScaleF1 10000.
-        maxr = EqualradiusIP / 100
+        maxr = picwidth / 100
         forBase = 100
         ScaleX = 10000 + (maxr * 5)
         ScaleF2 = maxr * 5
