@@ -26,7 +26,6 @@ Partial Module Module1
         Dim frameX2 As Object
         Dim frameY2 As Object
         Dim minor As Object
-        Dim FV4 As Object
         Dim x1 As Double
         Dim x2 As Double
         Dim feltstep As Integer
@@ -86,11 +85,9 @@ Partial Module Module1
         ' Dot radius is 1% of the net radius, 40 units.
         dotr = IAPDW1.radius / 100
         For b = 30 To 150 Step 30 'minor circles NS and EW
-            FV4 = b * IAPDW1.PIE
             ' Distance of the minor-circle crossing from the rim: radius*(1 - cos b/(1+sin b)).
             ' Example: b = 30 gives 0.423*4000 = 1691; b = 90 gives the centre.
-            FV4 = Int(IAPDW1.radius * (1 - (1 / (1 + System.Math.Sin(FV4))) * System.Math.Cos(FV4)) + 0.5)
-            minor = FV4
+            minor = Int(IAPDW1.radius * (1 - (1 / (1 + System.Math.Sin(b * IAPDW1.PIE))) * System.Math.Cos(b * IAPDW1.PIE)) + 0.5)
 
             anew = IAPDW1.xscenter + IAPDW1.radius - minor
             AL6 = IAPDW1.yscenter
@@ -100,7 +97,7 @@ Partial Module Module1
             mdraw.LineWidth = 0.25
 
             anew = IAPDW1.xscenter
-            AL6 = (IAPDW1.yscenter + IAPDW1.radius) - FV4
+            AL6 = (IAPDW1.yscenter + IAPDW1.radius) - minor
             mdraw.AddObject(MetaDrawLib.C_ObjectType.Ellipse, anew - dotr, AL6 - dotr, anew + dotr, AL6 + dotr)
             mdraw.FillColor = System.Drawing.Color.Black
             mdraw.LineColor = System.Drawing.Color.Black
