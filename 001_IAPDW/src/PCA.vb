@@ -50,7 +50,7 @@ Module PCA
         Dim i, k, jj, m As Object
         Dim h, dec1, sper1, sper2, ala As Object
         Dim xcom, ycom, zcom As Object
-        Dim lsum, s3, demag, n1, r, paa1, dbdl, cmaad, rad, tal As Object
+        Dim lsum, s3, n1, r, paa1, dbdl, cmaad, tal As Object
         Dim ma, mi, th1, th2, th3, absv, bb, tt3, l1, d1, rgc As Object
         Dim mean1, l2, mean2, l3, mean3 As Object
 
@@ -74,7 +74,6 @@ Module PCA
 
         ' deg and pi are module-level. CD_Compute reads pi, so it relies on pca having set it.
         deg = 180 / (System.Math.Atan(1) * 4)
-        rad = deg
         pi = System.Math.Atan(1) * 4
 
         mean1 = 0
@@ -301,8 +300,6 @@ Module PCA
         n = n1
         declination = e(1, 3)
         inclination = f(1, 3)
-        j = start
-        demag = stopp
     End Sub
 
     ' Find NRM Gaussisk Inclination
