@@ -49,7 +49,6 @@ Module PCA
         Dim j As Integer
         Dim i, k, jj, m As Object
         Dim h, dec1, sper1, sper2, ala As Object
-        Dim xcom, ycom, zcom As Object
         Dim lsum, s3, n1, r, paa1, dbdl, cmaad, tal As Object
         Dim ma, mi, th1, th2, th3, absv, bb, tt3, l1, d1, rgc As Object
         Dim mean1, l2, mean2, l3, mean3 As Object
@@ -99,13 +98,9 @@ Module PCA
             mean3 = mean3 + l3 / n1
         Next
 
-        xcom = X5(start) - X5(stopp)
-        ycom = Y5(start) - Y5(stopp)
-        zcom = Z5(start) - Z5(stopp)
-
-        xx = CDbl(xcom)
-        yy = CDbl(ycom)
-        zz = CDbl(zcom)
+        xx = X5(start) - X5(stopp)
+        yy = Y5(start) - Y5(stopp)
+        zz = Z5(start) - Z5(stopp)
         Call CD_Compute(xx, yy, zz, ci, cd)
         sper1 = cd
         sper2 = ci
