@@ -48,7 +48,7 @@ Module PCA
         Dim xx, yy, zz As Double
         Dim j As Integer
         Dim i, k, jj, m As Object
-        Dim h, dec1, sper1, sper2, ala As Object
+        Dim h, dec1, chorddec, chordinc, ala As Object
         Dim lsum, s3, n1, r, paa1, dbdl, cmaad, tal As Object
         Dim ma, mi, th1, th2, th3, absv, bb, tt3, l1, d1, rgc As Object
         Dim mean1, l2, mean2, l3, mean3 As Object
@@ -102,8 +102,8 @@ Module PCA
         yy = Y5(start) - Y5(stopp)
         zz = Z5(start) - Z5(stopp)
         Call CD_Compute(xx, yy, zz, ci, cd)
-        sper1 = cd
-        sper2 = ci
+        chorddec = cd
+        chordinc = ci
 
 
         'BEREGNING AF EGENVØRDIER VHA. DEN KARAKTERISTISKE POLYNOMIUM
@@ -282,8 +282,8 @@ Module PCA
 20:
         'BEREGNING AF PALÆOBREDDEGRAD A95 VHA. MC FADDEN - LOWES METODE
         '--------------------------------------
-        ala = e(1, 3) / deg - sper1
-        bb = System.Math.Sin(f(1, 3) / deg) * System.Math.Sin(sper2) + System.Math.Cos(f(1, 3) / deg) * System.Math.Cos(sper2) * System.Math.Cos(ala)
+        ala = e(1, 3) / deg - chorddec
+        bb = System.Math.Sin(f(1, 3) / deg) * System.Math.Sin(chordinc) + System.Math.Cos(f(1, 3) / deg) * System.Math.Cos(chordinc) * System.Math.Cos(ala)
         ' Keeps the denominator of the Sqrt nonzero.
         If System.Math.Abs(bb) >= 1 Then bb = 0.9999 * System.Math.Sign(bb)
         paa1 = -System.Math.Atan(bb / System.Math.Sqrt(-bb * bb + 1)) * deg + 90
