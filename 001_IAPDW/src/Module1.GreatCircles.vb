@@ -12,10 +12,10 @@ Partial Module Module1
         Dim b As Integer
         Dim R As Single
         Dim Phi As Single
-        Dim utm0, utm1, t, ppt, timutm0, lat
-        Dim n, st, e, sx, y, yy, z, x, sz
+        Dim utm0, D, t, ppt, C, lat
+        Dim n, st, e, Xg, y, yy, Yg, x, Zg
         Dim pty(500), ptx(500)
-        Dim s, d, slon
+        Dim A1, B1, C1
 
         If mode = 1 Then
             n = dc - 90
@@ -33,16 +33,16 @@ Partial Module Module1
         End If
         utm0 = R + pi / 2
         ppt = 0
-        utm1 = R + pi
-        timutm0 = pi / 2 - Phi
+        D = R + pi
+        C = pi / 2 - Phi
 
-        sx = Cos(ppt) * Cos(utm0)
-        z = Cos(ppt) * Sin(utm0)
-        sz = Sin(ppt)
+        Xg = Cos(ppt) * Cos(utm0)
+        Yg = Cos(ppt) * Sin(utm0)
+        Zg = Sin(ppt)
 
-        s = Cos(timutm0) * Cos(utm1)
-        d = Cos(timutm0) * Sin(utm1)
-        slon = Sin(timutm0)
+        A1 = Cos(C) * Cos(D)
+        B1 = Cos(C) * Sin(D)
+        C1 = Sin(C)
 
         y = Cos(utm0) * radius
         x = Sin(utm0) * radius
@@ -53,9 +53,9 @@ Partial Module Module1
             t = (yy * pi) / 180
             ' Each point is cos(t) times one unit vector plus sin(t) times a second unit vector at
             ' right angles to it, so every point stays on the great circle.
-            st = sx * Cos(t) + s * Sin(t)
-            n = z * Cos(t) + d * Sin(t)
-            e = sz * Cos(t) + slon * Sin(t)
+            st = Xg * Cos(t) + A1 * Sin(t)
+            n = Yg * Cos(t) + B1 * Sin(t)
+            e = Zg * Cos(t) + C1 * Sin(t)
 
             ' Keeps Atan(n / st) from dividing by zero.
             If st = 0 Then
