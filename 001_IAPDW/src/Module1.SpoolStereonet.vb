@@ -34,8 +34,6 @@ Partial Module Module1
         Dim ts As Object
         Dim Increm As Object
         Dim maxfelt As Integer
-        Dim topY As Object
-        Dim bottomY As Object
         Dim firstlen As Object
         Dim forBase As Object
         Dim steplen As Object
@@ -263,12 +261,10 @@ Partial Module Module1
 
         firstlen = forBase * IAPDW1.fac * 1.5
 
-        bottomY = ScaleF2
-        topY = ScaleF1
         ycen = IAPDW1.ycenter
         mdraw.AddObject(1, Int(CDbl(ScaleX)), Int(CDbl(ycen)), Int(CDbl(ScaleZ)), Int(CDbl(ycen)))
         mdraw.LineWidth = 0.15
-        mdraw.AddObject(1, Int(CDbl(IAPDW1.xcenter)), Int(CDbl(bottomY)), Int(CDbl(IAPDW1.xcenter)), Int(CDbl(topY)))
+        mdraw.AddObject(1, Int(CDbl(IAPDW1.xcenter)), Int(CDbl(ScaleF2)), Int(CDbl(IAPDW1.xcenter)), Int(CDbl(ScaleF1)))
         mdraw.LineWidth = 0.15
 
         For k = 1 To IAPDW1.datlen
