@@ -26,7 +26,6 @@ Partial Module Module1
         Dim frameX2 As Object
         Dim frameY2 As Object
         Dim minor As Object
-        Dim FV4 As Object
         Dim x1 As Double
         Dim x2 As Double
         Dim feltstep As Integer
@@ -35,24 +34,19 @@ Partial Module Module1
         Dim ts As Object
         Dim Increm As Object
         Dim maxfelt As Integer
-        Dim topY As Object
-        Dim bottomY As Object
-        Dim AK6 As Object
-        Dim AL8 As Object
         Dim firstlen As Object
         Dim forBase As Object
-        Dim PolToCarAF As Object
+        Dim steplen As Object
         Dim ScaleMX As Double
         Dim Lbl As String
         Dim inttick As Integer
         Dim y1 As Double
         Dim y2 As Double
         Dim ittval As Object
-        Dim EqualradiusIP As Integer
+        Dim picwidth As Integer
         Dim anew As Object
         Dim ptX As Object
         Dim ptX2 As Object
-        Dim AK6data As Object
         Dim netx(100) As Double
         Dim ScaleZ As Object
         Dim ScaleX As Object
@@ -60,7 +54,6 @@ Partial Module Module1
         Dim AL6 As Object
         Dim ptY As Object
         Dim ptY2 As Object
-        Dim Ay As Object
         Dim nety(100) As Double
         Dim ScaleF1 As Object
         Dim ScaleF2 As Object
@@ -72,11 +65,11 @@ Partial Module Module1
         frameY1 = 500
         frameX2 = 9000
         frameY2 = 8500
-        EqualradiusIP = 25000
+        picwidth = 25000
         ' Canvas size is set before any object is added, so all coordinates are relative to 25000
         ' units.
-        mdraw.PicWidth = EqualradiusIP ' First assign the relative canvas size
-        mdraw.PicHeight = EqualradiusIP
+        mdraw.PicWidth = picwidth ' First assign the relative canvas size
+        mdraw.PicHeight = picwidth
         mdraw.AddObject(4, frameX1, frameY1, frameX2, frameY2)
 
         mdraw.LineWidth = 0.25
@@ -90,11 +83,9 @@ Partial Module Module1
         ' Dot radius is 1% of the net radius, 40 units.
         dotr = IAPDW1.radius / 100
         For b = 30 To 150 Step 30 'minor circles NS and EW
-            FV4 = b * IAPDW1.PIE
             ' Distance of the minor-circle crossing from the rim: radius*(1 - cos b/(1+sin b)).
             ' Example: b = 30 gives 0.423*4000 = 1691; b = 90 gives the centre.
-            FV4 = Int(IAPDW1.radius * (1 - (1 / (1 + System.Math.Sin(FV4))) * System.Math.Cos(FV4)) + 0.5)
-            minor = FV4
+            minor = Int(IAPDW1.radius * (1 - (1 / (1 + System.Math.Sin(b * IAPDW1.PIE))) * System.Math.Cos(b * IAPDW1.PIE)) + 0.5)
 
             anew = IAPDW1.xscenter + IAPDW1.radius - minor
             AL6 = IAPDW1.yscenter
@@ -104,7 +95,7 @@ Partial Module Module1
             mdraw.LineWidth = 0.25
 
             anew = IAPDW1.xscenter
-            AL6 = (IAPDW1.yscenter + IAPDW1.radius) - FV4
+            AL6 = (IAPDW1.yscenter + IAPDW1.radius) - minor
             mdraw.AddObject(MetaDrawLib.C_ObjectType.Ellipse, anew - dotr, AL6 - dotr, anew + dotr, AL6 + dotr)
             mdraw.FillColor = System.Drawing.Color.Black
             mdraw.LineColor = System.Drawing.Color.Black
@@ -243,21 +234,19 @@ Partial Module Module1
             IAPDW1.ZtT(m) = IAPDW1.Z5(m) / IAPDW1.itt(m)
         Next m
 
-        EqualradiusIP = 15000
+        picwidth = 15000
 
         IAPDW1.xcenter = 17500
         IAPDW1.ycenter = 5000
 
         ' Tick half-length base, now 150 units. This gives ScaleX 10750, ScaleZ 24250, ScaleF2 750
         ' and ScaleF1 10000.
-        maxr = EqualradiusIP / 100
+        maxr = picwidth / 100
         forBase = 100
         ScaleX = 10000 + (maxr * 5)
         ScaleF2 = maxr * 5
         ScaleZ = 25000 - (maxr * 5)
         ScaleF1 = 10000
-        AK6data = IAPDW1.xcenter
-        Ay = IAPDW1.ycenter
 
         For k = 1 To IAPDW1.datlen
             ' Rotate declination by the projection azimuth and turn it through 180 degrees,
@@ -272,22 +261,18 @@ Partial Module Module1
 
         firstlen = forBase * IAPDW1.fac * 1.5
 
-        AK6 = IAPDW1.MX
-        AL8 = IAPDW1.my_Renamed
-        bottomY = ScaleF2
-        topY = ScaleF1
         ycen = IAPDW1.ycenter
         mdraw.AddObject(1, Int(CDbl(ScaleX)), Int(CDbl(ycen)), Int(CDbl(ScaleZ)), Int(CDbl(ycen)))
         mdraw.LineWidth = 0.15
-        mdraw.AddObject(1, Int(CDbl(IAPDW1.xcenter)), Int(CDbl(bottomY)), Int(CDbl(IAPDW1.xcenter)), Int(CDbl(topY)))
+        mdraw.AddObject(1, Int(CDbl(IAPDW1.xcenter)), Int(CDbl(ScaleF2)), Int(CDbl(IAPDW1.xcenter)), Int(CDbl(ScaleF1)))
         mdraw.LineWidth = 0.15
 
         For k = 1 To IAPDW1.datlen
             ' Step 1 is drawn with length firstlen; the other steps are scaled by itt(k)/itt(1).
-            PolToCarAF = firstlen / IAPDW1.itt(1) * IAPDW1.itt(k)
-            IAPDW1.Xx(k) = PolToCarAF * IAPDW1.XTT(k)
-            IAPDW1.Yy(k) = PolToCarAF * IAPDW1.yTT(k)
-            IAPDW1.zz(k) = PolToCarAF * IAPDW1.ZtT(k)
+            steplen = firstlen / IAPDW1.itt(1) * IAPDW1.itt(k)
+            IAPDW1.Xx(k) = steplen * IAPDW1.XTT(k)
+            IAPDW1.Yy(k) = steplen * IAPDW1.yTT(k)
+            IAPDW1.zz(k) = steplen * IAPDW1.ZtT(k)
         Next k
 
         For k = 1 To IAPDW1.datlen - 1
