@@ -296,7 +296,7 @@ Friend Class frmZij
 		'  ////////////////////////////////////////////////////////////////
 		If gridx > 0 And gridy = 2 Then
 			Dim t As Object
-			Dim lim As Object
+			Dim row As Object
             Dim b As Object
 
             ' Each pass deletes the row at gridx and shifts later rows up, so repeating it at the
@@ -305,24 +305,24 @@ Friend Class frmZij
             For t = gridx To erow
                 b = gridx
                 ' ///////////////////////////////////
-                For lim = 1 To cplanes - 1
+                For row = 1 To cplanes - 1
                     ' When the selected row is the last one, only the count has to drop; there is
                     ' no later row to copy down.
-                    If lim = b And lim = cplanes - 1 Then
+                    If row = b And row = cplanes - 1 Then
                         'Skip
-                    ElseIf lim >= b Then
-                        ' lim + 1 reaches slot cplanes, one past the last stored plane, so the
+                    ElseIf row >= b Then
+                        ' row + 1 reaches slot cplanes, one past the last stored plane, so the
                         ' array must be sized for that slot.
-                        ctell(11, lim) = ctell(11, lim + 1)
-                        ctell(10, lim) = ctell(10, lim + 1)
-                        ctell(1, lim) = ctell(1, lim + 1)
-                        ctell(2, lim) = ctell(2, lim + 1)
-                        ctell(3, lim) = ctell(3, lim + 1)
-                        ctell(4, lim) = ctell(4, lim + 1)
-                        ctell(5, lim) = ctell(5, lim + 1)
-                        ctell(6, lim) = ctell(6, lim + 1)
+                        ctell(11, row) = ctell(11, row + 1)
+                        ctell(10, row) = ctell(10, row + 1)
+                        ctell(1, row) = ctell(1, row + 1)
+                        ctell(2, row) = ctell(2, row + 1)
+                        ctell(3, row) = ctell(3, row + 1)
+                        ctell(4, row) = ctell(4, row + 1)
+                        ctell(5, row) = ctell(5, row + 1)
+                        ctell(6, row) = ctell(6, row + 1)
                     End If
-                Next lim
+                Next row
                 cplanes = cplanes - 1
             Next t
             ' The selection is used once; a further Delete needs a new click on a row header.
@@ -359,7 +359,7 @@ Friend Class frmZij
 		'  ////////////////////////////////////////////////////////////////
 		If gridx > 0 And gridy = 1 Then
 			Dim t As Object
-            Dim lim As Object
+            Dim row As Object
             Dim b As Object
 
             ' Same block deletion as Command8, but on the line table; each pass removes the
@@ -367,25 +367,25 @@ Friend Class frmZij
             For t = gridx To erow
                 b = gridx
                 ' ///////////////////////////////////
-                For lim = 1 To TELL - 1
+                For row = 1 To TELL - 1
                     ' A last row needs no shift; decrementing TELL alone drops it.
-                    If lim = b And lim = TELL - 1 Then
+                    If row = b And row = TELL - 1 Then
                         'Skip
-                    ElseIf lim >= b Then
-                        Atell(11, lim) = Atell(11, lim + 1)
-                        Atell(10, lim) = Atell(10, lim + 1)
-                        Atell(1, lim) = Atell(1, lim + 1)
-                        Atell(2, lim) = Atell(2, lim + 1)
-                        Atell(3, lim) = Atell(3, lim + 1)
-                        Atell(4, lim) = Atell(4, lim + 1)
-                        Atell(5, lim) = Atell(5, lim + 1)
-                        Atell(6, lim) = Atell(6, lim + 1)
+                    ElseIf row >= b Then
+                        Atell(11, row) = Atell(11, row + 1)
+                        Atell(10, row) = Atell(10, row + 1)
+                        Atell(1, row) = Atell(1, row + 1)
+                        Atell(2, row) = Atell(2, row + 1)
+                        Atell(3, row) = Atell(3, row + 1)
+                        Atell(4, row) = Atell(4, row + 1)
+                        Atell(5, row) = Atell(5, row + 1)
+                        Atell(6, row) = Atell(6, row + 1)
                         ' LINEFIND's fitted ends, which lnf_fit draws, move with their line.
-                        xtell(1, lim) = xtell(1, lim + 1) : xtell(2, lim) = xtell(2, lim + 1)
-                        ytell(1, lim) = ytell(1, lim + 1) : ytell(2, lim) = ytell(2, lim + 1)
-                        ztell(1, lim) = ztell(1, lim + 1) : ztell(2, lim) = ztell(2, lim + 1)
+                        xtell(1, row) = xtell(1, row + 1) : xtell(2, row) = xtell(2, row + 1)
+                        ytell(1, row) = ytell(1, row + 1) : ytell(2, row) = ytell(2, row + 1)
+                        ztell(1, row) = ztell(1, row + 1) : ztell(2, row) = ztell(2, row + 1)
                     End If
-                Next lim
+                Next row
                 TELL = TELL - 1
             Next t
             gridy = 0
