@@ -155,12 +155,9 @@ Friend Class Form1
 			
 			Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, F1, F2, F3, RHO, MU)
 			
-			Dim de, ine, decRad, incRad As Object
-			de = coredec(i)
-			ine = coreinc(i)
-			
-			decRad = de / deg
-			incRad = ine / deg
+			Dim decRad, incRad As Object
+			decRad = coredec(i) / deg
+			incRad = coreinc(i) / deg
 			
 			CARTESIAN(decRad, incRad, X1, Y1, Z1, 1)
 			
@@ -284,12 +281,9 @@ Friend Class Form1
 				
 				Rot_Conv(strike, dip1, ang, ang1, IP1, IP2, IP3, IP4, F1, F2, F3, RHO, MU)
 				
-				Dim de, ine, decRad, incRad As Object
-				de = coredec(i)
-				ine = coreinc(i)
-				
-				decRad = de / deg
-				incRad = ine / deg
+				Dim decRad, incRad As Object
+				decRad = coredec(i) / deg
+				incRad = coreinc(i) / deg
 				
 				CARTESIAN(decRad, incRad, X1, Y1, Z1, 1)
 				
