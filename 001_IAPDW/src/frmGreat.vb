@@ -77,9 +77,9 @@ Friend Class frmGreat
             ' The plane's dec is the pole dec plus 90, wrapped once. For example, 300 gives 30.
             ' The plane's inc is 90 minus the pole inc, so 60 gives 30. A result of exactly 360 is
             ' not wrapped.
-            Dim dx As Object = poledec + 90
-            If dx > 360 Then dx = dx - 360
-            Text4.Text = Trim(Str(CDbl(VB6.Format(dx, "0.0"))))
+            Dim dec2 As Object = poledec + 90
+            If dec2 > 360 Then dec2 = dec2 - 360
+            Text4.Text = Trim(Str(CDbl(VB6.Format(dec2, "0.0"))))
             Text5.Text = Trim(Str(CDbl(VB6.Format(90 - poleinc, "0.0"))))
 
             gdec = poledec
@@ -153,9 +153,9 @@ Friend Class frmGreat
         Text1.Text = Trim(Str(CDbl(VB6.Format(poledec, "0.0"))))
         Text2.Text = Trim(Str(CDbl(VB6.Format(poleinc, "0.0"))))
         Text3.Text = Trim(Str(CDbl(VB6.Format(madp, "0.0"))))
-        Dim dx As Object = poledec + 90
-        If dx > 360 Then dx = dx - 360
-        Text4.Text = Trim(Str(CDbl(VB6.Format(dx, "0.0"))))
+        Dim dec2 As Object = poledec + 90
+        If dec2 > 360 Then dec2 = dec2 - 360
+        Text4.Text = Trim(Str(CDbl(VB6.Format(dec2, "0.0"))))
         Text5.Text = Trim(Str(CDbl(VB6.Format(90 - poleinc, "0.0"))))
         ' The intersection does not update gdec and ginc, so saving is turned off to avoid writing
         ' the earlier fit under the new result.
