@@ -118,17 +118,13 @@ Friend Class frmGreat
     Sub mnuGreat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGreat.Click
 
         'enable or disable intersection command
-        Dim intersect As Object
         ' This runs each time the Calculate menu opens, so Intersection Point is enabled only when
         ' more than one plane is loaded.
         If flen > 1 Then    'When more than 1 great circle, intersection is possible
             mnuInter.Enabled = True
-            intersect = True
         Else
             mnuInter.Enabled = False
-            intersect = False
         End If
-        If gdec <> 0 Then intersect = True
     End Sub
     Sub mnuInter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuInter.Click
 
