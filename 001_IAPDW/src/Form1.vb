@@ -62,7 +62,7 @@ Friend Class Form1
 	
 	
 	Private Sub List2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles List2.SelectedIndexChanged
-		Dim cd, ang, ang1, strike, dip1, F1 As Object
+		Dim prefix, ang, ang1, strike, dip1, F1 As Object
 		Dim x, j, k, m, i, F2, F3, RHO, MU, gdec, ginc, sampleName As Object
 		Dim X1, Y1, Z1, XG, YG, ZG As Object
 		
@@ -108,11 +108,11 @@ Friend Class Form1
 				' case-insensitive prefix of the sample name; "AB12X" matches "AB12-3". The first
 				' match wins.
 				m = Len(Trim(VB.UCase(misamp(k))))
-				cd = Mid(misamp(k), 1, m - 1)
-				m = Len(Trim(VB.UCase(cd)))
+				prefix = Mid(misamp(k), 1, m - 1)
+				m = Len(Trim(VB.UCase(prefix)))
 				' With no match the boxes keep their earlier values, so the strike and dip from
 				' the previous sample are used.
-				If VB.UCase(cd) = UCase(Mid(CStr(sampleName), 1, m)) Then
+				If VB.UCase(prefix) = UCase(Mid(CStr(sampleName), 1, m)) Then
 					Text1.Text = CStr(Val(micstrike(k)))
 					Text2.Text = CStr(Val(micdip(k)))
 					Text3.Text = CStr(Val(mibstrike(k)))
@@ -184,7 +184,7 @@ Friend Class Form1
 		
 	End Sub
 	Public Sub mnUauto_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnUauto.Click
-		Dim ang, ang1, cd, strike, dip1, F1, sampleName As Object
+		Dim ang, ang1, prefix, strike, dip1, F1, sampleName As Object
 		Dim x, j, m, i, F2, F3, RHO, MU, gdec, ginc As Object
 		Dim X1, Y1, Z1, XG, YG, ZG As Object
 		Dim no1 As Object
@@ -209,9 +209,9 @@ Friend Class Form1
 			' and dip.
 			For j = 1 To msamp
 				m = Len(Trim(VB.UCase(misamp(j))))
-				cd = Mid(misamp(j), 1, m - 1)
-				m = Len(Trim(VB.UCase(cd)))
-				If VB.UCase(cd) = UCase(Mid(CStr(sampleName), 1, m)) Then
+				prefix = Mid(misamp(j), 1, m - 1)
+				m = Len(Trim(VB.UCase(prefix)))
+				If VB.UCase(prefix) = UCase(Mid(CStr(sampleName), 1, m)) Then
 					Text1.Text = CStr(Val(micstrike(j)))
 					Text2.Text = CStr(Val(micdip(j)))
 					Text3.Text = CStr(Val(mibstrike(j)))
