@@ -77,9 +77,9 @@ Friend Class frmGreat
             ' The plane's dec is the pole dec plus 90, wrapped once. For example, 300 gives 30.
             ' The plane's inc is 90 minus the pole inc, so 60 gives 30. A result of exactly 360 is
             ' not wrapped.
-            Dim dx As Object = poledec + 90
-            If dx > 360 Then dx = dx - 360
-            Text4.Text = Trim(Str(CDbl(VB6.Format(dx, "0.0"))))
+            Dim dec2 As Object = poledec + 90
+            If dec2 > 360 Then dec2 = dec2 - 360
+            Text4.Text = Trim(Str(CDbl(VB6.Format(dec2, "0.0"))))
             Text5.Text = Trim(Str(CDbl(VB6.Format(90 - poleinc, "0.0"))))
 
             gdec = poledec
@@ -118,17 +118,13 @@ Friend Class frmGreat
     Sub mnuGreat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuGreat.Click
 
         'enable or disable intersection command
-        Dim intersect As Object
         ' This runs each time the Calculate menu opens, so Intersection Point is enabled only when
         ' more than one plane is loaded.
         If flen > 1 Then    'When more than 1 great circle, intersection is possible
             mnuInter.Enabled = True
-            intersect = True
         Else
             mnuInter.Enabled = False
-            intersect = False
         End If
-        If gdec <> 0 Then intersect = True
     End Sub
     Sub mnuInter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuInter.Click
 
@@ -153,9 +149,9 @@ Friend Class frmGreat
         Text1.Text = Trim(Str(CDbl(VB6.Format(poledec, "0.0"))))
         Text2.Text = Trim(Str(CDbl(VB6.Format(poleinc, "0.0"))))
         Text3.Text = Trim(Str(CDbl(VB6.Format(madp, "0.0"))))
-        Dim dx As Object = poledec + 90
-        If dx > 360 Then dx = dx - 360
-        Text4.Text = Trim(Str(CDbl(VB6.Format(dx, "0.0"))))
+        Dim dec2 As Object = poledec + 90
+        If dec2 > 360 Then dec2 = dec2 - 360
+        Text4.Text = Trim(Str(CDbl(VB6.Format(dec2, "0.0"))))
         Text5.Text = Trim(Str(CDbl(VB6.Format(90 - poleinc, "0.0"))))
         ' The intersection does not update gdec and ginc, so saving is turned off to avoid writing
         ' the earlier fit under the new result.
