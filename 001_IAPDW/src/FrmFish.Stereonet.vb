@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.Compatibility
 Partial Friend Class FrmFish
 	Inherits System.Windows.Forms.Form
-	'Sub to create Fisherian plots in MeasureDraw object MDraw
+	'Sub to create Fisherian plots in MetaDraw object MDraw
 	
 	
 	Private Sub Stereo_Fisher_MD3(ByRef MeanDec As Object, ByRef MeanInc As Object, ByRef MeanAlfa As Object, ByRef MaxPlotAlfa As Object)
