@@ -1298,7 +1298,7 @@ read_error:
         ' it calculates the x,y coordinates
         radius = yscenter / 1.5
         Dim ndec As Single
-        Dim a2, a, lat, long_Renamed, a1, a4, latp, longp, temp, temp1, spt As Object
+        Dim a2, a, lat, lon, a1, a4, latp, longp, temp, temp1, spt As Object
         Dim ldec, linc As Object
         Dim fact As Object
         Dim ab As Object
@@ -1333,10 +1333,10 @@ read_error:
         Dim s As Single
         For s = 1 To flen
             lat = (fINC(s) + 90) * PIE
-            long_Renamed = (360 - fDEC(s)) * PIE
-            a2 = Math.Sin(lat) * Math.Cos(temp) * Math.Cos(long_Renamed - temp1) - (Math.Cos(lat) * Math.Sin(temp))
-            a1 = Math.Sin(lat) * Math.Sin(long_Renamed - temp1)
-            a4 = (Math.Sin(lat) * Math.Sin(temp) * Math.Cos(long_Renamed - temp1)) + (Math.Cos(lat) * (Math.Cos(temp)))
+            lon = (360 - fDEC(s)) * PIE
+            a2 = Math.Sin(lat) * Math.Cos(temp) * Math.Cos(lon - temp1) - (Math.Cos(lat) * Math.Sin(temp))
+            a1 = Math.Sin(lat) * Math.Sin(lon - temp1)
+            a4 = (Math.Sin(lat) * Math.Sin(temp) * Math.Cos(lon - temp1)) + (Math.Cos(lat) * (Math.Cos(temp)))
             latp = Math.Atan(a1 / a2) / PIE
             ' -atan(a4/sqrt(1-a4^2)) + pi/2 is arccos(a4), the angular distance from the mean in
             ' radians.
