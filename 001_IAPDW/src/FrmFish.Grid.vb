@@ -275,11 +275,7 @@ Partial Friend Class FrmFish
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected
-            For Each rw As DataGridViewRow In grid1.SelectedRows
-                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
-                If rw.Index + 1 > erow Then erow = rw.Index + 1
-            Next
+            selected_block(grid1)
         End If
         gridy = 1
 

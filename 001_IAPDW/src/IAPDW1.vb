@@ -1985,4 +1985,18 @@ read_error:
 		B = Sx / Sy
 		A = (sumy - B * sumx) / N
 	End Sub
+
+	''' <summary>
+	''' Sets gridx and erow to the lowest and highest of grid's selected rows, counted from 1.
+	''' SelectedRows holds the rows newest first, not by row, so after a shift-click its first
+	''' row need not be an end of the block.
+	''' </summary>
+	Sub selected_block(ByVal grid As DataGridView)
+		gridx = grid.SelectedRows(0).Index + 1
+		erow = gridx
+		For Each rw As DataGridViewRow In grid.SelectedRows
+			If rw.Index + 1 < gridx Then gridx = rw.Index + 1
+			If rw.Index + 1 > erow Then erow = rw.Index + 1
+		Next
+	End Sub
 End Module

@@ -1023,11 +1023,7 @@ Friend Class FrmStep
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected
-            For Each rw As DataGridViewRow In Grid1.SelectedRows
-                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
-                If rw.Index + 1 > erow Then erow = rw.Index + 1
-            Next
+            selected_block(Grid1)
         End If
 
       

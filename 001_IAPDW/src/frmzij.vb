@@ -869,11 +869,7 @@ Friend Class frmZij
         If (RowNumbers = 1) Then
             gridx = RowSelected
         Else
-            gridx = RowSelected
-            For Each rw As DataGridViewRow In grid1.SelectedRows
-                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
-                If rw.Index + 1 > erow Then erow = rw.Index + 1
-            Next
+            selected_block(grid1)
         End If
         gridy = 1
     End Sub
@@ -890,11 +886,7 @@ Friend Class frmZij
         If (RowNumbers = 1) Then
             gridx = RowSelected
         Else
-            gridx = RowSelected
-            For Each rw As DataGridViewRow In grid2.SelectedRows
-                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
-                If rw.Index + 1 > erow Then erow = rw.Index + 1
-            Next
+            selected_block(grid2)
         End If
         gridy = 2
     End Sub

@@ -265,11 +265,7 @@ Partial Class FrmFish
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected
-            For Each rw As DataGridViewRow In Me.grid1.SelectedRows
-                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
-                If rw.Index + 1 > erow Then erow = rw.Index + 1
-            Next
+            selected_block(Me.grid1)
         End If
         gridy = 1
 

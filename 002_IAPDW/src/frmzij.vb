@@ -809,11 +809,7 @@ Partial Friend Class frmZij
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected
-            For Each rw As DataGridViewRow In grid1.SelectedRows
-                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
-                If rw.Index + 1 > erow Then erow = rw.Index + 1
-            Next
+            selected_block(grid1)
         End If
         ' The delete buttons refuse to act until a row header click has set gridy, 1 for this
         ' table and 2 for the planes table.
@@ -832,11 +828,7 @@ Partial Friend Class frmZij
         If RowNumbers = 1 Then
             gridx = RowSelected
         Else
-            gridx = RowSelected
-            For Each rw As DataGridViewRow In grid2.SelectedRows
-                If rw.Index + 1 < gridx Then gridx = rw.Index + 1
-                If rw.Index + 1 > erow Then erow = rw.Index + 1
-            Next
+            selected_block(grid2)
         End If
         gridy = 2
 
