@@ -635,7 +635,7 @@ Module IAPDW1
 			FileClose(1)
 			' TO ALLOW RE_SAVE
 			SAMPLE = nf
-			frmTable.ShowDialog()
+			If Not frmTable.Modal Then frmTable.ShowDialog()
 		Catch
 			' The steps read before the error are kept, and the user is told.
 			If i > 0 Then NUMBER = i - 1

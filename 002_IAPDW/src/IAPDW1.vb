@@ -617,7 +617,7 @@ err_fisher:
 
             FileClose(1)
             SAMPLE = nf
-            frmTable.ShowDialog()
+            If Not frmTable.Modal Then frmTable.ShowDialog()
         Catch
             If w99 > 0 Then NUMBER = w99 - 1
             datlen = NUMBER

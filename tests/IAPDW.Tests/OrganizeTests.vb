@@ -216,6 +216,21 @@ Public Class OrganizeTests
         Assert.Equal(3, IAPDW1.datlen)
         AssertStep(3, 100, 350.5, -40, 1.25)
         Assert.Equal(p, IAPDW1.SAMPLE)
+        ' The shown table's File > Open reads a free file into that table, with no message.
+        Dim table = Global.IAPDW.My.MyProject.Forms.frmTable, rows As Integer, messages As New List(Of String)
+        p = Put("open.txt", "free file", "second header", "0 2.5 10.0 20.0 1.5", "100 1.25 350.5 -40 2.0", "end of data", "2 steps")
+        Dim note As Action(Of Form) = Sub(f)
+                                          messages.Add(f.Text)
+                                          f.Close()
+                                      End Sub
+        WithDialogs(Sub() table.ShowDialog(),
+            Sub(f)
+                WithDialogs(Sub() table.mnuOpen.PerformClick(), layout, p, note)
+                rows = table.grid1.Rows.Count
+                f.Close()
+            End Sub)
+        Assert.Empty(messages)
+        Assert.Equal(2, rows)
     End Sub
 
     <Fact>
